@@ -1,0 +1,79 @@
+using System;
+using System.Collections.Generic;
+using System.Diagnostics;
+using PriviZo.Mobile.iPhone.USB;
+
+namespace PriviZo.Mobile.iPhone
+{
+    /// <summary>
+    /// Holds one path on the handset, its last segment as the name, and the extra attributes the
+    /// file service reports for it.
+    /// </summary>
+    public class iPhoneFileInfo
+    {
+        private Dictionary<string, string> m_infos;
+        private string m_name;
+        private string m_path;
+
+        private bool m_isLinkToDir;
+
+        public iPhoneFileInfo(string path)
+        {
+            try
+            {
+                m_infos = new Dictionary<string, string>();
+                m_path = path;
+                // A path with no slash, or the bare "/", leaves Name null. For "/var/mobile/a.txt"
+                // the name is "a.txt".
+                if (path.Contains("/") && path.Length > 1)
+                {
+                    int index = path.LastIndexOf("/");
+                    // A trailing slash such as "/var/" also leaves Name null, since there is
+                    // nothing after it.
+                    if (index + 1 < path.Length)
+                    {
+                        string name = path.Substring(index + 1);
+                        m_name = name;
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                // A null path lands here and leaves only the empty info table set.
+                Trace.WriteLine(string.Format("iPhoneFileInfo Parse FileName Exception {0}", ex.Message));
+            }
+        }
+
+        public void AddInfo(string strName, string strValue)
+        {
+            // Duplicate attribute names throw, since Dictionary.Add rejects an existing key.
+            m_infos.Add(strName, strValue);
+        }
+
+        public string Path
+        {
+            get { return m_path; }
+        }
+
+        public string Name
+        {
+            get { return m_name; }
+        }
+
+        public long Size { get; }
+        public DateTime ModifyTime { get; }
+        public DateTime CreateTime { get; }
+        public string Format { get; }
+        public bool IsDirectory { get; }
+        public bool IsLink { get; }
+        public string LinkTarget { get; }
+        public string LinkTargetAbsolutePath { get; }
+        private char[] path_separators = new char[] { '/', '\\' };
+
+        public bool IsLinkToDir
+        {
+            get { return m_isLinkToDir;}
+            internal set {m_isLinkToDir = value;}
+        }
+    }
+}

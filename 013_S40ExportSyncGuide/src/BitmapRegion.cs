@@ -1,0 +1,8 @@
+using System.Drawing.Imaging;
+
+namespace S40ExportSyncGuide
+{
+    public class BitmapRegion
+    {
+    }
+}

@@ -1,0 +1,8 @@
+using System.Drawing.Drawing2D;
+
+namespace S40ExportSyncGuide
+{
+    public class GraphicSupport
+    {
+    }
+}

@@ -1,0 +1,13 @@
+namespace S40ExportSyncGuide
+{
+    /// <summary>
+    /// Numbering starts at 1, so a default 0 matches no platform.
+    /// </summary>
+    public enum PlatForm
+    {
+        iPhone = 1,
+        WM = 2,
+        Android = 3,
+        Symbain = 4,
+    }
+}

@@ -1,0 +1,290 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Text;
+using System.Windows.Forms;
+using System.Drawing;
+using System.Threading;
+using System.IO;
+using DriverDetchor;
+using GDIControlLib;
+using GDIControlLib.Controls;
+using GDIControlLib.Skins;
+using System.Xml.Serialization;
+using System.Runtime.InteropServices;
+using System.ComponentModel;
+
+namespace S40ExportSyncGuide
+{
+    public partial class S40ExportForm : BaseForm
+    {
+        private RoundPanel ndPnlMain;
+        private Panel pnl_Step_Export;
+        private Panel pnl_Step_MissingComponent;
+        private Panel pnl_Step_SelectItem;
+        private ListView lvwExport;
+        private Panel pnl_Bottom;
+        private Label lblFAdded;
+        private FadeButton btnSelectInv;
+        private FadeButton btnSelectNon;
+        private FadeButton btnSelectAll;
+        private FadeButton nd_btn_Cancel;
+        private FadeButton btnNext;
+        private PictureBox pic_iPhoneSelectItem;
+	    private Panel pnl_Step2_Fill;
+	    private Panel pnl_StepSelectItem_Left;
+	    private Panel pnl_Step_InstallComponent;
+	    private Label lblDownloadComponent;
+	    private GDIControlLib.Controls.ProgressBar pgbDownload;
+	    private Label lblMissingComponent;
+	    private Label lblDownloadTips;
+	    private Label lblFileSize;
+	    private Label lblPercentage;
+	    private Panel pnl_StepInstallComponent_Left;
+	    private PictureBox pic_iPhoneInstallComponent;
+	    private Panel pnl_StepMissingComponent_Left;
+	    private PictureBox pic_iPhoneMissingComponent;
+	    private ListView lvComponent;
+	    private ImageList imageList;
+	    private Panel pnl_StepExport_Left;
+	    private PictureBox pic_iPhoneExport;
+
+        internal string ndFolder = string.Empty;
+        
+        private DataTable mdtInfo = null;
+        private bool isCancel = false;
+        private bool mSkipConnectPanel = true;
+        private DriverDetchor.DeviceInfo m_Info = null;
+	    private Panel pnl_step_ConnectState;
+	    private Panel pnl_ConnectState;
+	    private PictureBox pic_iPhoneConnectState;
+	    private Label lblTips;
+	    private Label lblMessage;
+	    private System.Windows.Forms.Timer timer1;
+	    private GDIControlLib.Controls.ProgressBar pgbSub;
+	    private Label lblMain;
+	    private GDIControlLib.Controls.ProgressBar pgbMain;
+	    private Label lblSub;
+	    private PictureBox pictureBox1;
+
+        private Dictionary<string, string> needSoftDownloadUrls = null;
+        
+        private bool isDownloading = false;
+
+        private string mlocalDirectory = Common.MobileFoder + "\\Components\\";
+        private bool FinishInstall = false;
+
+        private OperationStep currentStep = OperationStep.ConnectState;
+        private ExportOption mOption = ExportOption.AppShare | ExportOption.Audio | ExportOption.CallLog | ExportOption.Contacts | ExportOption.Messages;
+        private ProgressBarSkin progressBarSkin1;
+        private int m_nItem = 0;
+        private ResourceInfo currentResourceInfo;
+        private static int m_nStep = 0;
+        private System.ComponentModel.IContainer components = null;
+        
+
+        /// <summary>
+        /// When resx is null the skin is chosen by platform; an unlisted platform leaves the new
+        /// ResourceInfo unset.
+        /// </summary>
+        public S40ExportForm(string tmpFolder, string langFile, PlatForm plat, ExportOption option, bool skipConnectPanel, ResourceInfo resx)
+        {
+            currentResourceInfo = resx;
+            InitializeComponent();
+            pic_iPhoneConnectState.Image = Properties.Resources.disconnect;
+            pic_iPhoneMissingComponent.Image = Properties.Resources.disconnect;
+            pic_iPhoneInstallComponent.Image = Properties.Resources.disconnect;
+            pic_iPhoneSelectItem.Image = Properties.Resources.disconnect;
+            pic_iPhoneExport.Image = Properties.Resources.disconnect;
+            btnNext.Enabled = false;
+            // The message window is shown far off screen so it can receive driver arrival and
+            // removal events without being seen.
+            DriverDetchor.MSG_X frmMsg = new DriverDetchor.MSG_X();
+            frmMsg.Location = new System.Drawing.Point(-2000,-2000);
+            // Removing the handler before adding it keeps a single subscription if this code runs
+            // again.
+            frmMsg.OnDriverDetch -= new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverDetch);
+            frmMsg.OnDriverDetch += new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverDetch);
+            frmMsg.OnDriverRemove -= new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverRemove);
+            frmMsg.OnDriverRemove += new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverRemove);
+            frmMsg.Show();
+            mOption = option;
+            mSkipConnectPanel = skipConnectPanel;
+            if (resx == null)
+            {
+                currentResourceInfo = new ResourceInfo();
+                switch (plat)
+                {
+                    case PlatForm.iPhone:
+                        currentResourceInfo.Background = Properties.Resources.iphone_background_white;
+                        currentResourceInfo.ImageMouseLeave = Properties.Resources.iphone_btn;
+                        currentResourceInfo.ImageMouseDown = Properties.Resources.iphone_btn_d;
+                        currentResourceInfo.ImageMouseHover = Properties.Resources.iphone_btn_h;
+                        currentResourceInfo.TextColor = Color.White;
+                        btnNext.ForeColor = Color.White;
+                        nd_btn_Cancel.ForeColor = Color.White;
+                        break;
+                    case PlatForm.WM:
+                        currentResourceInfo.Background = Properties.Resources.wm_background_white;
+                        currentResourceInfo.ImageMouseLeave = Properties.Resources.wm_btn;
+                        currentResourceInfo.ImageMouseDown = Properties.Resources.wm_btn_d;
+                        currentResourceInfo.ImageMouseHover = Properties.Resources.wm_btn_h;
+                        currentResourceInfo.TextColor = Color.White;
+                        btnNext.ForeColor = Color.White;
+                        nd_btn_Cancel.ForeColor = Color.White;
+                        break;
+                    case PlatForm.Android:
+                        currentResourceInfo.Background = Properties.Resources.android_background_white;
+                        currentResourceInfo.ImageMouseLeave = Properties.Resources.android_btn;
+                        currentResourceInfo.ImageMouseDown = Properties.Resources.android_btn_d;
+                        currentResourceInfo.ImageMouseHover = Properties.Resources.android_btn_h;
+                        currentResourceInfo.TextColor = Color.Black;
+                        btnNext.ForeColor = Color.Black;
+                        nd_btn_Cancel.ForeColor = Color.Black;
+                        break;
+                }
+            }
+            ndFolder = tmpFolder;
+            //自动在指定文件夹下，创建日期_N约束的文件名
+            string folder = ndFolder.TrimEnd('\\');
+            string baseName = folder + "\\iPhone(" + System.DateTime.Now.ToString("yyyy-MM-dd") + ")";
+            string ndtemp = baseName;
+            int i = 1;
+            while (System.IO.Directory.Exists(ndtemp))
+            {
+                ndtemp = baseName + "_" + i.ToString();
+                i++;
+            }
+            ndFolder = ndtemp;
+            Common.CheckFolder(ndFolder);
+            if (!string.IsNullOrEmpty(langFile) && File.Exists(langFile))
+                LanguageManager.GetInstance(langFile);
+            // Each string falls back to the built-in Chinese text when the language file has no
+            // such key.
+            this.Text = LanguageManager.GetInstance().GetString("S60SyncGuide.Form.DataExport", "Symbian一键转机");
+            nd_btn_Cancel.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.Cancel", "取消");
+            btnNext.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.Next", "下一步");
+            btnSelectAll.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.SelectAll", "全选");
+            btnSelectInv.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.ReSelect", "反选");
+            btnSelectNon.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.SelectNone", "不选");
+            lblMissingComponent.Text = LanguageManager.GetInstance().GetString("S60SyncGuide.Label.lvMissingComponentsTitle", "要使您的 Nokia 能够正常使用，您还需要安装以下组件：");
+            lblDownloadTips.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Label.DownloadTips", "单击“下一步”我们将为您下载并安装这些组件");
+            lblDownloadComponent.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Label.DownloadComponent", "正在下载组件，请稍等 ...");
+            // Tag keeps a format template: {1} is the action and {0} is the component.
+            lblDownloadComponent.Tag = LanguageManager.GetInstance().GetString("S60SyncGuide.Label.DownloadingComponents", "正在{1}组件{0}，请稍等");
+            lblMessage.Text = LanguageManager.GetInstance().GetString("S60SyncGuide.Label.PlzConnect", "正在等待连接您的 Nokia 手机");
+            
+            string tips = "提示：\r\n\r\n1. 请注意查看您的手机屏幕，并选择“诺基亚”或者“PC套件”模式 。\r\n2. 如果您的手机已正常连接，请耐心等待所有系统驱动安装完成。\r\n3. 一切准备就绪后，我们将自动进入到下一步骤。\r\n4. 如果您的手机已经连接到电脑，但是Contoso管理器并没有识别到手机，请重新拔插一次手机！";
+            lblTips.Text = LanguageManager.GetInstance().GetString("S40SyncGuide.Label.WaitInstallDrivers", tips);
+            this.ClientSize = new Size(800, 600);
+            ndPnlMain.Location = new Point(5, 52);
+            ndPnlMain.Size = new Size(790, 499);
+            lblPercentage.Text = "";
+            lblFileSize.Text = "";
+            
+            SetSkin();
+            mdtInfo = new DataTable();
+            mdtInfo.Columns.Add("key", System.Type.GetType("System.String"));
+            mdtInfo.Columns.Add("value", System.Type.GetType("System.String"));
+
+            pnl_step_ConnectState.Dock = DockStyle.Fill;
+            pnl_Step_MissingComponent.Dock = DockStyle.Fill;
+            pnl_Step_InstallComponent.Dock = DockStyle.Fill;
+            pnl_Step_SelectItem.Dock = DockStyle.Fill;
+            pnl_Step_Export.Dock = DockStyle.Fill;
+
+            pgbDownload.Tag = 0;
+            lvComponent.Items.Clear();
+            lvComponent.Columns.Clear();
+            lvComponent.View = View.Details;
+            lvComponent.SmallImageList = imageList;
+
+            lvComponent.MultiSelect = true;
+            lvComponent.GridLines = true;
+            lvComponent.FullRowSelect = true;
+            lvComponent.Columns.Add(string.Empty, 400, HorizontalAlignment.Center);
+
+            lvwExport.Items.Clear();
+            lvwExport.Columns.Clear();
+            lvwExport.View = View.Details;
+            lvwExport.CheckBoxes = true;
+
+            lvwExport.FullRowSelect = true;
+            lvwExport.LabelEdit = false;
+            lvwExport.GridLines = true;
+
+            lvwExport.MultiSelect = true;
+            lvwExport.Columns.Add(LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Message.SelectExportItem", "待转内容选择"), 350, HorizontalAlignment.Left);
+
+            InitListViewData();
+
+            // The native library must get the export folder, ending in a backslash, before any
+            // phone work; if that fails no step is chosen and no panel is switched.
+            if (!Nokia.SetAppName(ndFolder + "\\"))
+            {
+                MessageBox.Show("设置路径失败");
+            }
+            else
+            {
+                
+                // Missing components are checked only when no phone is found yet; listing them
+                // moves the wizard to the MissingComponent step.
+                if (!ExistNokiaPhone())
+                {
+                    if (S40EnvironmentCheck.IsNeedComponentMissing(out needSoftDownloadUrls))
+                    {
+                        //判断缺少的组件。
+                        foreach (var pair in needSoftDownloadUrls)
+                        {
+                            ListViewItem lvwItem = new ListViewItem(LanguageManager.GetInstance().GetString("S40SyncGuide.Label.NokiaDevice", "Nokia 手机连接驱动") + " " + pair.Key, 0);
+                            lvComponent.Items.Add(lvwItem);
+                        }
+                        lvComponent.Tag = needSoftDownloadUrls;
+                        this.Select();
+                        currentStep = OperationStep.MissingComponent;
+                        btnNext.Enabled = true;
+                        
+                    }
+                }
+
+                // The phone is checked again, so a phone found here goes straight to the connect
+                // handling.
+                if (ExistNokiaPhone())
+                {
+
+                    //未缺少驱动进入下一步
+                    PhoneConnectEvent();
+                }
+
+                // Shows the panel that matches currentStep as set above.
+                SwitchViewPanel();
+                
+
+            }
+        }
+
+
+        /// <summary>
+        /// Carries the install tip text and the maximum value for the progress bar.
+        /// </summary>
+        private class InstallEventArgs
+        {
+            public string installTips = string.Empty;
+            public int progressMaxValue = 0;
+            public InstallEventArgs(string s, int value)
+            {
+                installTips = s;
+                progressMaxValue = value;
+            }
+        }
+        
+        private void SetlblDownloadComponent(string text)
+        {
+            lblDownloadComponent.Text = text;
+        }
+        private void OnInstallCompleted()
+        {
+            InstallCompletedCallBack();
+        }
+    }
+}

@@ -1,0 +1,50 @@
+using System;
+using System.IO;
+using System.Data.SQLite;
+using System.Security.Cryptography;
+using SymbianDevice.Utils;
+
+namespace SymbianDevice
+{
+    public partial class DownLoadManage : IDisposable
+    {
+        /// <summary>
+        /// The path ends in a backslash because the database file name is appended directly to it.
+        /// </summary>
+        public static readonly string downLoadCfgdbdir = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) + @"\mobileai\DownLoadDB\";
+        private static readonly string downLoadCfgdb = downLoadCfgdbdir + "DownLoad.db";
+
+        private SQLiteConnection downConn = null;
+
+        private static readonly int ClearIntervalDays = 30;
+
+        private static DownLoadManage instance;
+        private static readonly object locker = new object();
+        private DownLoadManage()
+        {
+            // Any failure during folder, database creation or reload is swallowed, leaving the
+            // singleton without an open connection.
+            try
+            {
+                Common.CheckFolder(downLoadCfgdbdir);
+
+                // The database is created only on first run; an existing file is reused as is.
+                if (!File.Exists(downLoadCfgdb))
+                {
+                    CreateDownDB(downLoadCfgdb);
+                }
+
+                Reload();
+            }
+            catch (Exception ex)
+            {
+                return;
+            }
+        }
+
+        public void Dispose()
+        {
+            CloseConnect();
+        }
+    }
+}

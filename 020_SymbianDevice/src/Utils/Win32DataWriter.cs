@@ -1,0 +1,9 @@
+namespace SymbianDevice.Utils
+{
+    public class Win32DataWriter
+    {
+        public Win32DataWriter()
+        {
+        }
+    }
+}

@@ -1,0 +1,69 @@
+using System.Windows;
+using System.Windows.Forms;
+using System.Net.Sockets;
+using DriverDetchor;
+
+namespace AndoridSyncGuide
+{
+    public partial class AndroidDeviceHelper
+    {
+        /// <summary>
+        /// Serial number that an emulator reports by default.
+        /// </summary>
+        public static string OMS_DEBUG_SERIAL_NO = "emulator-5554";
+        private AndroidImplement adb;
+        private string m_tmpFolder;
+        private bool m_DeamonStarted;
+        private string m_sourceSerialNo = string.Empty;
+        private DriverDetchor.DriverInfo m_currentDriver = null;
+
+        private MSG_X frmMsg = new MSG_X();
+
+        /// <summary>
+        /// The message window is placed off screen and still shown, so it can receive device
+        /// notices without being seen.
+        /// </summary>
+        public AndroidDeviceHelper()
+        {
+            m_DeamonStarted = false;
+
+            frmMsg = new MSG_X();
+            frmMsg.Location = new System.Drawing.Point(-2000, -2000);
+
+            // Handlers are attached before Show, so no arrival or removal notice is missed.
+            frmMsg.OnDriverDetch += new DoDriverDetchHandler(frmMsg_OnDriverDetch);
+            frmMsg.OnDriverRemove += new DoDriverDetchHandler(frmMsg_OnDriverRemove);
+            frmMsg.Show();
+
+            /// 初始化ADB
+            InitAdb();
+        }
+
+        /// <summary>
+        /// Runs the default constructor first, so the bridge is already set up before the serial
+        /// number and folder are stored.
+        /// </summary>
+        public AndroidDeviceHelper(string sourceSerialNo, string tmpFolder):this()
+        {
+            m_sourceSerialNo = sourceSerialNo;
+            m_tmpFolder = tmpFolder;
+        }
+
+        public event AndroidChanged OnAndroidConnect;
+        public event AndroidChanged OnAndroidDisConnect;
+
+
+        public AndroidInterface Adb
+        {
+            get
+            {
+                return adb;
+            }
+        }
+
+        public bool DeamonStarted
+        {
+            get { return m_DeamonStarted; }
+        }
+    }
+}

@@ -1,0 +1,41 @@
+namespace AndoridSyncGuide
+{
+    /// <summary>
+    /// 需要显示的导出项
+    /// </summary>
+    internal class ExportList
+    {
+        private bool _showAdressBook;
+        private bool _showMsg;
+        private bool _showCallHistory;
+        private bool _showeBook;
+        private bool _showApplication;
+        private bool _showCalendar;
+        private bool _showNote;
+
+        /// <summary>
+        /// Each item is shown only when its flag bit is set in option; combined flags enable
+        /// several at once.
+        /// </summary>
+        public ExportList(ExportOption option)
+        {
+            // Masking then comparing to the flag needs every bit of that flag, which matters if a
+            // flag holds more than one bit.
+            _showAdressBook = (option & ExportOption.AddressBook) == ExportOption.AddressBook;
+            _showMsg = (option & ExportOption.MSG) == ExportOption.MSG;
+            _showCallHistory = (option & ExportOption.CallHistory) == ExportOption.CallHistory;
+            _showeBook = (option & ExportOption.eBook) == ExportOption.eBook;
+            _showApplication = (option & ExportOption.Application) == ExportOption.Application;
+            _showCalendar = (option & ExportOption.Calendar) == ExportOption.Calendar;
+            _showNote = (option & ExportOption.Note) == ExportOption.Note;
+        }
+
+        public bool ShowAddressBook { get; }
+        public bool ShowMsg { get; }
+        public bool ShowCallHistory { get; }
+        public bool ShowEbook { get; }
+        public bool ShowApplication { get; }
+        public bool ShowCalendar { get; }
+        public bool ShowNote { get; }
+    }
+}

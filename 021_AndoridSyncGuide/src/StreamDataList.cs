@@ -1,0 +1,54 @@
+using System;
+using System.Collections.Generic;
+
+namespace AndoridSyncGuide
+{
+    /// <summary>
+    /// 流数据列表
+    /// </summary>
+    /// <typeparam name="T">流数据类型</typeparam>
+    public class StreamDataList<T> : List<T>, IStreamData where T :IStreamData
+    {
+        #region "方法"
+        /// <summary>
+        /// 将对象序列化到流
+        /// </summary>
+        /// <param name="writer">序列化流</param>
+        public void ToStream(ByteWriter writer)
+        {
+            // The count comes first; items are written last-to-first, so FromStream rebuilds the
+            // list in reverse.
+            writer.Write(this.Count);
+            for (int i = this.Count - 1; i >= 0; i--)
+            {
+                this[i].ToStream(writer);
+            }
+        }
+
+        /// <summary>
+        /// 从流中加载对象
+        /// </summary>
+        /// <param name="reader">序列化流</param>
+        public void FromStream(ByteReader reader)
+        {
+            // Loading replaces the contents instead of adding to them.
+            this.Clear();
+
+            // The count is not checked, so a negative count adds nothing.
+            int count = reader.ReadInt32();
+            for (int i = 0; i < count; i++)
+            {
+                // T needs a public parameterless constructor.
+                IStreamData data = (IStreamData)System.Activator.CreateInstance(typeof(T));
+                if (data != null)
+                {
+                    data.FromStream(reader);
+                    base.Add((T)data);
+                }
+            }
+        }
+
+       
+        #endregion
+    }
+}
