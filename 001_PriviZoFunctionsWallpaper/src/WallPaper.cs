@@ -1,11 +1,6 @@
 using System;
 using System.Windows.Forms;
 
-using ndForms;
-using ndFunction;
-using iPhoneV2Lib;
-using PList;
-using Ext = PriviZo.Extension.Extension;
 
 namespace PriviZo.Functions.Wallpaper {
   #region Public Interface

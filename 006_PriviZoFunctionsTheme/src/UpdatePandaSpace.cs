@@ -3,8 +3,6 @@ using System.Windows.Forms;
 using System.ComponentModel;
 
 using PriviZo;
-using PriviZo.Tools;
-using PriviZo.iPhone;
 using PriviZo.Functions.Theme;
 
 namespace PriviZo.Functions.Theme

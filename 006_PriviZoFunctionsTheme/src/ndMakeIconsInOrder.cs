@@ -1,10 +1,6 @@
 using System;
-using PriviZo.Functions.Syncronize;
-using PriviZo.Utility.Functions;
 using System.Drawing;
 using PriviZo;
-using PriviZo.Function.Sync;
-using PriviZo.BL;
 
 namespace PriviZo.Functions.Theme
 {

@@ -3,8 +3,6 @@ using PriviZo;
 using System.Web;
 using System.Drawing;
 using System.Windows.Forms;
-using PriviZo.Utility.Functions;
-using PriviZo.LIB;
 namespace PriviZo.Functions.Theme
 {
     /// <summary>

@@ -1,7 +1,5 @@
 using System.IO.Compression;
 using System.Windows.Forms;
-using ndUtility;
-using ndFunctions;
 using System.Security.Cryptography;
 using System.Security.Cryptography.X509Certificates;
 using System.Resources;

@@ -1,4 +1,3 @@
-using iPhone;
 
 namespace PriviZo.Functions.dorleNor
 {

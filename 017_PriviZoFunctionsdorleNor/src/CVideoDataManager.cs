@@ -1,11 +1,8 @@
 using System.Collections.Generic;
 using PriviZo;
 using System.Windows.Forms;
-using PriviZo.Command;
 using PriviZo.Functions;
-using vPhone.Functions;
 using System.Drawing;
-using iPhone;
 
 namespace PriviZo.Functions.dorleNor
 {

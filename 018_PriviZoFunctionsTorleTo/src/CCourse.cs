@@ -1,7 +1,5 @@
 namespace PriviZo.Functions.TorleTo
 {
-    using Nd91.NdTaskService;
-    using PublicHelper;
     using System;
     using System.Collections.Generic;
 

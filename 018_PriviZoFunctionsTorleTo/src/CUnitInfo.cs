@@ -1,6 +1,5 @@
 namespace PriviZo.Functions.TorleTo
 {
-    using PublicHelper;
     using System;
 
     /// <summary>
