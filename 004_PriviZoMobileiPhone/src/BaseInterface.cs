@@ -11,7 +11,8 @@ namespace PriviZo.Mobile.iPhone
         iTunes92 = 0,
         iTunes91,
         iTunes82,
-        iTunesOld
+        iTunesOld,
+        Unknow
     }
 
     public enum ApplicationType
@@ -23,16 +24,17 @@ namespace PriviZo.Mobile.iPhone
         Unknow
     }
 
-    public enum ConnMode
+    public enum ConnectMode
     {
         /// <summary>
-        /// UnKnown is -1, so USB takes 0, WiFi 1 and Recovery 2; default(ConnMode) is USB, not
+        /// UnKnown is -1, so USB takes 0, WiFi 1 and Recovery 2; default(ConnectMode) is USB, not
         /// UnKnown.
         /// </summary>
         UnKnown = -1,
         USB,
         WiFi,
-        Recovery
+        Recovery,
+        Normal = USB
     }
 
     public interface IiDeviceInfo

@@ -27,10 +27,7 @@ namespace PriviZo.Mobile.iPhone
         private static DeviceManager _instance;
         private bool m_evnInited = false;
         private bool m_inited = false;
-        /// <summary>
-        /// Starts null; Devices throws until the list is assigned.
-        /// </summary>
-        private List<iDevice> m_deviceList = null;
+        private List<iDevice> m_deviceList = new List<iDevice>();
         private iTunesVersionType m_itunesType = iTunesVersionType.Unknow;
         private iDevice m_currentDevice;
         private object m_objDeviceListLock = new object();
@@ -94,6 +91,7 @@ namespace PriviZo.Mobile.iPhone
 
         public iDevice CurrentDevice
         {
+            get { return m_currentDevice; }
             set { m_currentDevice = value; }
         }
 
@@ -102,12 +100,88 @@ namespace PriviZo.Mobile.iPhone
         /// </summary>
         public iDevice[] Devices
         {
-            get { return m_deviceList.ToArray(); }
+            get { lock (m_objDeviceListLock) { return m_deviceList.ToArray(); } }
         }
 
-        public ConnMode CurrentConnMode
+        public ConnectMode CurrentConnMode
         {
-            get;
+            get { return m_currentDevice == null ? ConnectMode.UnKnown : m_currentDevice.ConnectMode; }
+        }
+        #endregion
+
+        #region Registration
+
+        private DeviceManager()
+        {
+            IPhoneService.API.Notifications.Subscribe(OnDeviceConnected, OnDeviceDisconnected);
+        }
+
+        /// <summary>
+        /// A phone plugged in becomes the current device; when another was current, the device changed.
+        /// </summary>
+        private void OnDeviceConnected(iDevice device)
+        {
+            ConnectNotificationMessage msg;
+            lock (m_objDeviceListLock)
+            {
+                m_deviceList.Add(device);
+                msg = m_currentDevice == null ? ConnectNotificationMessage.Connected : ConnectNotificationMessage.DeviceChanged;
+                m_currentDevice = device;
+            }
+            if (DeviceConnectedNotifyEvent != null)
+            {
+                DeviceConnectedNotifyEvent(device.SerialNumber);
+            }
+            if (DeviceConnectionChangedEvent != null)
+            {
+                DeviceConnectionChangedEvent(this, new NotificationMessage(device.ConnectMode, msg));
+            }
+        }
+
+        /// <summary>
+        /// A phone pulled out leaves the list; the last one still plugged in becomes current.
+        /// </summary>
+        private void OnDeviceDisconnected(iDevice device)
+        {
+            lock (m_objDeviceListLock)
+            {
+                m_deviceList.Remove(device);
+                if (device.Equals(m_currentDevice))
+                {
+                    m_currentDevice = m_deviceList.Count > 0 ? m_deviceList[m_deviceList.Count - 1] : null;
+                }
+            }
+            if (DeviceDisconnectedNotifyEvent != null)
+            {
+                DeviceDisconnectedNotifyEvent(device.SerialNumber);
+            }
+            if (DeviceConnectionChangedEvent != null)
+            {
+                DeviceConnectionChangedEvent(this, new NotificationMessage(device.ConnectMode, ConnectNotificationMessage.Disconnected));
+            }
+        }
+
+        /// <summary>
+        /// A Wi-Fi phone that connects again is taken from the list by its serial.
+        /// </summary>
+        internal void ConnecteWithCache(string serial)
+        {
+            lock (m_objDeviceListLock)
+            {
+                iDevice device = m_deviceList.Find(d => d.SerialNumber == serial);
+                if (device != null)
+                {
+                    m_currentDevice = device;
+                }
+            }
+        }
+
+        /// <summary>
+        /// After a Wi-Fi disconnect the phone is no longer the current device.
+        /// </summary>
+        internal void SetDisconnectIsNotAllowBack()
+        {
+            m_currentDevice = null;
         }
         #endregion
 

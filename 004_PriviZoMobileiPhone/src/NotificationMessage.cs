@@ -9,16 +9,16 @@ namespace PriviZo.Mobile.iPhone
     /// </summary>
     public class NotificationMessage : EventArgs
     {
-        private ConnMode m_ConnectMode;
+        private ConnectMode m_ConnectMode;
         private ConnectNotificationMessage m_msg;
 
-        public NotificationMessage(ConnMode connectMode, ConnectNotificationMessage connectNotification)
+        public NotificationMessage(ConnectMode connectMode, ConnectNotificationMessage connectNotification)
         {
             m_ConnectMode = connectMode;
             m_msg = connectNotification;
         }
 
-        public ConnMode ConnectMode
+        public ConnectMode ConnectMode
         {
             get { return m_ConnectMode; }
         }
@@ -27,6 +27,17 @@ namespace PriviZo.Mobile.iPhone
         {
             get { return m_msg; }
         }
+
+        public NotificationCode Code { get; internal set; }
+
+        public string Parameter { get; internal set; }
+    }
+
+    public enum NotificationCode
+    {
+        None,
+        WIFI_CONNECTED,
+        WIFI_DISCONNECTED
     }
     #endregion
     #region DisNotificationMessage
@@ -38,7 +49,7 @@ namespace PriviZo.Mobile.iPhone
     {
         internal string m_Version;
         internal string m_RemoteIP;
-        internal ConnMode m_ConnectMode;
+        internal ConnectMode m_ConnectMode;
         internal string m_DisCode;
         internal string m_DeviceModel;
 
@@ -46,7 +57,7 @@ namespace PriviZo.Mobile.iPhone
         {
             ;
         }
-        public DisNotificationMessage(ConnMode connectMode, string disMsgCode,string iPhoneVersion,string remoteIP,string deviceModel)
+        public DisNotificationMessage(ConnectMode connectMode, string disMsgCode,string iPhoneVersion,string remoteIP,string deviceModel)
         {
             m_ConnectMode = connectMode;
             m_DisCode = disMsgCode;
@@ -55,7 +66,7 @@ namespace PriviZo.Mobile.iPhone
             m_DeviceModel = deviceModel;
         }
 
-        public ConnMode ConnectMode
+        public ConnectMode ConnectMode
         {
             get { return m_ConnectMode; }
         }

@@ -1,7 +1,6 @@
 using System;
 using System.Text;
 using System.Security.Cryptography;
-using PList;
 using System.Runtime.InteropServices;
 
 namespace PriviZo.Mobile.iPhone
@@ -36,7 +35,7 @@ namespace PriviZo.Mobile.iPhone
         public abstract bool ConnectToPhone();
         public abstract void DisconnectFromPhone();
 
-        public abstract PriviZo.Mobile.iPhone.iDevice.ConnMode ConnectMode { get; }
+        public abstract ConnectMode ConnectMode { get; }
 
         public abstract bool IsConnected { get; }
 
@@ -78,6 +77,12 @@ namespace PriviZo.Mobile.iPhone
 
         public abstract bool IsDaemonInstalled { get; }
 
+        // An installed daemon is started by the phone itself, so it runs whenever it is installed.
+        private bool PhoneDaemonIsStillRunning()
+        {
+            return IsDaemonInstalled;
+        }
+
         public string DaemonVersion { get; }
 
         public string CultureInfo { get; }
@@ -95,7 +100,7 @@ namespace PriviZo.Mobile.iPhone
 
         public abstract bool Equals(iDevice obj);
 
-        public abstract string ToString();
+        public abstract override string ToString();
     }
 
 }

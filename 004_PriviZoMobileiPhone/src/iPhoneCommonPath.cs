@@ -511,3 +511,17 @@ namespace PriviZo.Mobile.iPhone{
         }
     }
 }
+
+namespace PriviZo.Mobile.iPhone {
+    public partial class iPhoneCommonPath {
+        /// <summary>
+        /// Firmware from 1.1.3 on keeps the user's data under /private/var/mobile instead of /private/var/root.
+        /// </summary>
+        private string CheckPathByVersion(string path) {
+            if (this.iphone != null && this.iphone.VersionNumber >= 113) {
+                return path.Replace("/private/var/root/", "/private/var/mobile/");
+            }
+            return path;
+        }
+    }
+}

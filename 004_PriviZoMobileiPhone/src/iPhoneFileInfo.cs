@@ -60,14 +60,34 @@ namespace PriviZo.Mobile.iPhone
             get { return m_name; }
         }
 
-        public long Size { get; }
-        public DateTime ModifyTime { get; }
-        public DateTime CreateTime { get; }
-        public string Format { get; }
-        public bool IsDirectory { get; }
-        public bool IsLink { get; }
-        public string LinkTarget { get; }
-        public string LinkTargetAbsolutePath { get; }
+        public long Size { get { return long.Parse(Info("st_size") ?? "0"); } }
+        public DateTime ModifyTime { get { return FromNanoseconds(Info("st_mtime")); } }
+        public DateTime CreateTime { get { return FromNanoseconds(Info("st_birthtime")); } }
+        public string Format { get { return Info("st_ifmt"); } }
+        public bool IsDirectory { get { return Format == "S_IFDIR"; } }
+        public bool IsLink { get { return Format == "S_IFLNK"; } }
+        public string LinkTarget { get { return Info("LinkTarget"); } }
+        public string LinkTargetAbsolutePath
+        {
+            get
+            {
+                string target = LinkTarget;
+                if (target == null || target.StartsWith("/")) return target;
+                return m_path.Substring(0, m_path.LastIndexOfAny(path_separators) + 1) + target;
+            }
+        }
+
+        private string Info(string key)
+        {
+            string value;
+            return m_infos.TryGetValue(key, out value) ? value : null;
+        }
+
+        // The file service gives times in nanoseconds since 1970.
+        private static DateTime FromNanoseconds(string value)
+        {
+            return new DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc).AddTicks(long.Parse(value ?? "0") / 100).ToLocalTime();
+        }
         private char[] path_separators = new char[] { '/', '\\' };
 
         public bool IsLinkToDir

@@ -45,9 +45,9 @@ namespace PriviZo.Mobile.iPhone{
 		}
 		
 		//获取连接模式
-		public ConnMode ConnectMode {
+		public ConnectMode ConnectMode {
 			get {
-				return (ConnMode)IPhoneService.API.IDevice.getConnMode();
+				return (ConnectMode)IPhoneService.API.IDevice.getConnMode();
 			}
 		}
         #endregion
@@ -370,12 +370,14 @@ namespace PriviZo.Mobile.iPhone{
             if (args.Code == NotificationCode.WIFI_CONNECTED) {
                 if (!string.IsNullOrEmpty(args.Parameter)) {
                     DeviceManager.Instance.ConnecteWithCache(args.Parameter);
-                    OnConnectEvent(new iPhoneConnectEventHandlerArgs(iPhoneConnectEvent.CONNECTED_CHANGED));
+                    OnConnectEvent(new NotificationMessage(ConnectMode.WiFi, ConnectNotificationMessage.DeviceChanged));
                 }
             } else if (args.Code == NotificationCode.WIFI_DISCONNECTED) {
                 // The disconnect is marked before listeners are told, so handlers see that state.
                 DeviceManager.Instance.SetDisconnectIsNotAllowBack();
-                OnConnectEvent(new iPhoneConnectEventHandlerArgs(iPhoneConnectEvent.DISCONNECT));
+                OnConnectEvent(new NotificationMessage(ConnectMode.WiFi, ConnectNotificationMessage.Disconnected));
+            } else {
+                OnConnectEvent(args);
             }
         }
 
@@ -407,11 +409,11 @@ namespace PriviZo.Mobile.iPhone{
         /// 调用该方法会触发事件，这样会会让外部的UI进行异常处理
         /// </summary>
         /// <param name="args">异常的类型</param>
-        protected void OnConnectEvent(iPhoneConnectEventHandlerArgs args) {
+        protected void OnConnectEvent(NotificationMessage args) {
             // Raised on the thread that delivered the notification; UI handlers must marshal
             // themselves.
             if (ConnectEvent != null) {
-                ConnectEvent(args);
+                ConnectEvent(this, args);
             }
         }
     }

@@ -1,5 +1,3 @@
-using Interface ;
-using Interface.iDevice ;
 
 namespace PriviZo.Functions.FileManager {
     /// <summary>

@@ -1,11 +1,7 @@
 using System.Windows.Forms;
 using System.IO;
 
-using Interface;
-using Interface.FileModule;
-using Interface.iDevice;
-using iPhone;
-using ndTools;
+using PriviZo.Mobile.iPhone;
 
 using PriviZo.Functions;
 
@@ -57,7 +53,7 @@ namespace PriviZo.Functions.FileManager {
         /// <summary>
         /// Returns true when the given file should be shown under this shortcut's node.
         /// </summary>
-        bool FilterChildren(iDeviceFileInfo fileInfo);
+        bool FilterChildren(iPhoneFileInfo fileInfo);
 
     }
 }

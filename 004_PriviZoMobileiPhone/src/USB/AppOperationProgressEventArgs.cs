@@ -2,7 +2,6 @@ using System;
 using System.ServiceProcess;
 
 
-using PList;
 
 namespace PriviZo.Mobile.iPhone.USB{
     /// <summary>

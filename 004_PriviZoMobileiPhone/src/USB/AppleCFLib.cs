@@ -42,4 +42,18 @@ namespace PriviZo.Mobile.iPhone.USB
 		kCFPropertyListXMLFormat_v1_0 = 100,
 		kCFPropertyListBinaryFormat_v1_0 = 200
 	}
+
+	[StructLayout(LayoutKind.Sequential)]
+	internal struct CFRange
+	{
+		public int location;
+		public int length;
+	}
+
+	internal enum CFStringEncoding : uint
+	{
+		kCFStringEncodingASCII = 0x0600,
+		kCFStringEncodingUnicode = 0x0100,
+		kCFStringEncodingUTF8 = 0x08000100
+	}
 }

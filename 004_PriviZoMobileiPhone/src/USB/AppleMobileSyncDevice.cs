@@ -18,6 +18,7 @@ namespace PriviZo.Mobile.iPhone
 		/// </summary>
 		Connected = 1,
 		Disconnected = 2,
-		Unknown = 3
+		Unknown = 3,
+		DeviceChanged = 4
 	}
 }

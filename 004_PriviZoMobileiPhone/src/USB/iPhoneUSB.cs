@@ -100,9 +100,9 @@ namespace PriviZo.Mobile.iPhone.USB
         public override bool CheckDaemonInstralled
         { get; }
 
-        public override ConnMode ConnectMode
+        public override ConnectMode ConnectMode
         {
-            get { return ConnMode.USB; }
+            get { return ConnectMode.USB; }
         }
         public override bool IsConnected
         {
