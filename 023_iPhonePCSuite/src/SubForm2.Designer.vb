@@ -5,4 +5,9 @@ Partial Class SubForm2
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        Me.Name = "SubForm2"
+    End Sub
+
 End Class

@@ -5,4 +5,9 @@ Partial Class SubForm4
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        Me.Name = "SubForm4"
+    End Sub
+
 End Class

@@ -5,4 +5,9 @@ Partial Class SubForm5
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        Me.Name = "SubForm5"
+    End Sub
+
 End Class

@@ -20,4 +20,11 @@ Partial Public Class SubForm5
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Only the current page is shown.
+    ''' </summary>
+    Private Shadows Sub IsCurrentChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Me.Visible = Me.IsCurrent
+    End Sub
+
 End Class

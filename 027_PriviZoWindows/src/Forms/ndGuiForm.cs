@@ -3,7 +3,7 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.ComponentModel;
 
-namespace S40ExportSyncGuide
+namespace PriviZo.Windows.Forms
 {
     public partial class ndGuiForm : Form
     {
@@ -90,7 +90,47 @@ namespace S40ExportSyncGuide
 
         private Point startPoint = new Point(0, 0) ;
 
-        
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            base.OnMouseDown(e);
+            if (e.Button == MouseButtons.Left)
+            {
+                m_MouseDown = true;
+                m_MousePoint = e.Location;
+            }
+        }
+
+        protected override void OnMouseMove(MouseEventArgs e)
+        {
+            base.OnMouseMove(e);
+            if (m_MouseDown)
+            {
+                this.Location = new Point(this.Left + e.X - m_MousePoint.X, this.Top + e.Y - m_MousePoint.Y);
+            }
+        }
+
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            base.OnMouseUp(e);
+            m_MouseDown = false;
+        }
         #endregion
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            if (m_GuiBackground != null)
+            {
+                m_Split.Draw(e.Graphics, m_GuiBackground, this.ClientRectangle);
+            }
+            if (m_GuiTitlemark != null)
+            {
+                e.Graphics.DrawImage(m_GuiTitlemark, new Rectangle(m_GuiTitlemarkLocation, m_GuiTitlemark.Size));
+            }
+            if (m_GuiWatermark != null)
+            {
+                e.Graphics.DrawImage(m_GuiWatermark, new Rectangle(m_GuiWatermarkLocation, m_GuiWatermark.Size));
+            }
+            base.OnPaint(e);
+        }
     }
 }

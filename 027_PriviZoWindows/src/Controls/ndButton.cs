@@ -2,8 +2,9 @@ using System;
 using System.Drawing;
 using System.Windows.Forms;
 using System.ComponentModel;
+using PriviZo.Windows.Forms;
 
-namespace S40ExportSyncGuide
+namespace PriviZo.Windows.Controls
 {    
     [DefaultEvent("Click")]
     public partial class ndButton : PictureBox
@@ -429,6 +430,83 @@ namespace S40ExportSyncGuide
                 myCp.ExStyle |= WS_EX_TRANSPARENT; //设置窗口是可以穿透鼠标的
                 return myCp;
             }
+        }
+
+        // 按图片大小调整按钮大小
+        private void DoAutoSize()
+        {
+            if (m_AutoSize && m_imgBackImage != null)
+            {
+                this.Size = m_imgBackImage.Size;
+            }
+        }
+
+        private void SetBackImage(Image image)
+        {
+            m_imgBackImage = image ?? m_imgMouseLeave;
+            this.Invalidate();
+        }
+
+        private void ndButton_MouseDown(object sender, MouseEventArgs e)
+        {
+            if (e.Button == MouseButtons.Left) SetBackImage(m_imgMouseDown);
+        }
+
+        private void ndButton_MouseMove(object sender, MouseEventArgs e)
+        {
+            if (e.Button == MouseButtons.None && m_imgBackImage != m_imgMouseHover) SetBackImage(m_imgMouseHover);
+        }
+
+        private void ndButton_MouseLeave(object sender, EventArgs e)
+        {
+            SetBackImage(m_imgMouseLeave);
+        }
+
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            SetBackImage(this.ClientRectangle.Contains(e.Location) ? m_imgMouseHover : m_imgMouseLeave);
+            base.OnMouseUp(e);
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            Rectangle bounds = this.ClientRectangle;
+            if (m_imgBackImage != null)
+            {
+                m_Split.Draw(e.Graphics, m_imgBackImage, bounds);
+            }
+            if (m_ShowMoreIcon && imgMore != null)
+            {
+                e.Graphics.DrawImage(imgMore, bounds.Right - imgMore.Width - 3, (bounds.Height - imgMore.Height) / 2, imgMore.Width, imgMore.Height);
+                bounds.Width -= imgMore.Width + 3;
+            }
+            if (m_imgIcon != null)
+            {
+                Rectangle icon = Align(new Rectangle(Point.Empty, m_imgIcon.Size), bounds, m_IconImageAlign);
+                e.Graphics.DrawImage(m_imgIcon, icon);
+                if (m_IconHoldPlace)
+                {
+                    bounds = Rectangle.FromLTRB(icon.Right + 2, bounds.Top, bounds.Right, bounds.Bottom);
+                }
+            }
+            Size text = TextRenderer.MeasureText(m_Text, this.Font);
+            TextRenderer.DrawText(e.Graphics, m_Text, this.Font, Align(new Rectangle(Point.Empty, text), bounds, m_TextAlign), m_TextColor);
+            if (m_ToolTipShowOnButton && m_ToolTip.Length > 0)
+            {
+                TextRenderer.DrawText(e.Graphics, m_ToolTip, m_ToolTipFont, Rectangle.FromLTRB(bounds.Left, bounds.Top + bounds.Height / 2 + text.Height / 2, bounds.Right, bounds.Bottom),
+                    m_ToolTipColor, TextFormatFlags.HorizontalCenter | TextFormatFlags.WordBreak);
+            }
+        }
+
+        // 把区域按对齐方式放进外框
+        private static Rectangle Align(Rectangle item, Rectangle bounds, ContentAlignment align)
+        {
+            int x = bounds.Left, y = bounds.Top;
+            if ((align & (ContentAlignment.TopCenter | ContentAlignment.MiddleCenter | ContentAlignment.BottomCenter)) != 0) x += (bounds.Width - item.Width) / 2;
+            if ((align & (ContentAlignment.TopRight | ContentAlignment.MiddleRight | ContentAlignment.BottomRight)) != 0) x = bounds.Right - item.Width;
+            if ((align & (ContentAlignment.MiddleLeft | ContentAlignment.MiddleCenter | ContentAlignment.MiddleRight)) != 0) y += (bounds.Height - item.Height) / 2;
+            if ((align & (ContentAlignment.BottomLeft | ContentAlignment.BottomCenter | ContentAlignment.BottomRight)) != 0) y = bounds.Bottom - item.Height;
+            return new Rectangle(new Point(x, y), item.Size);
         }
     }
 }
