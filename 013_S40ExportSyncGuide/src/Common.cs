@@ -11,6 +11,14 @@ namespace S40ExportSyncGuide
 	{
         public static string MobileFoder = MobileAPI.Common.MobileFoder;
         public static string MobileTempFoder = MobileAPI.Common.MobileTempFoder;
+
+        public static void CheckFolder(string folder)
+        {
+            if (!Directory.Exists(folder))
+            {
+                Directory.CreateDirectory(folder);
+            }
+        }
         [DllImport("iconv.dll", CallingConvention = CallingConvention.Cdecl)]
         private static extern IntPtr libiconv_open(IntPtr tocode, IntPtr fromcode);
 

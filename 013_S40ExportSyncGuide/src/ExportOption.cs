@@ -10,6 +10,13 @@ namespace S40ExportSyncGuide
         MSG = (long)2,
         CallHistory = (long)4,
         Calendar = (long)8,
-        Note = (long)16
+        Note = (long)16,
+        AppShare = (long)32,
+        Audio = (long)64,
+        Contacts = AddressBook,
+        Contact = AddressBook,
+        Messages = MSG,
+        Message = MSG,
+        CallLog = CallHistory
     }
 }

@@ -14,5 +14,10 @@ namespace S40ExportSyncGuide
         public static extern bool UsePhone(string DeviceType, string HardwareId, string AttachedTo);
         [DllImport("nokia.dll")]
         public static extern bool Export(Nokia._Pro pro,Nokia._fun end,int nNode);
+
+        [UnmanagedFunctionPointer(CallingConvention.Cdecl)]
+        public delegate void _Pro(int nNode, int nPercent);
+        [UnmanagedFunctionPointer(CallingConvention.Cdecl)]
+        public delegate void _fun(int nNode, bool bSuccess);
     }
 }

@@ -9,5 +9,6 @@ namespace S40ExportSyncGuide
         WM = 2,
         Android = 3,
         Symbain = 4,
+        Mac = 5,
     }
 }

@@ -30,16 +30,19 @@ namespace S40ExportSyncGuide
 
         public Image ImageMouseHover
         {
+            get { return imageMouseHover; }
             set { imageMouseHover = value; }
         }
 
         public Image ImageMouseDown
         {
+            get { return imageMouseDown; }
             set { imageMouseDown = value; }
         }
 
         public Image ImageMouseLeave
         {
+            get { return imageMouseLeave; }
             set { imageMouseLeave = value; }
         }
 
@@ -50,6 +53,7 @@ namespace S40ExportSyncGuide
         }
         public Image Background
         {
+            get { return background; }
             set { background = value; }
         }
         public Padding BackgroundSpliter

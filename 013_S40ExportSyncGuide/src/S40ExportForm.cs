@@ -99,7 +99,7 @@ namespace S40ExportSyncGuide
             btnNext.Enabled = false;
             // The message window is shown far off screen so it can receive driver arrival and
             // removal events without being seen.
-            DriverDetchor.MSG_X frmMsg = new DriverDetchor.MSG_X();
+            frmMsg = new DriverDetchor.MSG_X();
             frmMsg.Location = new System.Drawing.Point(-2000,-2000);
             // Removing the handler before adding it keeps a single subscription if this code runs
             // again.
@@ -147,7 +147,7 @@ namespace S40ExportSyncGuide
             ndFolder = tmpFolder;
             //自动在指定文件夹下，创建日期_N约束的文件名
             string folder = ndFolder.TrimEnd('\\');
-            string baseName = folder + "\\iPhone(" + System.DateTime.Now.ToString("yyyy-MM-dd") + ")";
+            string baseName = Path.Combine(folder, "S40(" + System.DateTime.Now.ToString("yyyy-MM-dd") + ")");
             string ndtemp = baseName;
             int i = 1;
             while (System.IO.Directory.Exists(ndtemp))
@@ -161,7 +161,7 @@ namespace S40ExportSyncGuide
                 LanguageManager.GetInstance(langFile);
             // Each string falls back to the built-in Chinese text when the language file has no
             // such key.
-            this.Text = LanguageManager.GetInstance().GetString("S60SyncGuide.Form.DataExport", "Symbian一键转机");
+            this.Text = LanguageManager.GetInstance().GetString("S40SyncGuide.Form.DataExport", "S40一键转机");
             nd_btn_Cancel.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.Cancel", "取消");
             btnNext.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.Next", "下一步");
             btnSelectAll.Text = LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Button.SelectAll", "全选");
@@ -285,6 +285,176 @@ namespace S40ExportSyncGuide
         private void OnInstallCompleted()
         {
             InstallCompletedCallBack();
+        }
+
+        private DriverDetchor.MSG_X frmMsg;
+
+        /// <summary>
+        /// Opens the wizard on the export folder's parent; on return folder is the dated folder
+        /// it made.
+        /// </summary>
+        public static DialogResult ShowDialog(ref string folder, string langFile)
+        {
+            return ShowDialog(ref folder, langFile, PlatForm.iPhone, ExportOption.AppShare | ExportOption.Audio | ExportOption.CallLog | ExportOption.Contacts | ExportOption.Messages);
+        }
+
+        public static DialogResult ShowDialog(ref string folder, string langFile, PlatForm plat, ExportOption option)
+        {
+            using (S40ExportForm form = new S40ExportForm(folder, langFile, plat, option, true, null))
+            {
+                DialogResult result = form.ShowDialog();
+                folder = form.ndFolder;
+                return result;
+            }
+        }
+
+        private void SetSkin()
+        {
+            this.BackgroundImage = currentResourceInfo.Background;
+            this.BackgroundImageLayout = ImageLayout.Stretch;
+            foreach (FadeButton button in new FadeButton[] { btnNext, nd_btn_Cancel })
+            {
+                button.NormalImage = currentResourceInfo.ImageMouseLeave;
+                button.DownImage = currentResourceInfo.ImageMouseDown;
+                button.PressedImage = currentResourceInfo.ImageMouseHover;
+            }
+        }
+
+        // 可导出的内容: 联系人, 短信, 通话记录
+        private void InitListViewData()
+        {
+            AddExportItem(ExportOption.Contacts, "S40SyncGuide.Item.Contacts", "联系人");
+            AddExportItem(ExportOption.Messages, "S40SyncGuide.Item.Messages", "短信");
+            AddExportItem(ExportOption.CallLog, "S40SyncGuide.Item.CallLog", "通话记录");
+        }
+
+        private void AddExportItem(ExportOption item, string key, string text)
+        {
+            if ((mOption & item) == item)
+            {
+                ListViewItem lvwItem = new ListViewItem(LanguageManager.GetInstance().GetString(key, text));
+                lvwItem.Tag = item;
+                lvwItem.Checked = true;
+                lvwExport.Items.Add(lvwItem);
+            }
+        }
+
+        private bool ExistNokiaPhone()
+        {
+            return DriverHelper.GetDrivers().Exists(DriverHelper.IsS40);
+        }
+
+        // 手机已连接: 等待连接的向导进入选择内容
+        private void PhoneConnectEvent()
+        {
+            pic_iPhoneConnectState.Image = Properties.Resources.connected;
+            pic_iPhoneSelectItem.Image = Properties.Resources.connected;
+            pic_iPhoneExport.Image = Properties.Resources.connected;
+            if (currentStep == OperationStep.ConnectState)
+            {
+                currentStep = OperationStep.SelectItems;
+                btnNext.Enabled = true;
+            }
+        }
+
+        private void frmMsg_OnDriverDetch(DriverInfo info)
+        {
+            if (DriverHelper.IsS40(info))
+            {
+                PhoneConnectEvent();
+                SwitchViewPanel();
+            }
+        }
+
+        // 手机拔出: 导出之前回到等待连接
+        private void frmMsg_OnDriverRemove(DriverInfo info)
+        {
+            if (DriverHelper.IsS40(info) && !ExistNokiaPhone() && currentStep == OperationStep.SelectItems)
+            {
+                pic_iPhoneConnectState.Image = Properties.Resources.disconnect;
+                currentStep = OperationStep.ConnectState;
+                btnNext.Enabled = false;
+                SwitchViewPanel();
+            }
+        }
+
+        private void SwitchViewPanel()
+        {
+            pnl_step_ConnectState.Visible = currentStep == OperationStep.ConnectState;
+            pnl_Step_MissingComponent.Visible = currentStep == OperationStep.MissingComponent;
+            pnl_Step_InstallComponent.Visible = currentStep == OperationStep.InstallComponent;
+            pnl_Step_SelectItem.Visible = currentStep == OperationStep.SelectItems;
+            pnl_Step_Export.Visible = currentStep == OperationStep.Export || currentStep == OperationStep.Finished;
+        }
+
+        // 组件装好后: 有手机就选择内容, 否则等待连接
+        private void InstallCompletedCallBack()
+        {
+            FinishInstall = true;
+            isDownloading = false;
+            currentStep = OperationStep.ConnectState;
+            btnNext.Enabled = false;
+            if (ExistNokiaPhone())
+            {
+                PhoneConnectEvent();
+            }
+            SwitchViewPanel();
+        }
+
+        private void btnNext_Click(object sender, EventArgs e)
+        {
+            switch (currentStep)
+            {
+                case OperationStep.MissingComponent:
+                    // The components have no download address here: the install ends at once.
+                    currentStep = OperationStep.InstallComponent;
+                    SwitchViewPanel();
+                    OnInstallCompleted();
+                    break;
+                case OperationStep.SelectItems:
+                    if (lvwExport.CheckedItems.Count == 0)
+                    {
+                        MessageBox.Show(LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Message.SelectExportItem", "待转内容选择"), this.Text);
+                        return;
+                    }
+                    currentStep = OperationStep.Export;
+                    btnNext.Enabled = false;
+                    SwitchViewPanel();
+                    break;
+                case OperationStep.Finished:
+                    this.DialogResult = DialogResult.OK;
+                    this.Close();
+                    break;
+            }
+        }
+
+        private void nd_btn_Cancel_Click(object sender, EventArgs e)
+        {
+            isCancel = true;
+            this.DialogResult = DialogResult.Cancel;
+            this.Close();
+        }
+
+        private void btnSelectAll_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = true;
+        }
+
+        private void btnSelectNon_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = false;
+        }
+
+        private void btnSelectInv_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = !item.Checked;
+        }
+
+        private void S40ExportForm_FormClosed(object sender, FormClosedEventArgs e)
+        {
+            frmMsg.OnDriverDetch -= new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverDetch);
+            frmMsg.OnDriverRemove -= new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverRemove);
+            frmMsg.Dispose();
         }
     }
 }

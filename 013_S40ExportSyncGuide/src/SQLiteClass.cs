@@ -1,6 +1,5 @@
 using System.Data.OleDb;
 using System.Data.SqlClient;
-using System.Data.SQLite;
 
 using System.Windows;
 using Microsoft.Win32;

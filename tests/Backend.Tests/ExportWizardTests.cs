@@ -1,0 +1,33 @@
+using System.IO;
+using System.Windows.Forms;
+using Xunit;
+
+namespace Backend.Tests
+{
+    [Collection("Devices")]
+    public class ExportWizardTests
+    {
+        private readonly string folder = Path.Combine(Path.GetTempPath(), "ExportWizardTests");
+
+        public ExportWizardTests()
+        {
+            Devices.UnplugAll();
+            if (Directory.Exists(folder)) Directory.Delete(folder, true);
+            Directory.CreateDirectory(folder);
+        }
+
+        [Fact]
+        public void S40WizardWaitsForThePhoneAndCancels()
+        {
+            string exportFolder = folder;
+            DialogResult result = Wizards.ConnectThenCancel<S40ExportSyncGuide.S40ExportForm>(
+                () => S40ExportSyncGuide.S40ExportForm.ShowDialog(ref exportFolder, Wizards.LangFile, S40ExportSyncGuide.PlatForm.Mac,
+                    S40ExportSyncGuide.ExportOption.Contact | S40ExportSyncGuide.ExportOption.Message | S40ExportSyncGuide.ExportOption.CallHistory),
+                "pnl_step_ConnectState", "pnl_Step_SelectItem", "nd_btn_Cancel", "S40_3510");
+
+            Assert.Equal(DialogResult.Cancel, result);
+            Assert.True(Directory.Exists(exportFolder));
+            Assert.Equal(folder, Path.GetDirectoryName(exportFolder));
+        }
+    }
+}

@@ -1,0 +1,66 @@
+using System;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using Xunit;
+
+namespace Backend.Tests
+{
+    /// <summary>Drives a modal export wizard from a timer while its ShowDialog runs.</summary>
+    internal static class Wizards
+    {
+        public static string LangFile
+        {
+            get { return System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Language.txt"); }
+        }
+
+        public static T Field<T>(object form, string name)
+        {
+            return (T)form.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(form);
+        }
+
+        public static void Click(Control control)
+        {
+            typeof(Control).GetMethod("OnClick", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(control, new object[] { EventArgs.Empty });
+        }
+
+        /// <summary>
+        /// Shows the wizard: it must open on its connect page; then the phone is plugged in, the
+        /// wizard must reach its item page, and Cancel closes it. Returns what ShowDialog gave.
+        /// </summary>
+        public static DialogResult ConnectThenCancel<TForm>(Func<DialogResult> show, string connectPage, string itemPage, string cancelButton, string phone) where TForm : Form
+        {
+            bool sawConnect = false, sawItems = false;
+            int ticks = 0;
+            Timer timer = new Timer { Interval = 100 };
+            timer.Tick += delegate
+            {
+                TForm form = Application.OpenForms.OfType<TForm>().FirstOrDefault();
+                if (form == null || !form.Visible) return;
+                if (++ticks > 100)
+                {
+                    timer.Stop();
+                    form.Close();
+                }
+                else if (!sawConnect)
+                {
+                    sawConnect = Field<Control>(form, connectPage).Visible;
+                    Assert.False(Field<Control>(form, itemPage).Visible);
+                    Devices.Plug(phone);
+                }
+                else if (Field<Control>(form, itemPage).Visible)
+                {
+                    sawItems = true;
+                    timer.Stop();
+                    Click(Field<Control>(form, cancelButton));
+                }
+            };
+            timer.Start();
+            DialogResult result = show();
+            timer.Dispose();
+            Assert.True(sawConnect, "the wizard did not open on its connect page");
+            Assert.True(sawItems, "the wizard did not reach its item page");
+            return result;
+        }
+    }
+}
