@@ -1,3 +1,5 @@
+using SymbianDevice.Utils;
+
 namespace SymbianDevice
 {
     public class CommonPath

@@ -8,7 +8,8 @@ namespace SymbianDevice
         iPhone = 1,
         WM = 2,
         Android = 3,
-        Symbain = 4
+        Symbain = 4,
+        Mac = 5
     }
 
 }

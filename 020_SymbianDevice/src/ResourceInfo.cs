@@ -29,16 +29,19 @@ namespace SymbianDevice
 
         public Image ImageMouseHover
         {
+            get { return imageMouseHover; }
             set { imageMouseHover = value; }
         }
 
         public Image ImageMouseDown
         {
+            get { return imageMouseDown; }
             set { imageMouseDown = value; }
         }
 
         public Image ImageMouseLeave
         {
+            get { return imageMouseLeave; }
             set { imageMouseLeave = value; }
         }
 
@@ -49,6 +52,7 @@ namespace SymbianDevice
 
         public Image Background
         {
+            get { return background; }
             set { background = value; }
         }
 

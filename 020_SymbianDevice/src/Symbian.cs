@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Runtime.InteropServices;
 using SymbianDevice.SMS;
 
 namespace SymbianDevice
@@ -167,6 +168,48 @@ namespace SymbianDevice
         private void OnDeviceChanged(string pstrSN)
         {
            
+        }
+        #endregion
+
+        #region 设备管理
+        /// <summary>
+        /// Opens ConnAPI's device manager and registers for its notifications of phones coming
+        /// and going.
+        /// </summary>
+        private void InitDevice()
+        {
+            if (SymbianWrapper.DMAPI_Initialize(DMAPI_VERSION_32, IntPtr.Zero) != 0 ||
+                SymbianWrapper.FSAPI_Initialize(FSAPI_VERSION_32, IntPtr.Zero) != 0 ||
+                SymbianWrapper.CONAOpenDM(ref m_hDMHandle) != 0)
+            {
+                return;
+            }
+            dleOnDeviceListUpdated = new OnDeviceListUpdated(DeviceListUpdatedHandler);
+            dleOnDeviceAdded = new OnDeviceAdded(delegate(string pstrSN, uint dwStatus) { OnDeviceChanged(pstrSN); });
+            dleOnDeviceRemoved = new OnDeviceRemoved(DeviceRemovedHandler);
+            dleOnDeviceUpdated = new OnDeviceUpdated(DeviceUpdatedHandler);
+            IDMAPIDeviceNotify notify = new IDMAPIDeviceNotify();
+            notify.pfnOnDeviceListUpdated = Marshal.GetFunctionPointerForDelegate(dleOnDeviceListUpdated);
+            notify.pfnOnDeviceAdded = Marshal.GetFunctionPointerForDelegate(dleOnDeviceAdded);
+            notify.pfnOnDeviceRemoved = Marshal.GetFunctionPointerForDelegate(dleOnDeviceRemoved);
+            notify.pfnOnDeviceUpdated = Marshal.GetFunctionPointerForDelegate(dleOnDeviceUpdated);
+            m_hListener = Marshal.AllocHGlobal(Marshal.SizeOf(notify));
+            Marshal.StructureToPtr(notify, m_hListener, false);
+            m_IsInitalized = SymbianWrapper.CONARegisterDMNotifyIF(m_hDMHandle, API_REGISTER, m_hListener) == 0;
+        }
+
+        private void OnDeviceDisconnected(string pstrSN)
+        {
+            m_deviceList.RemoveAll(d => d.SerialNumber == pstrSN);
+            if (m_IsConnected && pstrSN == m_SN)
+            {
+                m_IsConnected = false;
+                m_SN = string.Empty;
+                if (Disconnect != null)
+                {
+                    Disconnect(this, EventArgs.Empty);
+                }
+            }
         }
         #endregion
 

@@ -12,6 +12,7 @@ namespace SymbianDevice
 
         public String SerialNumber
         {
+            get { return m_serialNumber; }
             set { m_serialNumber = value; }
         }
 

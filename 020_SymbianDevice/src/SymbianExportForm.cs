@@ -9,16 +9,12 @@ using System.Data;
 using ICSharpCode.SharpZipLib.Zip;
 using GDIControlLib;
 using GDIControlLib.Controls;
-using GDIControlLib.Utils;
 using GDIControlLib.Skins;
 using SymbianDevice.Utils;
 using SymbianDevice.Properties;
 using SymbianDevice;
-using SymbianDevice.Archive;
 using SymbianDevice.CallLog;
 using SymbianDevice.Calendar;
-using SymbianDevice.Message;
-using SymbianInstaller;
 
 namespace SymbianDevice
 {
@@ -185,6 +181,10 @@ namespace SymbianDevice
 
         private void MobileConnect(bool isOk)
         {
+            if (isOk)
+            {
+                UpdateUIByOperMode(OperMode.Normal);
+            }
         }
 
         /// <summary>
@@ -245,6 +245,201 @@ namespace SymbianDevice
             InstallCompletedCallBack();
         }
         #endregion
+
+        private DriverDetchor.MSG_X frmMsg;
+
+        /// <summary>
+        /// Opens the wizard on the export folder's parent; on return folder is the dated folder
+        /// it made.
+        /// </summary>
+        public static DialogResult ShowDialog(ref string folder, string langFile)
+        {
+            return ShowDialog(ref folder, langFile, PlatForm.iPhone);
+        }
+
+        public static DialogResult ShowDialog(ref string folder, string langFile, PlatForm plat)
+        {
+            ExportList list = new ExportList(ExportOption.AddressBook | ExportOption.SMS | ExportOption.CallHistory | ExportOption.Calendar);
+            using (SymbianExportForm form = new SymbianExportForm(folder, langFile, plat, list, null))
+            {
+                DialogResult result = form.ShowDialog();
+                folder = form.mExportFolder;
+                return result;
+            }
+        }
+
+        // 自动在文件夹名后加 _N, 直到没有同名文件夹
+        private void CheckExportFolder(ref string folder)
+        {
+            string baseName = folder;
+            for (int i = 1; Directory.Exists(folder); i++)
+            {
+                folder = baseName + "_" + i.ToString();
+            }
+        }
+
+        private void SetSkin()
+        {
+            this.BackgroundImage = currentResourceInfo.Background;
+            this.BackgroundImageLayout = ImageLayout.Stretch;
+            foreach (FadeButton button in new FadeButton[] { btnNext, nd_btn_Cancel })
+            {
+                button.NormalImage = currentResourceInfo.ImageMouseLeave;
+                button.DownImage = currentResourceInfo.ImageMouseDown;
+                button.PressedImage = currentResourceInfo.ImageMouseHover;
+            }
+        }
+
+        private void SymbianExportForm_Load(object sender, EventArgs e)
+        {
+            this.Text = mLanguageManager.GetString("S60SyncGuide.Form.DataExport", "Symbian一键转机");
+            label1.Text = this.Text;
+            nd_btn_Cancel.Text = mLanguageManager.GetString("iPhoneSyncGuide.Button.Cancel", "取消");
+            btnNext.Text = mLanguageManager.GetString("iPhoneSyncGuide.Button.Next", "下一步");
+            btnSelectAll.Text = mLanguageManager.GetString("iPhoneSyncGuide.Button.SelectAll", "全选");
+            btnSelectInv.Text = mLanguageManager.GetString("iPhoneSyncGuide.Button.ReSelect", "反选");
+            btnSelectNon.Text = mLanguageManager.GetString("iPhoneSyncGuide.Button.SelectNone", "不选");
+            lblStatus.Text = mLanguageManager.GetString("S60SyncGuide.Label.PlzConnect", "正在等待连接您的 Nokia 手机");
+            label4.Text = mLanguageManager.GetString("S60SyncGuide.Label.lvMissingComponentsTitle", "要使您的 Nokia 能够正常使用，您还需要安装以下组件：");
+            lblDownloadTips.Text = mLanguageManager.GetString("iPhoneSyncGuide.Label.DownloadTips", "单击“下一步”我们将为您下载并安装这些组件");
+            lvwExport.Columns.Add(mLanguageManager.GetString("iPhoneSyncGuide.Message.SelectExportItem", "待转内容选择"), 350, HorizontalAlignment.Left);
+            AddExportItem(mExportList.ShowAddressBook, SelectType.AddressBook, "S60SyncGuide.Item.AddressBook", "联系人");
+            AddExportItem(mExportList.ShowMsg, SelectType.Sms, "S60SyncGuide.Item.Sms", "短信");
+            AddExportItem(mExportList.ShowCallHistory, SelectType.CallLog, "S60SyncGuide.Item.CallLog", "通话记录");
+            AddExportItem(mExportList.ShowCalendar, SelectType.Calendar, "S60SyncGuide.Item.Calendar", "日程");
+
+            frmMsg = new DriverDetchor.MSG_X();
+            frmMsg.Location = new Point(-2000, -2000);
+            frmMsg.OnDriverDetch += new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverDetch);
+            frmMsg.OnDriverRemove += new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverRemove);
+            frmMsg.Show();
+
+            mCurrentOperStep = OperStep.Disconnect;
+            UpdateUIByOperMode(ExistS60Phone() ? OperMode.Normal : OperMode.DisConnect);
+        }
+
+        private void AddExportItem(bool show, SelectType item, string key, string text)
+        {
+            if (show)
+            {
+                ListViewItem lvwItem = new ListViewItem(mLanguageManager.GetString(key, text));
+                lvwItem.Tag = item;
+                lvwItem.Checked = true;
+                lvwExport.Items.Add(lvwItem);
+            }
+        }
+
+        private static bool IsS60(DriverDetchor.DriverInfo info)
+        {
+            return info.DriverType == DriverDetchor.DriverType.Symbian && !DriverDetchor.DriverHelper.IsS40(info);
+        }
+
+        private bool ExistS60Phone()
+        {
+            return DriverDetchor.DriverHelper.GetDrivers().Exists(IsS60);
+        }
+
+        private void frmMsg_OnDriverDetch(DriverDetchor.DriverInfo info)
+        {
+            if (IsS60(info))
+            {
+                MobileConnect(true);
+            }
+        }
+
+        private void frmMsg_OnDriverRemove(DriverDetchor.DriverInfo info)
+        {
+            if (IsS60(info) && !ExistS60Phone())
+            {
+                MobileDisConnect();
+            }
+        }
+
+        /// <summary>
+        /// A phone plugged in leads from waiting to choosing the items; one pulled out before the
+        /// export leads back to waiting.
+        /// </summary>
+        private void UpdateUIByOperMode(OperMode mode)
+        {
+            mCurrentOperMode = mode;
+            if (mode == OperMode.Normal && mCurrentOperStep == OperStep.Disconnect)
+            {
+                mCurrentOperStep = OperStep.ChooseFuncItem;
+            }
+            else if (mode == OperMode.DisConnect && mCurrentOperStep == OperStep.ChooseFuncItem)
+            {
+                mCurrentOperStep = OperStep.Disconnect;
+            }
+            btnNext.Enabled = mCurrentOperStep != OperStep.Disconnect && mCurrentOperStep != OperStep.ExportProgress;
+            pnlDisconnet.Visible = mCurrentOperStep == OperStep.Disconnect;
+            pnlTipsMissingDriver.Visible = mCurrentOperStep == OperStep.TipsMissingComponents;
+            pnlDownloadAndCheckServer.Visible = mCurrentOperStep >= OperStep.DownloadComponents && mCurrentOperStep <= OperStep.CheckServer;
+            pnlChooseFuncItem.Visible = mCurrentOperStep == OperStep.ChooseFuncItem;
+            pnlExportProgress.Visible = mCurrentOperStep == OperStep.ExportProgress || mCurrentOperStep == OperStep.ExportFinish;
+        }
+
+        private void DoNext()
+        {
+            switch (mCurrentOperStep)
+            {
+                case OperStep.TipsMissingComponents:
+                case OperStep.DownloadFinish:
+                    InstallCompletedCallBack();
+                    break;
+                case OperStep.ChooseFuncItem:
+                    if (lvwExport.CheckedItems.Count == 0)
+                    {
+                        MessageBox.Show(mLanguageManager.GetString("iPhoneSyncGuide.Message.SelectExportItem", "待转内容选择"), this.Text);
+                        return;
+                    }
+                    mCurrentOperStep = OperStep.ExportProgress;
+                    UpdateUIByOperMode(OperMode.Excute);
+                    break;
+                case OperStep.ExportFinish:
+                    this.DialogResult = DialogResult.OK;
+                    this.Close();
+                    break;
+            }
+        }
+
+        // 组件装好后: 有手机就选择内容, 否则等待连接
+        private void InstallCompletedCallBack()
+        {
+            mCurrentOperStep = OperStep.Disconnect;
+            UpdateUIByOperMode(ExistS60Phone() ? OperMode.Normal : OperMode.DisConnect);
+        }
+
+        private void nd_btn_Cancel_Click(object sender, EventArgs e)
+        {
+            mIsCancel = true;
+            this.DialogResult = DialogResult.Cancel;
+            this.Close();
+        }
+
+        private void btnSelectAll_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = true;
+        }
+
+        private void btnSelectNon_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = false;
+        }
+
+        private void btnSelectInv_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = !item.Checked;
+        }
+
+        private void SymbianExportForm_FormClosed(object sender, FormClosedEventArgs e)
+        {
+            if (frmMsg != null)
+            {
+                frmMsg.OnDriverDetch -= new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverDetch);
+                frmMsg.OnDriverRemove -= new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverRemove);
+                frmMsg.Dispose();
+            }
+        }
 
         private enum OperMode
         {

@@ -29,5 +29,18 @@ namespace Backend.Tests
             Assert.True(Directory.Exists(exportFolder));
             Assert.Equal(folder, Path.GetDirectoryName(exportFolder));
         }
+
+        [Fact]
+        public void SymbianWizardWaitsForAnS60PhoneNotAnS40AndCancels()
+        {
+            Devices.Plug("S40_3510");
+            string exportFolder = folder;
+            DialogResult result = Wizards.ConnectThenCancel<SymbianDevice.SymbianExportForm>(
+                () => SymbianDevice.SymbianExportForm.ShowDialog(ref exportFolder, Wizards.LangFile, SymbianDevice.PlatForm.Mac),
+                "pnlDisconnet", "pnlChooseFuncItem", "nd_btn_Cancel", "S60_N95");
+
+            Assert.Equal(DialogResult.Cancel, result);
+            Assert.True(Directory.Exists(exportFolder));
+        }
     }
 }

@@ -4,7 +4,6 @@ using System.Runtime.InteropServices;
 using System.Runtime.Serialization;
 using SymbianDevice.SMS;
 using System.Windows.Forms;
-using SymbianDevice.Cache;
 
 namespace SymbianDevice.Utils
 {
@@ -19,6 +18,19 @@ namespace SymbianDevice.Utils
         /// Empty until set from elsewhere.
         /// </summary>
         public static string MobileFoder = "";
+
+        /// <summary>
+        /// The program's folder, ending in a separator.
+        /// </summary>
+        public static string AppPath = AppDomain.CurrentDomain.BaseDirectory;
+
+        public static void CheckFolder(string folder)
+        {
+            if (!Directory.Exists(folder))
+            {
+                Directory.CreateDirectory(folder);
+            }
+        }
 
         /// <summary>
         /// These characters are removed or replaced in names used as file names. The list includes
