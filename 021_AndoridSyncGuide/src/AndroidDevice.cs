@@ -46,5 +46,32 @@ namespace AndoridSyncGuide
         {
             get { return mStatus; }
         }
+
+        public static bool CheckIsEmulator(string serial)
+        {
+            return System.Text.RegularExpressions.Regex.IsMatch(serial, REGEX_MATCHER);
+        }
+
+        // adb devices 的状态: device 或 offline
+        public static DeviceStatus ParseStatus(string status)
+        {
+            switch (status)
+            {
+                case "device": return DeviceStatus.Online;
+                case "offline": return DeviceStatus.Offline;
+                default: return DeviceStatus.Unknown;
+            }
+        }
+
+        public bool IsConnected
+        {
+            get { return mStatus == DeviceStatus.Online; }
+        }
+
+        // 以下取自手机的属性 (getprop)
+        public string DeviceName { get; internal set; }
+        public string DevicePlatform { get; internal set; }
+        public string DeviceMode { get; internal set; }
+        public string DeviceCulture { get; internal set; }
     }
 }

@@ -65,5 +65,53 @@ namespace AndoridSyncGuide
         {
             get { return m_DeamonStarted; }
         }
+
+        private void InitAdb()
+        {
+            adb = new AndroidImplement();
+        }
+
+        private void frmMsg_OnDriverDetch(DriverInfo info)
+        {
+            if (info.DriverType == DriverType.Android && m_currentDriver == null)
+            {
+                m_currentDriver = info;
+                if (OnAndroidConnect != null) OnAndroidConnect(this, Connected(info, true));
+            }
+        }
+
+        private void frmMsg_OnDriverRemove(DriverInfo info)
+        {
+            if (m_currentDriver != null && info.Folder == m_currentDriver.Folder)
+            {
+                m_currentDriver = null;
+                if (OnAndroidDisConnect != null) OnAndroidDisConnect(this, Connected(info, false));
+            }
+        }
+
+        private static ConnectEventArgs Connected(DriverInfo info, bool isConnect)
+        {
+            ConnectEventArgs e = new ConnectEventArgs();
+            e.IsConnect = isConnect;
+            e.Serial = info.Serial;
+            return e;
+        }
+
+        /// <summary>
+        /// An Android phone attached already when the wizard opens.
+        /// </summary>
+        public bool FindAttached()
+        {
+            m_currentDriver = DriverHelper.GetDrivers().Find(d => d.DriverType == DriverType.Android);
+            return m_currentDriver != null;
+        }
+
+        public void Close()
+        {
+            frmMsg.OnDriverDetch -= new DoDriverDetchHandler(frmMsg_OnDriverDetch);
+            frmMsg.OnDriverRemove -= new DoDriverDetchHandler(frmMsg_OnDriverRemove);
+            frmMsg.Dispose();
+            adb.Dispose();
+        }
     }
 }

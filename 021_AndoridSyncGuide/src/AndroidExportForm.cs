@@ -7,14 +7,11 @@ using AndoridSyncGuide.Properties;
 using System.Diagnostics.CodeAnalysis;
 using System.Data;
 using System.Data.Common;
-using System.Data.SQLite;
 using System.Windows.Forms.VisualStyles;
 using GDIControlLib.Controls;
 using GDIControlLib;
 using System.Runtime.CompilerServices;
 using System.Linq;
-using AndoridSyncGuide.SMS;
-using ndPDI;
 using DriverDetchor;
 
 namespace AndoridSyncGuide
@@ -78,6 +75,156 @@ namespace AndoridSyncGuide
         private void btnCancel_Click(object sender, EventArgs e)
         {
             Close();
+        }
+
+        /// <summary>
+        /// Opens the wizard on the export folder's parent; on return tmpFolder is the dated folder
+        /// it made.
+        /// </summary>
+        public static DialogResult ShowDialog(ref string tmpFolder, string langFile, PlatForm plat, ExportOption option)
+        {
+            using (AndroidExportForm form = new AndroidExportForm(tmpFolder, string.Empty, langFile, plat, new ExportList(option), null))
+            {
+                DialogResult result = form.ShowDialog();
+                tmpFolder = form.ndFolder;
+                return result;
+            }
+        }
+
+        private void InitControls(string tmpFolder, string langFile, ExportList exportList)
+        {
+            // 自动在指定文件夹下，创建日期_N约束的文件名
+            string baseName = System.IO.Path.Combine(tmpFolder, "Android(" + DateTime.Now.ToString("yyyy-MM-dd") + ")");
+            ndFolder = baseName;
+            for (int i = 1; System.IO.Directory.Exists(ndFolder); i++)
+            {
+                ndFolder = baseName + "_" + i.ToString();
+            }
+            Common.CheckFolder(ndFolder);
+            ndSync = new SyncManager(ndFolder);
+
+            LanguageManager lang = LanguageManager.GetInstance(langFile);
+            this.Text = lang.GetString("AndroidSyncGuide.Form.DataExport", "Android一键转机");
+            nd_btn_Cancel.Text = lang.GetString("iPhoneSyncGuide.Button.Cancel", "取消");
+            btnNext.Text = lang.GetString("iPhoneSyncGuide.Button.Next", "下一步");
+            btnSelectAll.Text = lang.GetString("iPhoneSyncGuide.Button.SelectAll", "全选");
+            btnSelectInv.Text = lang.GetString("iPhoneSyncGuide.Button.ReSelect", "反选");
+            btnSelectNon.Text = lang.GetString("iPhoneSyncGuide.Button.SelectNone", "不选");
+            lblStatus.Text = lang.GetString("AndroidSyncGuide.Label.PlzConnect", "正在等待连接您的 Android 手机");
+            lblMessage.Text = lang.GetString("AndroidSyncGuide.Label.DebugMode", "请打开手机的 USB 调试");
+            lblNextTip.Text = lang.GetString("AndroidSyncGuide.Label.Exporting", "正在导出, 请不要断开手机");
+            lblSuccess.Text = lang.GetString("AndroidSyncGuide.Label.ExportSuccess", "导出完成");
+            lblNextImport.Text = lang.GetString("AndroidSyncGuide.Label.NextImport", "单击“下一步”将数据导入 iPhone");
+
+            if (currentResourceInfo == null)
+            {
+                currentResourceInfo = new ResourceInfo();
+                switch (_plat)
+                {
+                    case PlatForm.iPhone:
+                        currentResourceInfo.Background = Resources.iphone_background_white;
+                        break;
+                    case PlatForm.WM:
+                        currentResourceInfo.Background = Resources.wm_background_white;
+                        break;
+                    case PlatForm.Android:
+                        currentResourceInfo.Background = Resources.android_background_white;
+                        break;
+                }
+            }
+            if (currentResourceInfo.Background != null)
+            {
+                this.BackgroundImage = currentResourceInfo.Background;
+            }
+
+            // 导出内容: 联系人, 短信, 通话记录, 电子书, 软件, 日程, 备忘
+            AddExportItem(exportList.ShowAddressBook, ExportOption.AddressBook, lang.GetString("AndroidSyncGuide.Item.AddressBook", "联系人"));
+            AddExportItem(exportList.ShowMsg, ExportOption.MSG, lang.GetString("AndroidSyncGuide.Item.Sms", "短信"));
+            AddExportItem(exportList.ShowCallHistory, ExportOption.CallHistory, lang.GetString("AndroidSyncGuide.Item.CallHistory", "通话记录"));
+            AddExportItem(exportList.ShowEbook, ExportOption.eBook, lang.GetString("AndroidSyncGuide.Item.eBook", "电子书"));
+            AddExportItem(exportList.ShowApplication, ExportOption.Application, lang.GetString("AndroidSyncGuide.Item.Application", "软件"));
+            AddExportItem(exportList.ShowCalendar, ExportOption.Calendar, lang.GetString("AndroidSyncGuide.Item.Calendar", "日程"));
+            AddExportItem(exportList.ShowNote, ExportOption.Note, lang.GetString("AndroidSyncGuide.Item.Note", "备忘"));
+
+            // 等待连接的界面, 以及窗体底部的按钮
+            pnlProcess.Dock = DockStyle.Fill;
+            pnl_Step_1.Controls.Add(pnlProcess);
+            this.Controls.Add(btnNext);
+            this.Controls.Add(nd_btn_Cancel);
+            this.FormClosed += delegate { androidHelper.Close(); };
+        }
+
+        private void AddExportItem(bool show, ExportOption item, string text)
+        {
+            if (show)
+            {
+                ListViewItem lvwItem = new ListViewItem(text);
+                lvwItem.Tag = item;
+                lvwItem.Checked = true;
+                lvwExport.Items.Add(lvwItem);
+            }
+        }
+
+        private void InitDevices()
+        {
+            androidHelper = new AndroidDeviceHelper(m_sourceSerialNo, ndFolder);
+            androidHelper.OnAndroidConnect += delegate { if (mintStep == 1) { mintStep = 2; DoStep(); } };
+            androidHelper.OnAndroidDisConnect += delegate { if (mintStep == 2) { mintStep = 1; DoStep(); } };
+            if (androidHelper.FindAttached())
+            {
+                mintStep = 2;
+            }
+        }
+
+        // 1 等待连接, 2 选择内容, 3 正在导出, 4 导出完成
+        private void DoStep()
+        {
+            pnl_Step_1.Visible = mintStep == 1;
+            pnl_Step_2.Visible = mintStep == 2;
+            pnl_Step_3.Visible = mintStep == 3;
+            pnlExportFinish.Visible = mintStep == 4;
+            pnl_Step_5.Visible = mintStep == 5;
+            btnNext.Enabled = mintStep == 2 || mintStep == 4;
+        }
+
+        private void btnNext_Click(object sender, EventArgs e)
+        {
+            if (mintStep == 2)
+            {
+                if (lvwExport.CheckedItems.Count == 0)
+                {
+                    MessageBox.Show(LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Message.SelectExportItem", "待转内容选择"), this.Text);
+                    return;
+                }
+                mintStep = 3;
+                DoStep();
+            }
+            else if (mintStep == 4)
+            {
+                this.DialogResult = DialogResult.OK;
+                Close();
+            }
+        }
+
+        private void btnSelectAll_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = true;
+        }
+
+        private void btnSelectNone_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = false;
+        }
+
+        private void btnSelectInv_Click(object sender, EventArgs e)
+        {
+            foreach (ListViewItem item in lvwExport.Items) item.Checked = !item.Checked;
+        }
+
+        // 提示下面的分隔线
+        private void pnl_Step_3_Paint(object sender, PaintEventArgs e)
+        {
+            e.Graphics.DrawLine(Pens.LightGray, 0, lblNextTip.Bottom + 5, pnl_Step_3.Width, lblNextTip.Bottom + 5);
         }
 
         private void btnRecommend_Click(object sender, EventArgs e)

@@ -221,5 +221,21 @@ namespace AndoridSyncGuide
         {
             get { return mIMSI; }
         }
+
+        // 设备与守护程序在连接之后才有
+        private void Initalize()
+        {
+            mIsDisposed = false;
+            mIsReady = false;
+        }
+
+        public void Dispose()
+        {
+            if (mIsDisposed) return;
+            mIsDisposed = true;
+            mIsReady = false;
+            if (Disposing != null) Disposing(this, EventArgs.Empty);
+            if (deamonManager != null) deamonManager.Dispose();
+        }
     }
 }

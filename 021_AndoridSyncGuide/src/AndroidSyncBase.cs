@@ -48,6 +48,7 @@ namespace AndoridSyncGuide
 
         public bool Cancel
         {
+            get { return cancel; }
             set { cancel = value; }
         }
 
@@ -135,6 +136,11 @@ namespace AndoridSyncGuide
         /// The base version does nothing and reports failure; subclasses override it to export.
         /// </summary>
         public virtual bool Export()
+        {
+            return false;
+        }
+
+        public virtual bool Import()
         {
             return false;
         }

@@ -1,6 +1,8 @@
 using System;
 using System.Collections;
 using System.Threading;
+using System.Net;
+using System.Net.Sockets;
 
 namespace AndoridSyncGuide
 {
@@ -29,6 +31,17 @@ namespace AndoridSyncGuide
         internal static void ForwardPort(int port)
         {
             ClientPool.port = port;
+        }
+
+        // 连接到 adb 转发到手机守护程序的本机端口
+        internal static Socket CreateSocket(ndClient client)
+        {
+            Socket socket = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
+            socket.SendTimeout = sendTimeout;
+            socket.ReceiveTimeout = receiveTimeout;
+            socket.NoDelay = noDelay;
+            socket.Connect(host ?? IPAddress.Loopback.ToString(), port == 0 ? DEFAULT_PORT : port);
+            return socket;
         }
     }
 }

@@ -1,5 +1,4 @@
 using System;
-using System.Data.SQLite;
 using System.IO;
 using DriverDetchor;
 using System.Runtime.InteropServices;
@@ -10,6 +9,14 @@ namespace AndoridSyncGuide
 {
     public static class Common
     {
+        public static void CheckFolder(string folder)
+        {
+            if (!Directory.Exists(folder))
+            {
+                Directory.CreateDirectory(folder);
+            }
+        }
+
         /// <summary>
         /// Characters not allowed in Windows file names.
         /// </summary>

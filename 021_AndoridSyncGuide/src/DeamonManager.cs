@@ -104,6 +104,16 @@ namespace AndoridSyncGuide
         /// </summary>
         public bool IsDisposed
         { get { return mIsDisposed; } }
+
+        public void Dispose()
+        {
+            mIsDisposed = true;
+            if (server != null)
+            {
+                server.Dispose();
+                server = null;
+            }
+        }
             
         #endregion
 
@@ -172,6 +182,16 @@ namespace AndoridSyncGuide
         internal virtual void Release()
         {
             this.StopDeamon();
+        }
+
+        // 释放与守护程序的连接
+        private void StopDeamon()
+        {
+            if (client != null)
+            {
+                client.Dispose();
+                client = null;
+            }
         }
         #endregion
 

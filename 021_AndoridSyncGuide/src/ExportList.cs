@@ -30,12 +30,12 @@ namespace AndoridSyncGuide
             _showNote = (option & ExportOption.Note) == ExportOption.Note;
         }
 
-        public bool ShowAddressBook { get; }
-        public bool ShowMsg { get; }
-        public bool ShowCallHistory { get; }
-        public bool ShowEbook { get; }
-        public bool ShowApplication { get; }
-        public bool ShowCalendar { get; }
-        public bool ShowNote { get; }
+        public bool ShowAddressBook { get { return _showAdressBook; } }
+        public bool ShowMsg { get { return _showMsg; } }
+        public bool ShowCallHistory { get { return _showCallHistory; } }
+        public bool ShowEbook { get { return _showeBook; } }
+        public bool ShowApplication { get { return _showApplication; } }
+        public bool ShowCalendar { get { return _showCalendar; } }
+        public bool ShowNote { get { return _showNote; } }
     }
 }

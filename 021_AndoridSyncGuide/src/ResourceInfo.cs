@@ -52,11 +52,11 @@ namespace AndoridSyncGuide
             BackgroundSpliter = backPadding;
         }
 
-        public Image ImageMouseHover { set { imageMouseHover = value; } }
-        public Image ImageMouseDown { set { imageMouseDown = value; } }
-        public Image ImageMouseLeave { set { imageMouseLeave = value; } }
+        public Image ImageMouseHover { get { return imageMouseHover; } set { imageMouseHover = value; } }
+        public Image ImageMouseDown { get { return imageMouseDown; } set { imageMouseDown = value; } }
+        public Image ImageMouseLeave { get { return imageMouseLeave; } set { imageMouseLeave = value; } }
         public Color TextColor { set { textColor = value; } }
-        public Image Background { set { background = value; } }
+        public Image Background { get { return background; } set { background = value; } }
         public Padding BackgroundSpliter { set { mBackgroundSpliter = value; } }
         public Image ImageNormalAdorn { set { adorn = value; } }
         public Image MainTitle { set { mainTitle = value; } }

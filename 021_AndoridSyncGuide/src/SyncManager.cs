@@ -18,7 +18,7 @@ namespace AndoridSyncGuide
         private string tmpFolder = string.Empty;
         private List<SyncInterface> m_SyncList = new List<SyncInterface>();
 
-        public List<SyncInterface> SyncList { get; }
+        public List<SyncInterface> SyncList { get { return m_SyncList; } }
 
         /// <summary>
         /// A null or empty folder leaves tmpFolder empty and creates nothing.
@@ -40,6 +40,24 @@ namespace AndoridSyncGuide
         public void Import()
         {
             DoSync(true);
+        }
+
+        // 逐项导入或导出, 报告总进度
+        private void DoSync(bool import)
+        {
+            for (int i = 0; i < m_SyncList.Count; i++)
+            {
+                SyncProgressEventArgs progress = new SyncProgressEventArgs(i, m_SyncList.Count, string.Empty);
+                if (SyncMainProgress != null) SyncMainProgress(this, progress);
+                if (progress.Cancel)
+                {
+                    if (SyncMainCompleted != null) SyncMainCompleted(this, new SyncCompletedEventArgs(true));
+                    return;
+                }
+                if (import) m_SyncList[i].Import();
+                else m_SyncList[i].Export();
+            }
+            if (SyncMainCompleted != null) SyncMainCompleted(this, new SyncCompletedEventArgs(false));
         }
     }
 }

@@ -23,16 +23,16 @@ namespace AndoridSyncGuide
 
         #region Description
         [Description("动画图片")]
-        public Image Image { get; set; }
+        public new Image Image { get { return _image; } set { _image = value; base.Image = value; } }
         #endregion
 
         #region Property
 
-        private Rectangle ImageRectangle { get; }
+        private Rectangle ImageRectangle { get { return _imageRectangle; } }
 
-        private bool CanAnimate { get; }
+        private bool CanAnimate { get { return _canAnimate; } }
 
-        private EventHandler EventAnimator { get; }
+        private EventHandler EventAnimator { get { return _eventAnimator; } }
 
         #endregion
 

@@ -84,5 +84,16 @@ namespace AndoridSyncGuide
         {
             set { receiveTimeOut = value; }
         }
+
+        public void Dispose()
+        {
+            if (isDisposed) return;
+            isDisposed = true;
+            if (mSock != null)
+            {
+                mSock.Close();
+                mSock = null;
+            }
+        }
     }
 }

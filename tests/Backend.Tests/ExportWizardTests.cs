@@ -42,5 +42,17 @@ namespace Backend.Tests
             Assert.Equal(DialogResult.Cancel, result);
             Assert.True(Directory.Exists(exportFolder));
         }
+
+        [Fact]
+        public void AndroidWizardWaitsForThePhoneAndCancels()
+        {
+            string exportFolder = folder;
+            DialogResult result = Wizards.ConnectThenCancel<AndoridSyncGuide.AndroidExportForm>(
+                () => AndoridSyncGuide.AndroidExportForm.ShowDialog(ref exportFolder, Wizards.LangFile, AndoridSyncGuide.PlatForm.Mac, AndoridSyncGuide.ExportOption.All),
+                "pnl_Step_1", "pnl_Step_2", "nd_btn_Cancel", "Android_HT123");
+
+            Assert.Equal(DialogResult.Cancel, result);
+            Assert.True(Directory.Exists(exportFolder));
+        }
     }
 }
