@@ -581,7 +581,7 @@ namespace CalsaDex.Functions.RssNews
                 // The class is loaded by name from Books.dll and its CheckPandaAppExist method is
                 // called by name, so a missing DLL or method shows up only when this runs.
                 object mainform = Common2.LoadClass(PriviZo.SDK.Utility.Folder.DllsFolder + "Books.dll", "MainForm", new object[] { ndMobile, ndResource });
-                rst = (bool)Common2.ndCallByName(mainform, "CheckPandaAppExist", Common2.enmCallType.enmctMethod, new object[] { ndMobile, ndResource });
+                rst = (bool)Common2.ndCallByName(mainform, "CheckPandaAppExist", Common2.enmCallType.Method, new object[] { ndMobile, ndResource });
             }
 
             return rst;

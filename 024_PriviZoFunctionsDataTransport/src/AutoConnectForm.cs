@@ -355,8 +355,7 @@ namespace PriviZo.Functions.DataTransport
 		{
 			string path = PriviZo.SDK.Utility.Folder.TempFolder;
 			string tempFolder;
-			// Trim removes backslashes at both ends, so "C:\Temp\" becomes "C:\Temp\DesSerial\".
-			tempFolder = path.Trim('\\') + "\\DesSerial\\";
+			tempFolder = Path.Combine(path, "DesSerial") + Path.DirectorySeparatorChar;
 			PriviZo.SDK.Utility.Folder.CheckFolder(tempFolder);
 
 			// A failed delete is ignored. Serialize still writes the file afterwards.
@@ -407,7 +406,7 @@ namespace PriviZo.Functions.DataTransport
 						langFile, iPhoneExportSyncGuide.PlatForm.iPhone, option, true))
 					{
 						bool IsBytime = false;
-						iPhoneImportForm.ShowDialog(tempFolder, langFile, ndMobile, ndResource, ref IsBytime);
+						iPhoneImportForm.ShowDialog(tempFolder, langFile, ndMobile, ndResource, out IsBytime);
 					}
 				}
 				catch
@@ -436,7 +435,7 @@ namespace PriviZo.Functions.DataTransport
 					{
 						bool IsBytime = false;
 						iPhoneImportForm.ShowDialog(tempFolder, langFile,
-							this.ndMobile, this.ndResource, ref IsBytime);
+							this.ndMobile, this.ndResource, out IsBytime);
 					}
 				}
 				catch
@@ -459,7 +458,7 @@ namespace PriviZo.Functions.DataTransport
 					{
 						bool IsBytime = false;
 						iPhoneImportForm.ShowDialog(tempFolder, langFile,
-							this.ndMobile, this.ndResource, ref IsBytime);
+							this.ndMobile, this.ndResource, out IsBytime);
 					}
 				}
 				catch
@@ -483,7 +482,7 @@ namespace PriviZo.Functions.DataTransport
 						{
 							bool IsBytime = false;
 							DialogResult iResult = iPhoneImportForm.ShowDialog(tempFolder, langFile,
-								this.ndMobile, this.ndResource, ref IsBytime);
+								this.ndMobile, this.ndResource, out IsBytime);
 						}
 					}
 					else
@@ -493,7 +492,7 @@ namespace PriviZo.Functions.DataTransport
 						{
 							bool IsBytime = false;
 							DialogResult iResult = iPhoneImportForm.ShowDialog(tempFolder, langFile,
-								this.ndMobile, this.ndResource, ref IsBytime);
+								this.ndMobile, this.ndResource, out IsBytime);
 						}
 					}
 				}
@@ -548,6 +547,7 @@ namespace PriviZo.Functions.DataTransport
         {
             frmMsg.OnDriverDetch -= new DoDriverDetchHandler(FrmMsg_OnDriverDetch);
             frmMsg.Dispose();
+            ndMobile.ConnectEvent -= new iPhoneConnectEventHandler(ndMobile_ConnectEvent);
         }
 
         private void picBoxPhone_Click(object sender, EventArgs e)

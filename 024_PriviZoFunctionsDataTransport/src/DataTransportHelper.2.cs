@@ -55,6 +55,86 @@ namespace PriviZo.Functions.DataTransport.Properties
 				resourceCulture = value;
 			}
 		}
+internal static System.Drawing.Bitmap background_white
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("background_white", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap button
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("button", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap button_d
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("button_d", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap button_h
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("button_h", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap close
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("close", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap close_d
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("close_d", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap close_h
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("close_h", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap minimize
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("minimize", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap minimize_d
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("minimize_d", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
+		internal static System.Drawing.Bitmap minimize_h
+		{
+			get
+			{
+				object obj = ResourceManager.GetObject("minimize_h", resourceCulture);
+				return ((System.Drawing.Bitmap)(obj));
+			}
+		}
 		internal static System.Drawing.Bitmap ad_to_ip
 		{
 			get

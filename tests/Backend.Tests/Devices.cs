@@ -35,7 +35,11 @@ namespace Backend.Tests
 
         public static void WaitFor(Func<bool> condition)
         {
-            for (int i = 0; i < 100 && !condition(); i++) Thread.Sleep(100);
+            for (int i = 0; i < 100 && !condition(); i++)
+            {
+                System.Windows.Forms.Application.DoEvents();
+                Thread.Sleep(100);
+            }
             Xunit.Assert.True(condition(), "timed out");
         }
     }

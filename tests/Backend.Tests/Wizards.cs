@@ -25,6 +25,29 @@ namespace Backend.Tests
         }
 
         /// <summary>
+        /// Closes the first dialog of the given type name that opens (a message box is
+        /// "MessageBoxForm"), or lets before answer it, and hands back its text; for a test whose
+        /// next call shows it modally.
+        /// </summary>
+        public static Func<string> CloseWhenOpen(string typeName, Action<Form> before = null)
+        {
+            string text = null;
+            Timer timer = new Timer { Interval = 100 };
+            timer.Tick += delegate
+            {
+                Form form = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.GetType().Name == typeName && f.Visible);
+                if (form == null) return;
+                timer.Dispose();
+                FieldInfo message = form.GetType().GetField("msgbox_text", BindingFlags.Instance | BindingFlags.NonPublic);
+                text = message != null ? (string)message.GetValue(form) : string.Join("\n", form.Controls.Cast<Control>().Select(c => c.Text));
+                if (before != null) before(form);
+                else form.Close();
+            };
+            timer.Start();
+            return () => text;
+        }
+
+        /// <summary>
         /// Shows the wizard: it must open on its connect page; then the phone is plugged in, the
         /// wizard must reach its item page, and Cancel closes it. Returns what ShowDialog gave.
         /// </summary>

@@ -1,4 +1,5 @@
 using System;
+using System.Windows.Forms;
 
 namespace PriviZo.Windows.Forms
 {
@@ -29,6 +30,18 @@ namespace PriviZo.Windows.Forms
             }
             SetSkinInterface();
             SetInterface();
+            // The title-bar buttons of the borderless form, found by name.
+            foreach (Control control in this.Controls)
+            {
+                if (control.Name == "btn_close" || control.Name == "btn_exit")
+                {
+                    control.Click += delegate { this.Close(); };
+                }
+                else if (control.Name == "btn_minimize")
+                {
+                    control.Click += delegate { this.WindowState = FormWindowState.Minimized; };
+                }
+            }
         }
     }
 }

@@ -73,9 +73,15 @@ namespace PriviZo.Windows.Forms
         /// <summary>
         /// Draws the image over bounds in nine pieces: the corners (Width1 x Height1 at the top left,
         /// Width2 x Height2 at the bottom right) keep their size, the edges and the middle stretch.
+        /// An image too small for its corners is stretched whole.
         /// </summary>
         public void Draw(Graphics g, Image image, Rectangle bounds)
         {
+            if (m_intWidth1 + m_intWidth2 >= image.Width || m_intHeight1 + m_intHeight2 >= image.Height)
+            {
+                g.DrawImage(image, bounds);
+                return;
+            }
             int[] xs = { 0, m_intWidth1, image.Width - m_intWidth2, image.Width };
             int[] ys = { 0, m_intHeight1, image.Height - m_intHeight2, image.Height };
             int[] xd = { bounds.Left, bounds.Left + m_intWidth1, bounds.Right - m_intWidth2, bounds.Right };
