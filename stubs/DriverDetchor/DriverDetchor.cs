@@ -30,6 +30,7 @@ namespace DriverDetchor
             Kind = name.Substring(0, name.IndexOf('_'));
             Serial = name.Substring(name.IndexOf('_') + 1);
             DriverType = Kind == "iPhone" ? DriverType.iPhone : Kind == "WM" ? DriverType.WP7 : Kind == "Android" ? DriverType.Android : DriverType.Symbian;
+            DeviceInfo = new DeviceInfo { DeviceType = Kind, HardwareId = Serial, AttachedTo = Path.GetDirectoryName(folder) };
         }
 
         public DriverType DriverType { get; private set; }
@@ -41,10 +42,19 @@ namespace DriverDetchor
 
         /// <summary>The phone's folder in the devices folder.</summary>
         public string Folder { get; private set; }
+
+        public DeviceInfo DeviceInfo { get; private set; }
     }
 
+    /// <summary>
+    /// The values by which a phone's connectivity library picks the phone: here its kind, its
+    /// serial and the devices folder it is attached to.
+    /// </summary>
     public class DeviceInfo
     {
+        public string DeviceType { get; set; }
+        public string HardwareId { get; set; }
+        public string AttachedTo { get; set; }
     }
 
     public static class DriverHelper
