@@ -261,7 +261,8 @@ namespace S40ExportSyncGuide
             // 
             // timer1
             // 
-            this.timer1.Interval = 1000;
+            this.timer1.Interval = 200;
+            this.timer1.Tick += new System.EventHandler(this.timer1_Tick);
             // 
             // S40ExportForm
             // 

@@ -71,7 +71,7 @@ namespace S40ExportSyncGuide
         
         private bool isDownloading = false;
 
-        private string mlocalDirectory = Common.MobileFoder + "\\Components\\";
+        private string mlocalDirectory = Path.Combine(Common.MobileFoder, "Components");
         private bool FinishInstall = false;
 
         private OperationStep currentStep = OperationStep.ConnectState;
@@ -339,9 +339,15 @@ namespace S40ExportSyncGuide
             }
         }
 
+        // 找到的手机记在 m_Info, 导出时交给 Nokia.UsePhone
         private bool ExistNokiaPhone()
         {
-            return DriverHelper.GetDrivers().Exists(DriverHelper.IsS40);
+            DriverInfo phone = DriverHelper.GetDrivers().Find(DriverHelper.IsS40);
+            if (phone != null)
+            {
+                m_Info = phone.DeviceInfo;
+            }
+            return phone != null;
         }
 
         // 手机已连接: 等待连接的向导进入选择内容
@@ -361,6 +367,7 @@ namespace S40ExportSyncGuide
         {
             if (DriverHelper.IsS40(info))
             {
+                m_Info = info.DeviceInfo;
                 PhoneConnectEvent();
                 SwitchViewPanel();
             }
@@ -371,11 +378,16 @@ namespace S40ExportSyncGuide
         {
             if (DriverHelper.IsS40(info) && !ExistNokiaPhone() && currentStep == OperationStep.SelectItems)
             {
-                pic_iPhoneConnectState.Image = Properties.Resources.disconnect;
-                currentStep = OperationStep.ConnectState;
-                btnNext.Enabled = false;
-                SwitchViewPanel();
+                WaitForPhone();
             }
+        }
+
+        private void WaitForPhone()
+        {
+            pic_iPhoneConnectState.Image = Properties.Resources.disconnect;
+            currentStep = OperationStep.ConnectState;
+            btnNext.Enabled = false;
+            SwitchViewPanel();
         }
 
         private void SwitchViewPanel()
@@ -417,15 +429,87 @@ namespace S40ExportSyncGuide
                         MessageBox.Show(LanguageManager.GetInstance().GetString("iPhoneSyncGuide.Message.SelectExportItem", "待转内容选择"), this.Text);
                         return;
                     }
+                    // 手机已拔出: 回到等待连接
+                    if (!Nokia.UsePhone(m_Info.DeviceType, m_Info.HardwareId, m_Info.AttachedTo))
+                    {
+                        WaitForPhone();
+                        return;
+                    }
                     currentStep = OperationStep.Export;
                     btnNext.Enabled = false;
                     SwitchViewPanel();
+                    m_nItem = 0;
+                    mFailedItems.Clear();
+                    ExportItem();
                     break;
                 case OperationStep.Finished:
                     this.DialogResult = DialogResult.OK;
                     this.Close();
                     break;
             }
+        }
+
+        // The native side calls these from its own thread, also after the wizard has closed: they
+        // stay alive in static fields and only leave the state that timer1 reads.
+        private static readonly Nokia._Pro m_Pro = new Nokia._Pro(OnExportProgress);
+        private static readonly Nokia._fun m_End = new Nokia._fun(OnExportEnd);
+        private static volatile int m_nEnded = 0;
+        private List<string> mFailedItems = new List<string>();
+
+        private static void OnExportProgress(int nNode, int nPercent)
+        {
+            m_nStep = nPercent;
+        }
+
+        private static void OnExportEnd(int nNode, bool bSuccess)
+        {
+            m_nEnded = bSuccess ? 1 : -1;
+        }
+
+        // 导出第 m_nItem 个选中的内容 (节点号即 ExportOption 的值)
+        private void ExportItem()
+        {
+            ListViewItem item = lvwExport.CheckedItems[m_nItem];
+            int count = lvwExport.CheckedItems.Count;
+            lblMain.Text = string.Format("{0} ({1}/{2})", LanguageManager.GetInstance().GetString("S40SyncGuide.Label.Exporting", "正在导出, 请不要断开手机"), m_nItem + 1, count);
+            pgbMain.Value = m_nItem * 100 / count;
+            lblSub.Text = item.Text;
+            pgbSub.Value = 0;
+            m_nStep = 0;
+            m_nEnded = 0;
+            if (!Nokia.Export(m_Pro, m_End, (int)(ExportOption)item.Tag))
+            {
+                m_nEnded = -1;
+            }
+            timer1.Start();
+        }
+
+        // 显示当前内容的进度; 一项结束后导出下一项, 全部结束后进入完成页
+        private void timer1_Tick(object sender, EventArgs e)
+        {
+            pgbSub.Value = m_nStep;
+            if (m_nEnded == 0)
+            {
+                return;
+            }
+            timer1.Stop();
+            if (m_nEnded < 0)
+            {
+                mFailedItems.Add(lvwExport.CheckedItems[m_nItem].Text);
+            }
+            m_nItem++;
+            if (m_nItem < lvwExport.CheckedItems.Count)
+            {
+                ExportItem();
+                return;
+            }
+            currentStep = OperationStep.Finished;
+            pgbMain.Value = 100;
+            lblMain.Text = LanguageManager.GetInstance().GetString("S40SyncGuide.Label.ExportSuccess", "导出完成");
+            lblSub.Text = mFailedItems.Count == 0
+                ? LanguageManager.GetInstance().GetString("S40SyncGuide.Label.NextImport", "单击“下一步”将数据导入 iPhone")
+                : LanguageManager.GetInstance().GetString("S40SyncGuide.Label.ExportFailed", "未能导出:") + " " + string.Join(", ", mFailedItems.ToArray());
+            btnNext.Enabled = true;
         }
 
         private void nd_btn_Cancel_Click(object sender, EventArgs e)

@@ -11,7 +11,7 @@ using Xunit;
 namespace Backend.Tests
 {
     [Collection("Devices")]
-    public class DataTransportTests
+    public partial class DataTransportTests
     {
         private static readonly Assembly DataTransport = typeof(PriviZo.Functions.DataTransport.AutoConnectForm).Assembly;
         private readonly iPhoneInterface iphone;
