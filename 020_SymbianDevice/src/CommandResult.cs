@@ -24,7 +24,7 @@ namespace SymbianDevice
             }
         }
         private int dwResponse;
-        public int Response { set { dwResponse = value; } }
+        public int Response { get { return dwResponse; } set { dwResponse = value; } }
         private int dwAppData;
         private WatcherResultCallBack wcCallBack;
         private bool blnCancelled;
@@ -48,6 +48,17 @@ namespace SymbianDevice
             dwAppData = appData;
             blnCancelled = false;
             lpResult = null;
+        }
+
+        /// <summary>
+        /// The agent's answer has come: keeps its result and calls the callback back.
+        /// </summary>
+        internal void Complete(byte[] result)
+        {
+            lpResult = result;
+            dwResultSize = result.Length;
+            if (wcCallBack != null)
+                wcCallBack(this);
         }
     }
 }

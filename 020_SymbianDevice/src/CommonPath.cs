@@ -25,8 +25,7 @@ namespace SymbianDevice
         public const string STR_LOCAL_INIFILE_PATH = "c:\\NDSuite.ini";
         public static string STR_LOCAL_REQUEST_PATH
         {
-            // Concatenated with no separator, so AppPath must already end in a backslash.
-            get { return Common.AppPath + "Request.nd"; }
+            get { return System.IO.Path.Combine(Common.AppPath, "Request.nd"); }
         }
 
         public static string STR_LOCAL_REQUEST_FOLDER

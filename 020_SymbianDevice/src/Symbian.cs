@@ -1,7 +1,10 @@
 using System;
 using System.Collections.Generic;
+using System.IO;
 using System.Runtime.InteropServices;
+using System.Threading;
 using SymbianDevice.SMS;
+using SymbianDevice.Utils;
 
 namespace SymbianDevice
 {
@@ -198,6 +201,218 @@ namespace SymbianDevice
             m_IsInitalized = SymbianWrapper.CONARegisterDMNotifyIF(m_hDMHandle, API_REGISTER, m_hListener) == 0;
         }
 
+        /// <summary>
+        /// Reads the phones ConnAPI lists now into m_deviceList.
+        /// </summary>
+        private void RefreshDevices()
+        {
+            m_deviceList.Clear();
+            IntPtr pCount = Marshal.AllocHGlobal(4);
+            Marshal.WriteInt32(pCount, 0);
+            int size = Marshal.SizeOf(typeof(CONAPI_DEVICE));
+            SymbianWrapper.CONAGetDeviceCount(m_hDMHandle, pCount);
+            IntPtr pDevices = Marshal.AllocHGlobal(size * Math.Max(1, Marshal.ReadInt32(pCount)));
+            if (SymbianWrapper.CONAGetDevices(m_hDMHandle, pCount, pDevices) == PCCSERRORS.CONA_OK)
+            {
+                uint count = (uint)Marshal.ReadInt32(pCount);
+                for (int i = 0; i < count; i++)
+                {
+                    CONAPI_DEVICE device = (CONAPI_DEVICE)Marshal.PtrToStructure(new IntPtr(pDevices.ToInt64() + i * size), typeof(CONAPI_DEVICE));
+                    SymbianDeviceInfo info = new SymbianDeviceInfo();
+                    info.SerialNumber = device.pstrSerialNumber;
+                    info.FriendlyName = device.pstrFriendlyName;
+                    info.Mode = device.pstrModel;
+                    info.Manufacturer = device.pstrManufacturer;
+                    info.NumberOfItems = device.dwNumberOfItems;
+                    if (device.dwNumberOfItems > 0)
+                    {
+                        CONAPI_CONNECTION_INFO connection = (CONAPI_CONNECTION_INFO)Marshal.PtrToStructure(device.pItems, typeof(CONAPI_CONNECTION_INFO));
+                        info.DeviceID = connection.dwDeviceID;
+                        info.Media = connection.dwMedia;
+                        info.DeviceName = connection.pstrDeviceName;
+                        info.Address = connection.pstrAddress;
+                        info.State = connection.dwState;
+                    }
+                    m_deviceList.Add(info);
+                }
+                SymbianWrapper.CONAFreeDeviceStructure(count, pDevices);
+            }
+            Marshal.FreeHGlobal(pDevices);
+            Marshal.FreeHGlobal(pCount);
+        }
+
+        /// <summary>
+        /// Whether the phone is a Series 60 (2nd or 3rd edition) one, the kind the agent runs on.
+        /// </summary>
+        private bool IsSeries60(string pstrSN)
+        {
+            IntPtr pInfo = IntPtr.Zero;
+            if (SymbianWrapper.CONAGetDeviceInfo(m_hDMHandle, pstrSN, (uint)CONAGetDeviceInfo_ENUM.CONAPI_DEVICE_GENERAL_INFO, ref pInfo) != PCCSERRORS.CONA_OK)
+            {
+                return false;
+            }
+            CONAPI_DEVICE_GEN_INFO info = (CONAPI_DEVICE_GEN_INFO)Marshal.PtrToStructure(pInfo, typeof(CONAPI_DEVICE_GEN_INFO));
+            SymbianWrapper.CONAFreeDeviceInfoStructure((uint)CONAGetDeviceInfo_ENUM.CONAPI_DEVICE_GENERAL_INFO, pInfo);
+            return info.dwType == (uint)Device_types.CONAPI_SERIES60_2ED_DEVICE || info.dwType == (uint)Device_types.CONAPI_SERIES60_3ED_DEVICE;
+        }
+
+        /// <summary>
+        /// Opens the file system of the first S60 phone ConnAPI lists, and the agent's folder on
+        /// it; raises Connect with the outcome.
+        /// </summary>
+        public bool ConnectPhone()
+        {
+            if (m_hFSHandle != IntPtr.Zero)
+            {
+                SymbianWrapper.CONACloseFS(m_hFSHandle);
+                m_hFSHandle = IntPtr.Zero;
+            }
+            m_IsConnected = false;
+            if (m_IsInitalized)
+            {
+                RefreshDevices();
+                SymbianDeviceInfo phone = m_deviceList.Find(d => IsSeries60(d.SerialNumber));
+                IntPtr pMedia = Marshal.AllocHGlobal(4);
+                IntPtr pDeviceID = Marshal.AllocHGlobal(4);
+                Marshal.WriteInt32(pMedia, (int)API_MEDIA_ALL);
+                if (phone != null && SymbianWrapper.CONAOpenFS(phone.SerialNumber, pMedia, ref m_hFSHandle, pDeviceID) == PCCSERRORS.CONA_OK)
+                {
+                    m_SN = phone.SerialNumber;
+                    m_IsConnected = true;
+                    SymbianWrapper.CONACreateFolder(m_hFSHandle, PhoneName(AgentFolder), PhoneFolder(AgentFolder));
+                }
+                Marshal.FreeHGlobal(pMedia);
+                Marshal.FreeHGlobal(pDeviceID);
+            }
+            if (Connect != null)
+            {
+                Connect(m_IsConnected);
+            }
+            return m_IsConnected;
+        }
+        #endregion
+
+        #region 与手机代理的命令交换
+        /// <summary>
+        /// The agent's folder on the phone, \\c:\Data\NDSuite.
+        /// </summary>
+        private static readonly string AgentFolder = PhoneFolder(CommonPath.STR_REQUEST_PATH);
+
+        /// <summary>
+        /// How long, in tenths of a second, the agent may take to answer.
+        /// </summary>
+        private const int ResponseWait = 600;
+
+        private ushort m_sessionID = 0;
+
+        private static string PhoneFolder(string phonePath)
+        {
+            return phonePath.Substring(0, phonePath.LastIndexOf('\\'));
+        }
+
+        private static string PhoneName(string phonePath)
+        {
+            return phonePath.Substring(phonePath.LastIndexOf('\\') + 1);
+        }
+
+        /// <summary>
+        /// One exchange with the phone's agent: the command goes to the phone as Request.nd, and the
+        /// agent's Response.nd comes back into result, whose callback is then called. False when the
+        /// phone is gone, the user cancelled (CheckIsCancel), or the agent did not answer the
+        /// command or failed it (result.Response is not 0). stubs/README.md gives the layout.
+        /// </summary>
+        public bool SendCommand(NDCOMMAND command, byte[] parameter, CommandResult result)
+        {
+            if (!m_IsConnected)
+            {
+                return false;
+            }
+            ushort sessionID = ++m_sessionID;
+            result.SessionID = sessionID;
+            Win32ByteWriter request = new Win32ByteWriter();
+            request.Write((uint)NDCOMMANDTYPE.RCommandType_Command);
+            request.Write((uint)command);
+            request.Write(sessionID);
+            request.Write(parameter == null ? 0 : parameter.Length);
+            request.WriteBytes(parameter ?? new byte[0]);
+            File.WriteAllBytes(CommonPath.STR_LOCAL_REQUEST_PATH, request.ToArray());
+
+            string responseName = PhoneName(CommonPath.STR_RESPONSE_PATH);
+            if (SymbianWrapper.CONACopyFile(m_hFSHandle, (uint)(CONACopyFile_ENUM.CONA_DIRECT_PC_TO_PHONE | CONACopyFile_ENUM.CONA_OVERWRITE),
+                    PhoneName(CommonPath.STR_REQUEST_PATH), CommonPath.STR_LOCAL_REQUEST_FOLDER, AgentFolder) != PCCSERRORS.CONA_OK ||
+                !WaitForResponse(responseName, result) ||
+                SymbianWrapper.CONACopyFile(m_hFSHandle, (uint)(CONACopyFile_ENUM.CONA_DIRECT_PHONE_TO_PC | CONACopyFile_ENUM.CONA_OVERWRITE),
+                    responseName, AgentFolder, CommonPath.STR_LOCAL_REQUEST_FOLDER) != PCCSERRORS.CONA_OK)
+            {
+                return false;
+            }
+            SymbianWrapper.CONADeleteFile(m_hFSHandle, responseName, AgentFolder);
+
+            byte[] data = File.ReadAllBytes(Path.Combine(CommonPath.STR_LOCAL_REQUEST_FOLDER, responseName));
+            Win32ByteReader response = new Win32ByteReader(ref data);
+            if (response.ReadUInt32() != (uint)NDCOMMANDTYPE.RCommandType_Response || response.ReadUInt32() != (uint)command ||
+                response.ReadUInt16() != sessionID)
+            {
+                return false;
+            }
+            result.Response = response.ReadInt32();
+            if (result.Response != 0)
+            {
+                return false;
+            }
+            result.Complete(response.ReadBytes(response.ReadInt32()));
+            return true;
+        }
+
+        /// <summary>
+        /// Sends a command whose parameters are numbers; the agent's result to read, or null when
+        /// it did not answer.
+        /// </summary>
+        public Win32ByteReader Query(NDCOMMAND command, params int[] parameters)
+        {
+            Win32ByteWriter writer = new Win32ByteWriter();
+            foreach (int parameter in parameters)
+            {
+                writer.Write(parameter);
+            }
+            CommandResult result = new CommandResult(null, 0);
+            if (!SendCommand(command, writer.ToArray(), result))
+            {
+                return null;
+            }
+            byte[] data = result.Result;
+            return new Win32ByteReader(ref data);
+        }
+
+        private bool WaitForResponse(string name, CommandResult result)
+        {
+            IntPtr pFileInfo = Marshal.AllocHGlobal(Marshal.SizeOf(typeof(CONAPI_FILE_INFO)));
+            try
+            {
+                for (int i = 0; i < ResponseWait; i++)
+                {
+                    if (CheckIsCancel != null && CheckIsCancel())
+                    {
+                        result.Response = unchecked((int)ECONA_CANCELLED);
+                        return false;
+                    }
+                    if (SymbianWrapper.CONAGetFileInfo(m_hFSHandle, name, pFileInfo, AgentFolder) == PCCSERRORS.CONA_OK)
+                    {
+                        SymbianWrapper.CONAFreeFileInfoStructure(pFileInfo);
+                        return true;
+                    }
+                    Thread.Sleep(100);
+                }
+                return false;
+            }
+            finally
+            {
+                Marshal.FreeHGlobal(pFileInfo);
+            }
+        }
+        #endregion
+
+        #region 设备断开
         private void OnDeviceDisconnected(string pstrSN)
         {
             m_deviceList.RemoveAll(d => d.SerialNumber == pstrSN);

@@ -72,7 +72,7 @@ namespace SymbianDevice
         public static extern UInt32 CONAGetDeviceCount(IntPtr hDMHandle, IntPtr pdwCount);
 
         [DllImport("ConnAPI.dll", CallingConvention = CallingConvention.StdCall)]
-        public static extern UInt32 CONAFreeDeviceInfoStructure(UInt32 count, UInt32 aSt);
+        public static extern UInt32 CONAFreeDeviceInfoStructure(UInt32 count, IntPtr aSt);
 
         /// <summary>
         /// ref IntPtr lets the library write a pointer into aParam, so the caller's variable is

@@ -20,7 +20,7 @@ namespace SymbianDevice.Utils
         public static string MobileFoder = "";
 
         /// <summary>
-        /// The program's folder, ending in a separator.
+        /// The program's folder.
         /// </summary>
         public static string AppPath = AppDomain.CurrentDomain.BaseDirectory;
 
@@ -30,6 +30,17 @@ namespace SymbianDevice.Utils
             {
                 Directory.CreateDirectory(folder);
             }
+        }
+
+        /// <summary>
+        /// Times as the phone's agent sends them and the exported files hold them.
+        /// </summary>
+        public const string TimeFormat = "yyyy-MM-dd HH:mm";
+
+        public static DateTime ParseTime(string text)
+        {
+            return DateTime.ParseExact(text, new string[] { TimeFormat, "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd" },
+                System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None);
         }
 
         /// <summary>

@@ -36,5 +36,29 @@ namespace SymbianDevice.Utils
             // the end right away.
             get { return posIndex >= bBufferLength; }
         }
+
+        public int ReadInt32() { return System.BitConverter.ToInt32(ReadBytes(4), 0); }
+
+        public uint ReadUInt32() { return System.BitConverter.ToUInt32(ReadBytes(4), 0); }
+
+        public ushort ReadUInt16() { return System.BitConverter.ToUInt16(ReadBytes(2), 0); }
+
+        /// <summary>
+        /// A string: its length in bytes, then UTF-16LE.
+        /// </summary>
+        public string ReadString()
+        {
+            return System.Text.Encoding.Unicode.GetString(ReadBytes(ReadInt32()));
+        }
+
+        public byte[] ReadBytes(int count)
+        {
+            if (count < 0 || posIndex + count > bBufferLength)
+                throw new System.IO.InvalidDataException(ErrorOverflow);
+            byte[] data = new byte[count];
+            System.Array.Copy(bBuffer, posIndex, data, 0, count);
+            posIndex += count;
+            return data;
+        }
     }
 }

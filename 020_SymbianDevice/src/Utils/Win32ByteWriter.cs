@@ -36,5 +36,42 @@ namespace SymbianDevice.Utils
             if ((bData != null) && (bData.GetLength(0) > 0))
                 System.Array.Copy(bData, 0, bBuffer, 0, bData.GetLength(0));
         }
+
+        /// <summary>
+        /// 已写入的字节
+        /// </summary>
+        public byte[] ToArray()
+        {
+            byte[] data = new byte[posIndex];
+            System.Array.Copy(bBuffer, data, posIndex);
+            return data;
+        }
+
+        public void Write(int value) { WriteBytes(BitConverter.GetBytes(value)); }
+
+        public void Write(uint value) { WriteBytes(BitConverter.GetBytes(value)); }
+
+        public void Write(ushort value) { WriteBytes(BitConverter.GetBytes(value)); }
+
+        /// <summary>
+        /// A string goes as its length in bytes, then UTF-16LE, as the phone's agent reads it.
+        /// </summary>
+        public void Write(string value)
+        {
+            byte[] data = System.Text.Encoding.Unicode.GetBytes(value ?? string.Empty);
+            Write(data.Length);
+            WriteBytes(data);
+        }
+
+        /// <summary>
+        /// Writes the bytes as they are; the buffer grows past BufferSize when they need it.
+        /// </summary>
+        public void WriteBytes(byte[] data)
+        {
+            if (posIndex + data.Length > bBuffer.Length)
+                System.Array.Resize(ref bBuffer, Math.Max(bBuffer.Length * 2, posIndex + data.Length));
+            System.Array.Copy(data, 0, bBuffer, posIndex, data.Length);
+            posIndex += data.Length;
+        }
     }
 }
