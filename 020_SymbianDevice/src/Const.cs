@@ -42,16 +42,19 @@ namespace SymbianDevice
 
         public int Step
         {
+            get { return step; }
             set { step = value; }
         }
 
         public int Total
         {
+            get { return total; }
             set { total = value; }
         }
 
         public bool Cancel
         {
+            get { return cancel; }
             set { cancel = value; }
         }
 
@@ -112,11 +115,13 @@ namespace SymbianDevice
 
         public bool IsCancel
         {
+            get { return isCancel; }
             set { isCancel = value; }
         }
 
         public Exception LastErr
         {
+            get { return lastErr; }
             set { lastErr = value; }
         }
         #endregion

@@ -28,6 +28,11 @@ namespace SymbianDevice.SMS
 
     public partial class ESMSFolderEnumer
     {
+        public void Add(ESMSFolder folder)
+        {
+            lstFolder.Add(folder);
+        }
+
         public IEnumerator GetEnumerator()
         {
             return lstFolder.GetEnumerator();

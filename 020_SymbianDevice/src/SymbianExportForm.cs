@@ -6,6 +6,8 @@ using System.IO;
 using System.Windows.Forms;
 using System.Windows.Forms;
 using System.Data;
+using System.Collections.Generic;
+using System.Threading;
 using ICSharpCode.SharpZipLib.Zip;
 using GDIControlLib;
 using GDIControlLib.Controls;
@@ -15,6 +17,7 @@ using SymbianDevice.Properties;
 using SymbianDevice;
 using SymbianDevice.CallLog;
 using SymbianDevice.Calendar;
+using SymbianDevice.SMS;
 
 namespace SymbianDevice
 {
@@ -24,7 +27,7 @@ namespace SymbianDevice
         /// <summary>
         /// Static, so it is shared by every instance of this form.
         /// </summary>
-        private static Symbian ndSymbian;
+        private static Symbian ndSymbian = Symbian.Instance;
         private ResourceInfo currentResourceInfo;
         private GDIControlLib.Controls.RoundPanel ndPnlMain;
         private System.Windows.Forms.Panel panel1;
@@ -216,7 +219,12 @@ namespace SymbianDevice
         #region CancelDownload
         private void SymbianExportForm_FormClosing(object sender, FormClosingEventArgs e)
         {
-
+            // 导出中关闭: 停止导出, 等它结束
+            mIsCancel = true;
+            if (mExportThread != null)
+            {
+                mExportThread.Join();
+            }
         }
         #endregion
 
@@ -394,6 +402,7 @@ namespace SymbianDevice
                     }
                     mCurrentOperStep = OperStep.ExportProgress;
                     UpdateUIByOperMode(OperMode.Excute);
+                    StartExport();
                     break;
                 case OperStep.ExportFinish:
                     this.DialogResult = DialogResult.OK;
@@ -431,8 +440,117 @@ namespace SymbianDevice
             foreach (ListViewItem item in lvwExport.Items) item.Checked = !item.Checked;
         }
 
+        private Thread mExportThread;
+        private List<string> mExportItems = new List<string>();
+        private List<string> mFailedItems = new List<string>();
+        private int mCurrentItem;
+
+        /// <summary>
+        /// Hands each checked item, in order, to the SyncManager and runs the export on a worker
+        /// thread: it connects the phone, then exports the items one by one.
+        /// </summary>
+        private void StartExport()
+        {
+            foreach (ListViewItem item in lvwExport.CheckedItems)
+            {
+                switch ((SelectType)item.Tag)
+                {
+                    case SelectType.AddressBook:
+                        mSyncManager.SyncList.Add(new ContactSync(ndSymbian, mExportFolder));
+                        break;
+                    case SelectType.Sms:
+                        mSyncManager.SyncList.Add(new SMSSync(ndSymbian, mExportFolder));
+                        break;
+                    case SelectType.CallLog:
+                        mSyncManager.SyncList.Add(new CallLogSync(ndSymbian, mExportFolder));
+                        break;
+                    case SelectType.Calendar:
+                        mSyncManager.SyncList.Add(new CalenderSync(ndSymbian, mExportFolder));
+                        break;
+                }
+                mExportItems.Add(item.Text);
+            }
+            pgbMain.Maximum = mExportItems.Count;
+            mSyncManager.SyncMainProgress += mSyncManager_SyncMainProgress;
+            mSyncManager.SyncSubProgress += mSyncManager_SyncSubProgress;
+            mSyncManager.SyncSubCompleted += mSyncManager_SyncSubCompleted;
+            mSyncManager.SyncMainCompleted += mSyncManager_SyncMainCompleted;
+            ndSymbian.CheckIsCancel += IsCancelled;
+            mExportThread = new Thread(delegate()
+            {
+                ndSymbian.ConnectPhone();
+                mSyncManager.Export();
+            });
+            mExportThread.IsBackground = true;
+            mExportThread.Start();
+        }
+
+        private bool IsCancelled()
+        {
+            return mIsCancel;
+        }
+
+        /// <summary>
+        /// Runs on the UI thread what the export thread reports, unless the form is gone.
+        /// </summary>
+        private void OnUI(MethodInvoker action)
+        {
+            BeginInvoke((MethodInvoker)delegate
+            {
+                if (!IsDisposed) action();
+            });
+        }
+
+        private void mSyncManager_SyncMainProgress(object sender, SyncProgressEventArgs e)
+        {
+            e.Cancel = mIsCancel;
+            mCurrentItem = e.Step;
+            OnUI(delegate
+            {
+                pgbMain.Value = e.Step;
+                lblMain.Text = string.Format(mLanguageManager.GetString("S60SyncGuide.Label.Exporting", "正在导出{0}"), mExportItems[e.Step]);
+                pgbSub.Value = 0;
+                lblSub.Text = string.Empty;
+            });
+        }
+
+        private void mSyncManager_SyncSubProgress(object sender, SyncProgressEventArgs e)
+        {
+            OnUI(delegate
+            {
+                pgbSub.Maximum = e.Total;
+                pgbSub.Value = e.Step;
+                lblSub.Text = e.Step + " / " + e.Total;
+            });
+        }
+
+        private void mSyncManager_SyncSubCompleted(object sender, SyncCompletedEventArgs e)
+        {
+            if (e.LastErr != null)
+            {
+                mFailedItems.Add(mExportItems[mCurrentItem]);
+            }
+        }
+
+        /// <summary>
+        /// The finish page: says whether every item was exported and which failed; Next goes on.
+        /// </summary>
+        private void mSyncManager_SyncMainCompleted(object sender, SyncCompletedEventArgs e)
+        {
+            OnUI(delegate
+            {
+                mCurrentOperStep = OperStep.ExportFinish;
+                UpdateUIByOperMode(OperMode.Finish);
+                pgbMain.Value = pgbMain.Maximum;
+                lblMain.Text = mFailedItems.Count == 0 ? mLanguageManager.GetString("S60SyncGuide.Label.ExportSuccess", "导出完成")
+                    : string.Format(mLanguageManager.GetString("S60SyncGuide.Label.ExportFailed", "以下内容未能导出: {0}"), string.Join(", ", mFailedItems.ToArray()));
+                lblSub.Text = mLanguageManager.GetString("S60SyncGuide.Label.NextImport", "单击“下一步”将数据导入 iPhone");
+            });
+        }
+
         private void SymbianExportForm_FormClosed(object sender, FormClosedEventArgs e)
         {
+            ndSymbian.CheckIsCancel -= IsCancelled;
             if (frmMsg != null)
             {
                 frmMsg.OnDriverDetch -= new DriverDetchor.DoDriverDetchHandler(frmMsg_OnDriverDetch);

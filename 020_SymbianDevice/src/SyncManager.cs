@@ -62,6 +62,53 @@ namespace SymbianDevice
         }
         #endregion
 
-   
+        /// <summary>
+        /// Exports each item of SyncList in order (see DoSync).
+        /// </summary>
+        public void Export()
+        {
+            DoSync(SyncOption.Export);
+        }
+
+        /// <summary>
+        /// SyncMainProgress before each item (a handler that sets Cancel stops the run), the item's
+        /// own progress as SyncSubProgress, SyncSubCompleted after it (LastErr set when it failed,
+        /// and the others go on), and SyncMainCompleted at the end.
+        /// </summary>
+        private void DoSync(SyncOption option)
+        {
+            for (int i = 0; i < m_SyncList.Count; i++)
+            {
+                SyncProgressEventArgs progress = new SyncProgressEventArgs(i, m_SyncList.Count, string.Empty);
+                if (SyncMainProgress != null) SyncMainProgress(this, progress);
+                if (progress.Cancel)
+                {
+                    if (SyncMainCompleted != null) SyncMainCompleted(this, new SyncCompletedEventArgs(true));
+                    return;
+                }
+                SyncInterface item = m_SyncList[i];
+                Exception error = null;
+                item.SyncProgress += Item_SyncProgress;
+                try
+                {
+                    if (!(option == SyncOption.Export ? item.Export() : item.Import()))
+                    {
+                        error = new InvalidOperationException(item.GetType().Name + ": the phone did not answer");
+                    }
+                }
+                catch (Exception ex)
+                {
+                    error = ex;
+                }
+                item.SyncProgress -= Item_SyncProgress;
+                if (SyncSubCompleted != null) SyncSubCompleted(this, new SyncCompletedEventArgs(string.Empty, false, error));
+            }
+            if (SyncMainCompleted != null) SyncMainCompleted(this, new SyncCompletedEventArgs(false));
+        }
+
+        private void Item_SyncProgress(object sender, SyncProgressEventArgs e)
+        {
+            if (SyncSubProgress != null) SyncSubProgress(this, e);
+        }
     }
 }

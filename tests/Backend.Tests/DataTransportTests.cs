@@ -86,6 +86,27 @@ namespace Backend.Tests
         }
 
         [Fact]
+        public void ConfirmMovesAnS60PhonesDataThroughItsAgentOntoTheTarget()
+        {
+            Form form = OpenAutoConnectForm();
+            string s60 = Devices.PlugS60("S60_N95");
+            Label lblOldPhone = Wizards.Field<Label>(form, "lblOldPhone");
+            Devices.WaitFor(() => lblOldPhone.Text == resource.Language.GetString("DataTransport.Message.Sure"));
+
+            Wizards.Drive<SymbianDevice.SymbianExportForm>(f => Wizards.ClickOn(f, "pnlChooseFuncItem", "btnNext"), f => Wizards.ClickOn(f, "pnlExportProgress", "btnNext"));
+            Func<string> moved = Wizards.CloseWhenOpen("iPhoneImportForm");
+            Wizards.Click(Wizards.Field<Control>(form, "btnSure"));
+
+            Assert.Contains("Calendar.dat", moved());
+            string target = Path.Combine(Devices.Folder, "iPhone_TARGET", "Data");
+            Assert.Equal(File.ReadAllText(Path.Combine(s60, "Data", "Contact", "Ann.vcf")), File.ReadAllText(Path.Combine(target, "Contact", "Ann Lee.vcf")));
+            foreach (string item in new[] { "SMS.dat", "CallHistory.dat", "Calendar.dat" })
+            {
+                Assert.Equal(File.ReadAllText(Path.Combine(s60, "Data", item)), File.ReadAllText(Path.Combine(target, item)));
+            }
+        }
+
+        [Fact]
         public void ManualChoiceMovesAWindowsMobilePhonesDataAndBacksItUp()
         {
             Form auto = OpenAutoConnectForm();

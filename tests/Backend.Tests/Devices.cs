@@ -21,6 +21,19 @@ namespace Backend.Tests
             return folder;
         }
 
+        /// <summary>Plugs in an S60 phone holding a contact, two messages, a call and a calendar entry.</summary>
+        public static string PlugS60(string kindAndSerial, params string[] iniLines)
+        {
+            string folder = Plug(kindAndSerial, iniLines);
+            string data = Path.Combine(folder, "Data");
+            Directory.CreateDirectory(Path.Combine(data, "Contact"));
+            File.WriteAllText(Path.Combine(data, "Contact", "Ann.vcf"), "BEGIN:VCARD\nVERSION:2.1\nN:Lee;Ann\nTEL;CELL:+100\nEMAIL:ann@example.com\nEND:VCARD\n");
+            File.WriteAllText(Path.Combine(data, "SMS.dat"), "2010-01-02 10:30|+100|in|hello\n2010-01-02 10:31|+100|out|hi\n");
+            File.WriteAllText(Path.Combine(data, "CallHistory.dat"), "2010-01-02 09:00|+100|missed|0\n");
+            File.WriteAllText(Path.Combine(data, "Calendar.dat"), "2010-01-03|dentist\n");
+            return folder;
+        }
+
         public static void Unplug(string kindAndSerial)
         {
             string folder = Path.Combine(Folder, kindAndSerial);

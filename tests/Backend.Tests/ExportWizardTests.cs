@@ -1,3 +1,4 @@
+using System;
 using System.IO;
 using System.Windows.Forms;
 using Xunit;
@@ -41,6 +42,32 @@ namespace Backend.Tests
 
             Assert.Equal(DialogResult.Cancel, result);
             Assert.True(Directory.Exists(exportFolder));
+        }
+
+        [Fact]
+        public void SymbianWizardSaysWhichItemTheAgentDidNotAnswerAndExportsTheOthers()
+        {
+            Devices.PlugS60("S60_E61", "AgentCommands=1,4,5,16");    // an agent without the calendar (40)
+            string exportFolder = folder;
+            Func<SymbianDevice.SymbianExportForm> wizard = Wizards.Drive<SymbianDevice.SymbianExportForm>(
+                f => Wizards.ClickOn(f, "pnlChooseFuncItem", "btnNext"), f => Wizards.ClickOn(f, "pnlExportProgress", "btnNext"));
+
+            Assert.Equal(DialogResult.OK, SymbianDevice.SymbianExportForm.ShowDialog(ref exportFolder, Wizards.LangFile));
+            Assert.Equal("These could not be exported: Calendar", Wizards.Field<Label>(wizard(), "lblMain").Text);
+            Assert.False(File.Exists(Path.Combine(exportFolder, "Calendar.dat")));
+            Assert.Equal("2010-01-02 09:00|+100|missed|0\n", File.ReadAllText(Path.Combine(exportFolder, "CallHistory.dat")));
+        }
+
+        [Fact]
+        public void CancelDuringTheSymbianExportStopsIt()
+        {
+            Devices.PlugS60("S60_N95");
+            string exportFolder = folder;
+            Wizards.Drive<SymbianDevice.SymbianExportForm>(
+                f => Wizards.ClickOn(f, "pnlChooseFuncItem", "btnNext") && Wizards.ClickOn(f, "pnlExportProgress", "nd_btn_Cancel"));
+
+            Assert.Equal(DialogResult.Cancel, SymbianDevice.SymbianExportForm.ShowDialog(ref exportFolder, Wizards.LangFile, SymbianDevice.PlatForm.Mac));
+            Assert.False(File.Exists(Path.Combine(exportFolder, "Calendar.dat")));
         }
 
         [Fact]

@@ -47,6 +47,37 @@ namespace Backend.Tests
             return () => text;
         }
 
+        /// <summary>Clicks the form's button if its page is visible and the button enabled.</summary>
+        public static bool ClickOn(Form form, string page, string button)
+        {
+            Control target = Field<Control>(form, button);
+            if (!Field<Control>(form, page).Visible || !target.Enabled) return false;
+            Click(target);
+            return true;
+        }
+
+        /// <summary>
+        /// While a TForm is shown (by a later call, modally), tries the steps in turn on a timer,
+        /// each until it returns true; closes the form if they take over 20 s. Hands back the form.
+        /// </summary>
+        public static Func<TForm> Drive<TForm>(params Func<TForm, bool>[] steps) where TForm : Form
+        {
+            TForm shown = null;
+            int next = 0, ticks = 0;
+            Timer timer = new Timer { Interval = 100 };
+            timer.Tick += delegate
+            {
+                TForm form = Application.OpenForms.OfType<TForm>().FirstOrDefault();
+                if (form == null || !form.Visible) return;
+                shown = form;
+                if (++ticks > 200) form.Close();
+                else if (steps[next](form)) next++;
+                if (next == steps.Length || ticks > 200) timer.Dispose();
+            };
+            timer.Start();
+            return () => shown;
+        }
+
         /// <summary>
         /// Shows the wizard: it must open on its connect page; then the phone is plugged in, the
         /// wizard must reach its item page, and Cancel closes it. Returns what ShowDialog gave.

@@ -1,4 +1,6 @@
 using System;
+using System.IO;
+using SymbianDevice.Utils;
 
 namespace SymbianDevice.Calendar
 {
@@ -29,5 +31,53 @@ namespace SymbianDevice.Calendar
         public event EventHandler<SyncProgressEventArgs> SyncProgress;
 
         public event EventHandler<SyncCompletedEventArgs> SyncCompleted;
+
+        /// <summary>
+        /// Asks the agent for all calendar entries and writes them to Calendar.dat, one a line:
+        /// start|subject (the start a date, or a date and time).
+        /// </summary>
+        public bool Export()
+        {
+            Win32ByteReader reader = symbian.Query(NDCOMMAND.RGetAllCalendar);
+            if (reader == null)
+            {
+                return false;
+            }
+            ECalendarEnumer entries = new ECalendarEnumer();
+            for (int n = reader.ReadInt32(); n > 0; n--)
+            {
+                EAppointment entry = new EAppointment();
+                entry.ItemID = reader.ReadInt32();
+                for (int fields = reader.ReadInt32(); fields > 0; fields--)
+                {
+                    EWMCalendarField field = (EWMCalendarField)reader.ReadInt32();
+                    string value = reader.ReadString();
+                    if (field == EWMCalendarField.CalendarStart)
+                        entry.StartDate = Common.ParseTime(value);
+                    else if (field == EWMCalendarField.CalendarSubject)
+                        entry.Subject = value;
+                }
+                entries.Add(entry);
+            }
+            using (StreamWriter writer = new StreamWriter(Path.Combine(dBackFolder, "Calendar.dat")))
+            {
+                for (int i = 0; i < entries.Count; i++)
+                {
+                    DateTime? start = entries[i].StartDate;
+                    string when = !start.HasValue ? string.Empty : start.Value.ToString(start.Value.TimeOfDay == TimeSpan.Zero ? "yyyy-MM-dd" : Common.TimeFormat);
+                    writer.WriteLine(when + "|" + entries[i].Subject);
+                    if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(i + 1, entries.Count, string.Empty));
+                }
+            }
+            return true;
+        }
+
+        /// <summary>
+        /// The import onto the phone comes with the import screen, which is not in the build.
+        /// </summary>
+        public bool Import()
+        {
+            throw new NotImplementedException();
+        }
     }
 }

@@ -1,7 +1,7 @@
 using System;
 using System.Windows.Forms;
 using System.IO;
-using System.Data.SQLite;
+using SymbianDevice.Utils;
 
 namespace SymbianDevice.CallLog
 {
@@ -23,5 +23,51 @@ namespace SymbianDevice.CallLog
             // Unlike ContactSync, the call log is written straight into bFolder with no subfolder.
             dBackFolder = bFolder;
 		}
+
+        /// <summary>
+        /// CallHistory.dat's word for each CallType.
+        /// </summary>
+        private static readonly string[] CallTypeNames = { "", "out", "failed", "in", "missed" };
+
+        /// <summary>
+        /// Asks the agent for the whole call log and writes it to CallHistory.dat, one call a
+        /// line: time|number|out/failed/in/missed|seconds.
+        /// </summary>
+        public bool Export()
+        {
+            Win32ByteReader reader = symbian.Query(NDCOMMAND.RGetCallLog, (int)CALLLOGTYPE.CALLLOGTYPE_ALL);
+            if (reader == null)
+            {
+                return false;
+            }
+            ECallLogEnumer logs = new ECallLogEnumer();
+            for (int n = reader.ReadInt32(); n > 0; n--)
+            {
+                ECallLog log = new ECallLog();
+                log.ID = reader.ReadInt32();
+                log.CallTime = reader.ReadString();
+                log.PhoneNumber = reader.ReadString();
+                log.CallType = (CallType)reader.ReadInt32();
+                log.Duration = reader.ReadInt32();
+                logs.Add(log);
+            }
+            using (StreamWriter writer = new StreamWriter(Path.Combine(dBackFolder, "CallHistory.dat")))
+            {
+                for (int i = 0; i < logs.Count; i++)
+                {
+                    writer.WriteLine(string.Join("|", logs[i].CallTime, logs[i].PhoneNumber, CallTypeNames[(int)logs[i].CallType], logs[i].Duration.ToString()));
+                    if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(i + 1, logs.Count, string.Empty));
+                }
+            }
+            return true;
+        }
+
+        /// <summary>
+        /// The import onto the phone comes with the import screen, which is not in the build.
+        /// </summary>
+        public bool Import()
+        {
+            throw new NotImplementedException();
+        }
     }
 }

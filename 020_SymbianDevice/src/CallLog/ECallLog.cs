@@ -18,6 +18,7 @@ namespace SymbianDevice.CallLog
 
        public String CallTime
        {
+           get { return oCallTime; }
            set { oCallTime = value; }
        }
 
@@ -36,6 +37,7 @@ namespace SymbianDevice.CallLog
        /// </summary>
        public CallType CallType
        {
+           get { return oCallType; }
            set { oCallType = value; }
        }
 
@@ -43,6 +45,7 @@ namespace SymbianDevice.CallLog
 
        public int Duration
        {
+           get { return oDuration; }
            set { oDuration = value; }
        }
 
@@ -50,6 +53,7 @@ namespace SymbianDevice.CallLog
 
        public String PhoneNumber
        {
+           get { return oPhoneNumber; }
            set { oPhoneNumber = value; }
        }
 

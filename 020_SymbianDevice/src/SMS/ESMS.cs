@@ -45,6 +45,7 @@ namespace SymbianDevice.SMS
 
         public int FolderType
         {
+            get { return this.oFolderType; }
             set { this.oFolderType = value; }
         }
 
@@ -55,6 +56,7 @@ namespace SymbianDevice.SMS
 
         public string RecipienterNumber
         {
+            get { return this.oRecipienterNumber; }
             set { this.oRecipienterNumber = value; }
         }
 
@@ -65,16 +67,19 @@ namespace SymbianDevice.SMS
 
         public string SenderNumber
         {
+            get { return this.oSenderNumber; }
             set { this.oSenderNumber = value; }
         }
 
         public DateTime Time
         {
+            get { return this.oTime; }
             set { this.oTime = value; }
         }
 
         public string Content
         {
+            get { return this.oContent; }
             set { this.oContent = value; }
         }
 

@@ -30,6 +30,73 @@ namespace SymbianDevice.SMS
         private Symbian symbian = null;
         #endregion
 
+        /// <summary>
+        /// Asks the agent for its message folders, then for each folder's messages, and writes
+        /// them to SMS.dat, one a line: time|number|in/out|text (in: the Inbox; out: the others).
+        /// </summary>
+        public bool Export()
+        {
+            Win32ByteReader reader = symbian.Query(NDCOMMAND.RGetAllSMSFolder);
+            if (reader == null)
+            {
+                return false;
+            }
+            ESMSFolderEnumer folders = new ESMSFolderEnumer();
+            for (int n = reader.ReadInt32(); n > 0; n--)
+            {
+                ESMSFolder folder = new ESMSFolder();
+                folder.ID = reader.ReadInt32();
+                folder.Name = reader.ReadString();
+                folder.Type = reader.ReadInt32();
+                folder.Count = reader.ReadInt32();
+                folders.Add(folder);
+            }
+            ESMSEnumer messages = new ESMSEnumer();
+            foreach (ESMSFolder folder in folders)
+            {
+                reader = symbian.Query(NDCOMMAND.RGetAllSMSByFolder, folder.ID);
+                if (reader == null)
+                {
+                    return false;
+                }
+                for (int n = reader.ReadInt32(); n > 0; n--)
+                {
+                    ESMS sms = new ESMS();
+                    sms.ID = reader.ReadBytes(reader.ReadInt32());
+                    sms.FolderID = folder.ID;
+                    sms.FolderName = folder.Name;
+                    sms.FolderType = folder.Type;
+                    sms.Time = Common.ParseTime(reader.ReadString());
+                    if (folder.Type == (int)SMSDefaultFolderType.SmsFolderMask_Inbox)
+                        sms.SenderNumber = reader.ReadString();
+                    else
+                        sms.RecipienterNumber = reader.ReadString();
+                    sms.Content = reader.ReadString();
+                    messages.Add(sms);
+                }
+            }
+            using (StreamWriter writer = new StreamWriter(Path.Combine(dBackFolder, "SMS.dat")))
+            {
+                for (int i = 0; i < messages.Count; i++)
+                {
+                    ESMS sms = messages[i];
+                    bool received = sms.FolderType == (int)SMSDefaultFolderType.SmsFolderMask_Inbox;
+                    writer.WriteLine(string.Join("|", sms.Time.ToString(Common.TimeFormat), received ? sms.SenderNumber : sms.RecipienterNumber,
+                        received ? "in" : "out", sms.Content));
+                    if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(i + 1, messages.Count, string.Empty));
+                }
+            }
+            return true;
+        }
+
+        /// <summary>
+        /// The import onto the phone comes with the import screen, which is not in the build.
+        /// </summary>
+        public bool Import()
+        {
+            throw new NotImplementedException();
+        }
+
         
     }
 }
