@@ -1,6 +1,5 @@
 namespace CalsaDex.Functions.RssNews
 {
-    using PriviZo.Support.RTClient;
     using PriviZo.Windows.Forms;
     using System;
     using System.ComponentModel;
@@ -217,7 +216,7 @@ namespace CalsaDex.Functions.RssNews
             btn_exit.Text = ndResource.Language.GetString("Common.Button.Exit");
             ndLabel1.Text = ndResource.Language.GetString("RssNews.Label.ChannelName");
             ndLabel2.Text = ndResource.Language.GetString("RssNews.Label.RssAddress");
-            this.Text = ndResource.Language.GetString("RssNews.Button.AddChannel");
+            this.Text = ndResource.Language.GetString(this.IsEdit ? "RssNews.Button.EditChannel" : "RssNews.Button.AddChannel");
         }
 
         public override bool IsUseable()
@@ -299,10 +298,8 @@ namespace CalsaDex.Functions.RssNews
                 MessageBox.Show(ndResource.Language.GetString("RssNews.Message.NoEmptyName"), ndResource.Language.GetString("Common.Message.Info"),MessageBoxButtons.OK,MessageBoxIcon.Asterisk);
                 return;
             }
-            // Only requires a scheme followed by "://"; the range A-z also admits the few
-            // punctuation characters between 'Z' and 'a', and anything after the separator, even
-            // nothing, is accepted.
-            Regex regexRssAddress = new Regex(@"^[a-zA-z]+://.*$", RegexOptions.IgnoreCase);
+            // Requires a scheme of letters, "://" and something after it.
+            Regex regexRssAddress = new Regex(@"^[a-zA-Z]+://.+$", RegexOptions.IgnoreCase);
             if (!regexRssAddress.IsMatch(rssLink))
             {
                 MessageBox.Show(ndResource.Language.GetString("RssNews.Message.NotRssAddress"), ndResource.Language.GetString("Common.Message.Info"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);

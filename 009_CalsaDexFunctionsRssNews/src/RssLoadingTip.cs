@@ -1,6 +1,5 @@
 namespace CalsaDex.Functions.RssNews
 {
-    using PriviZo.Support.RTClient;
     using PriviZo.Windows.Forms;
     using System.ComponentModel;
     using System.Drawing;

@@ -1,4 +1,3 @@
-using PriviZo.Common;
 using PriviZo.SDK;
 using PriviZo.SDK.Utility;
 using PriviZo.Windows.Controls;
@@ -364,7 +363,7 @@ namespace CalsaDex.Functions.RssNews
 
         private void lvChannel_ItemSelectionChanged(object sender, ListViewItemSelectionChangedEventArgs e)
         {
-            if (e.ItemIndex < -1)
+            if (e.IsSelected && e.ItemIndex > -1)
             {
                 currentChannelSelectIndex = e.ItemIndex;
             }
@@ -447,6 +446,7 @@ namespace CalsaDex.Functions.RssNews
                 if (DialogResult.OK == arc.ShowDialog())
                 {
                     loadlvChannel(currentChannels, true);
+                    isNeedSave = true;
                 }
             }
         }
@@ -460,6 +460,7 @@ namespace CalsaDex.Functions.RssNews
                 {
                     bcManage.RemoveChannel(ref currentChannels, (RssUtility.Channel)lvChannel.SelectedItems[0].Tag);
                     loadlvChannel(currentChannels, true);
+                    isNeedSave = true;
                 }
             }
         }
@@ -519,7 +520,7 @@ namespace CalsaDex.Functions.RssNews
                 Process p = new System.Diagnostics.Process();
                 // The URL is wrapped in quotes and any quote inside it becomes %22, so it always
                 // reaches the browser as one argument. A null link becomes an empty string.
-                p.StartInfo = new ProcessStartInfo("iexplore.exe", "\"" + (url ?? string.Empty).Replace("\"", "%22") + "\"");
+                p.StartInfo = new ProcessStartInfo(Environment.OSVersion.Platform == PlatformID.Unix ? "xdg-open" : "iexplore.exe", "\"" + (url ?? string.Empty).Replace("\"", "%22") + "\"");
                 p.Start();
             }
         }
@@ -564,7 +565,7 @@ namespace CalsaDex.Functions.RssNews
             {
                 for (int j = 0; j < sites[i].Count; j++)
                 {
-                    sites[i][j].LastModified = newsites[i][j].LastModified;
+                    if (i < newsites.Count && j < newsites[i].Count) sites[i][j].LastModified = newsites[i][j].LastModified;
                 }
             }
 

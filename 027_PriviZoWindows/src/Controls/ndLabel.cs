@@ -72,7 +72,7 @@ namespace PriviZo.Windows.Controls
                 shadow.Offset(1, 1);
                 TextRenderer.DrawText(e.Graphics, this.Text, this.Font, shadow, Color.FromArgb(160, 160, 160), flags);
             }
-            TextRenderer.DrawText(e.Graphics, this.Text, this.Font, bounds, this.ForeColor, flags);
+            TextRenderer.DrawText(e.Graphics, this.Text, this.Font, bounds, this.Enabled ? this.ForeColor : SystemColors.GrayText, flags);
         }
     }
 }
