@@ -8,7 +8,7 @@ namespace Backend.Tests
     [Collection("Devices")]
     public class ExportWizardTests
     {
-        private readonly string folder = Path.Combine(Path.GetTempPath(), "ExportWizardTests");
+        private readonly string folder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ExportWizardTests");
 
         public ExportWizardTests()
         {

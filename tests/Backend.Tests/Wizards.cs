@@ -100,7 +100,7 @@ namespace Backend.Tests
                 {
                     sawConnect = Field<Control>(form, connectPage).Visible;
                     Assert.False(Field<Control>(form, itemPage).Visible);
-                    Devices.Plug(phone);
+                    if (sawConnect) Devices.Plug(phone);
                 }
                 else if (Field<Control>(form, itemPage).Visible)
                 {
