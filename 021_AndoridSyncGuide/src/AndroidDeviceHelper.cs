@@ -17,7 +17,7 @@ namespace AndoridSyncGuide
         private string m_sourceSerialNo = string.Empty;
         private DriverDetchor.DriverInfo m_currentDriver = null;
 
-        private MSG_X frmMsg = new MSG_X();
+        private MSG_X frmMsg;
 
         /// <summary>
         /// The message window is placed off screen and still shown, so it can receive device
@@ -66,16 +66,19 @@ namespace AndoridSyncGuide
             get { return m_DeamonStarted; }
         }
 
+        // adb 在程序目录下
         private void InitAdb()
         {
+            ADB.AdbPath = System.IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, "adb.exe");
             adb = new AndroidImplement();
         }
 
         private void frmMsg_OnDriverDetch(DriverInfo info)
         {
-            if (info.DriverType == DriverType.Android && m_currentDriver == null)
+            if (info.DriverType == DriverType.Android && m_currentDriver == null && adb.Attach(info.Serial))
             {
                 m_currentDriver = info;
+                m_DeamonStarted = true;
                 if (OnAndroidConnect != null) OnAndroidConnect(this, Connected(info, true));
             }
         }
@@ -85,6 +88,8 @@ namespace AndoridSyncGuide
             if (m_currentDriver != null && info.Folder == m_currentDriver.Folder)
             {
                 m_currentDriver = null;
+                m_DeamonStarted = false;
+                adb.Detach();
                 if (OnAndroidDisConnect != null) OnAndroidDisConnect(this, Connected(info, false));
             }
         }
@@ -102,7 +107,8 @@ namespace AndoridSyncGuide
         /// </summary>
         public bool FindAttached()
         {
-            m_currentDriver = DriverHelper.GetDrivers().Find(d => d.DriverType == DriverType.Android);
+            DriverInfo info = DriverHelper.GetDrivers().Find(d => d.DriverType == DriverType.Android);
+            if (info != null) frmMsg_OnDriverDetch(info);
             return m_currentDriver != null;
         }
 

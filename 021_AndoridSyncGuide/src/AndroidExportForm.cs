@@ -102,6 +102,10 @@ namespace AndoridSyncGuide
             }
             Common.CheckFolder(ndFolder);
             ndSync = new SyncManager(ndFolder);
+            ndSync.SyncMainProgress += ndSync_SyncMainProgress;
+            ndSync.SyncSubProgress += ndSync_SyncSubProgress;
+            ndSync.SyncSubCompleted += ndSync_SyncSubCompleted;
+            ndSync.SyncMainCompleted += ndSync_SyncMainCompleted;
 
             LanguageManager lang = LanguageManager.GetInstance(langFile);
             this.Text = lang.GetString("AndroidSyncGuide.Form.DataExport", "Android一键转机");
@@ -151,7 +155,10 @@ namespace AndoridSyncGuide
             pnl_Step_1.Controls.Add(pnlProcess);
             this.Controls.Add(btnNext);
             this.Controls.Add(nd_btn_Cancel);
-            this.FormClosed += delegate { androidHelper.Close(); };
+            // 导出页的总进度
+            pnl_Step_3.Controls.Add(lblMain);
+            pnl_Step_3.Controls.Add(pgbMain);
+            this.FormClosed += delegate { isCancel = true; androidHelper.Close(); };
         }
 
         private void AddExportItem(bool show, ExportOption item, string text)
@@ -198,12 +205,109 @@ namespace AndoridSyncGuide
                 }
                 mintStep = 3;
                 DoStep();
+                StartExport();
             }
             else if (mintStep == 4)
             {
                 this.DialogResult = DialogResult.OK;
                 Close();
             }
+        }
+
+        // 勾选的各项依次导出 (在后台线程); 电子书与软件在导出文件夹里没有位置, 不导出
+        private void StartExport()
+        {
+            ndSync.SyncList.Clear();
+            failedItems.Clear();
+            foreach (ListViewItem item in lvwExport.CheckedItems)
+            {
+                SyncInterface sync = CreateSync((ExportOption)item.Tag, item.Text);
+                if (sync != null) ndSync.SyncList.Add(sync);
+            }
+            pgbMain.Visible = lblMain.Visible = pgbSub.Visible = true;
+            System.Threading.Thread thread = new System.Threading.Thread(ndSync.Export);
+            thread.IsBackground = true;
+            thread.Start();
+        }
+
+        private SyncInterface CreateSync(ExportOption item, string name)
+        {
+            switch (item)
+            {
+                case ExportOption.AddressBook: return new ContactSync(androidHelper, androidHelper.Adb, ndFolder, name);
+                case ExportOption.MSG: return new SMSSync(androidHelper, androidHelper.Adb, ndFolder, name);
+                case ExportOption.CallHistory: return new CallHistorySync(androidHelper, androidHelper.Adb, ndFolder, name);
+                case ExportOption.Calendar: return new Calendar.CalendarSync(androidHelper, androidHelper.Adb, ndFolder, name);
+                case ExportOption.Note: return new NoteSync(androidHelper, androidHelper.Adb, ndFolder, name);
+                default: return null;
+            }
+        }
+
+        private List<string> failedItems = new List<string>();
+
+        // 导出线程的通知在界面线程上显示
+        private void OnUI(MethodInvoker action)
+        {
+            try
+            {
+                if (!IsDisposed) BeginInvoke(action);
+            }
+            catch (InvalidOperationException)
+            {
+                // 窗体已关闭
+            }
+        }
+
+        private void ndSync_SyncMainProgress(object sender, SyncProgressEventArgs e)
+        {
+            e.Cancel = isCancel;
+            OnUI(delegate
+            {
+                lblMain.Text = string.Format("{0} ({1}/{2})", e.Text, e.Step + 1, e.Total);
+                pgbMain.Maximum = e.Total;
+                pgbMain.Value = e.Step;
+                pgbSub.Value = 0;
+                lblSub.Text = string.Empty;
+            });
+        }
+
+        private void ndSync_SyncSubProgress(object sender, SyncProgressEventArgs e)
+        {
+            OnUI(delegate
+            {
+                pgbSub.Maximum = Math.Max(e.Total, 1);
+                pgbSub.Value = Math.Min(e.Step, pgbSub.Maximum);
+                lblSub.Text = string.Format("{0}: {1}/{2}", e.Text, e.Step, e.Total);
+            });
+        }
+
+        private void ndSync_SyncSubCompleted(object sender, SyncCompletedEventArgs e)
+        {
+            if (e.LastErr != null)
+            {
+                lock (failedItems) failedItems.Add(e.Text + " (" + e.LastErr.Message + ")");
+            }
+        }
+
+        // 全部完成: 到完成页, 说出未能导出的项
+        private void ndSync_SyncMainCompleted(object sender, SyncCompletedEventArgs e)
+        {
+            if (e.IsCancel) return;
+            OnUI(delegate
+            {
+                pgbMain.Value = pgbMain.Maximum;
+                string text = LanguageManager.GetInstance().GetString("AndroidSyncGuide.Label.ExportSuccess", "导出完成");
+                lock (failedItems)
+                {
+                    if (failedItems.Count > 0)
+                    {
+                        text += "\n" + LanguageManager.GetInstance().GetString("AndroidSyncGuide.Label.ExportFailed", "未能导出:") + "\n" + string.Join("\n", failedItems);
+                    }
+                }
+                lblSuccess.Text = text;
+                mintStep = 4;
+                DoStep();
+            });
         }
 
         private void btnSelectAll_Click(object sender, EventArgs e)

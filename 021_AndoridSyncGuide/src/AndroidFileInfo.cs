@@ -160,6 +160,11 @@ namespace AndoridSyncGuide
             }
             return info;
         }
+
+        private AndroidFileInfo GetInfo(string item, IFileInfoAnalyzer next)
+        {
+            return next.GetInfo(item);
+        }
     }
 
     class FileInfoAnalyzer2 : IFileInfoAnalyzer
@@ -171,6 +176,43 @@ namespace AndoridSyncGuide
         {
             // Alternative layout in which the owner and group columns are numeric.
             r = new System.Text.RegularExpressions.Regex(@"^([\w,-]+)\W+(\d+)\W+(\d+)\W+(\d+)\W+([\d,\W,\,]+?) (\w+\W+\d+\W+[\d,:]+) (.+)");
+        }
+
+        public AndroidFileInfo GetInfo(string item)
+        {
+            m = r.Match(item);
+            if (!m.Success) return null;
+            return FileInfoAnalyzer1.Create(m.Groups[1].Value, m.Groups[3].Value, m.Groups[4].Value, m.Groups[5].Value.Replace(",", "").Trim(), m.Groups[6].Value, m.Groups[7].Value);
+        }
+    }
+
+    /// <summary>
+    /// The plainest listing, the phone's toolbox ls -l without a link count:
+    /// -rw-r--r-- root     root       544099 2012-10-12 13:36 busybox
+    /// </summary>
+    class FileInfoAnalyzer1 : IFileInfoAnalyzer
+    {
+        private System.Text.RegularExpressions.Regex r = new System.Text.RegularExpressions.Regex(@"^([\w-]+) +(\w+) +(\w+) +(\d*) *(\d{4}-\d{2}-\d{2} \d{2}:\d{2}) (.+)$");
+
+        public AndroidFileInfo GetInfo(string item)
+        {
+            System.Text.RegularExpressions.Match m = r.Match(item);
+            return m.Success ? Create(m.Groups[1].Value, m.Groups[2].Value, m.Groups[3].Value, m.Groups[4].Value, m.Groups[5].Value, m.Groups[6].Value) : null;
+        }
+
+        internal static AndroidFileInfo Create(string power, string owner, string group, string size, string date, string name)
+        {
+            AndroidFileInfo info = new AndroidFileInfo();
+            info.Power = power;
+            info.Owner = owner;
+            info.Group = group;
+            info.Size = size.Length == 0 ? 0 : Convert.ToInt64(size);
+            DateTime time;
+            info.Date = DateTime.TryParse(date, out time) ? time : DateTime.Now;
+            info.IsDir = power.StartsWith("d");
+            info.Name = name;
+            info.Path = name;
+            return info;
         }
     }
 }

@@ -13,6 +13,8 @@ namespace AndoridSyncGuide
         private IApplication application;
         private AndroidDevice device;
         private DeamonManager deamonManager;
+        private FileManager fileManager;
+        private ChannelManager channelManager;
         private AndroidDeamonProcess mDeamonProcess;
         private string mIMEI;
         private string mIMSI;
@@ -39,7 +41,7 @@ namespace AndoridSyncGuide
         /// </summary>
         public AndroidImplement()
         {
-            m_tempFolder = System.IO.Path.GetTempPath() + "91 PC Suite\\Android\\";
+            m_tempFolder = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "91 PC Suite", "Android");
             Directory.CreateDirectory(m_tempFolder);
             this.properties = new Dictionary<string, string>();
         }
@@ -83,13 +85,14 @@ namespace AndoridSyncGuide
         }
 
         /// <summary>
-        /// These managers always return null here, so callers must check for null.
+        /// The file and channel managers are there once the phone is ready; the others are
+        /// always null, so callers must check for null.
         /// </summary>
         public IFileManager FileManager
         {
             get
             {
-                return null;
+                return mIsReady ? fileManager : null;
             }
         }
 
@@ -113,7 +116,7 @@ namespace AndoridSyncGuide
         {
             get
             {
-                return null;
+                return mIsReady ? channelManager : null;
             }
         }
 
@@ -192,13 +195,13 @@ namespace AndoridSyncGuide
         }
 
         /// <summary>
-        /// Returns the device name, not the stored serial number.
+        /// The serial number that adb knows the phone by.
         /// </summary>
         public String Serial
         {
             get
             {
-                return device.DeviceName;
+                return device.Serial;
             }
         }
 
@@ -229,13 +232,56 @@ namespace AndoridSyncGuide
             mIsReady = false;
         }
 
+        /// <summary>
+        /// 连接手机: 启动 adb, 找到序列号为 serial 的手机, 启动手机服务; 成功后手机就绪
+        /// </summary>
+        internal bool Attach(string serial)
+        {
+            try
+            {
+                ADB.StartServer();
+                device = ADB.GetDevices().Find(d => d.IsConnected && d.Serial == serial);
+                if (device == null) return false;
+                deamonManager = DeamonManager.Create(device);
+                deamonManager.Start();
+                fileManager = AndoridSyncGuide.FileManager.Create(device);
+                channelManager = AndoridSyncGuide.ChannelManager.Create(device);
+            }
+            catch (Exception e)
+            {
+                Logger.Instance.Log(this, "Connect " + serial + ": " + e.Message);
+                Detach();
+                return false;
+            }
+            mIsReady = true;
+            if (Connect != null) Connect(this, EventArgs.Empty);
+            if (DeviceReady != null) DeviceReady(this, EventArgs.Empty);
+            if (DeamonLoaded != null) DeamonLoaded(this, EventArgs.Empty);
+            return true;
+        }
+
+        /// <summary>
+        /// 手机已拔出: 释放与它的连接
+        /// </summary>
+        internal void Detach()
+        {
+            mIsReady = false;
+            if (deamonManager != null) deamonManager.Dispose();
+            deamonManager = null;
+            if (fileManager != null) fileManager.Dispose();
+            if (channelManager != null) channelManager.Dispose();
+            fileManager = null;
+            channelManager = null;
+            device = null;
+        }
+
         public void Dispose()
         {
             if (mIsDisposed) return;
             mIsDisposed = true;
-            mIsReady = false;
             if (Disposing != null) Disposing(this, EventArgs.Empty);
-            if (deamonManager != null) deamonManager.Dispose();
+            Detach();
+            ADB.KillServer();
         }
     }
 }

@@ -1,4 +1,7 @@
 using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Text;
 
 namespace AndoridSyncGuide
 {
@@ -38,11 +41,13 @@ namespace AndoridSyncGuide
 
         public int Step
         {
+            get { return step; }
             set { step = value; }
         }
 
         public int Total
         {
+            get { return total; }
             set { total = value; }
         }
 
@@ -54,6 +59,7 @@ namespace AndoridSyncGuide
 
         public string Text
         {
+            get { return text; }
             set { text = value; }
         }
 
@@ -96,16 +102,19 @@ namespace AndoridSyncGuide
 
         public string Text
         {
+            get { return text; }
             set { text = value; }
         }
 
         public bool IsCancel
         {
+            get { return isCancel; }
             set { isCancel = value; }
         }
 
         public Exception LastErr
         {
+            get { return lastErr; }
             set { lastErr = value; }
         }
     }
@@ -137,7 +146,40 @@ namespace AndoridSyncGuide
         /// </summary>
         public virtual bool Export()
         {
-            return false;
+            return Completed(new NotSupportedException());
+        }
+
+        /// <summary>
+        /// 报告本项的进度
+        /// </summary>
+        protected void ReportProgress(int step, int total)
+        {
+            if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(step, total, m_SyncItemName));
+        }
+
+        /// <summary>
+        /// 报告本项完成; error 为 null 表示成功
+        /// </summary>
+        protected bool Completed(Exception error)
+        {
+            if (SyncCompleted != null) SyncCompleted(this, new SyncCompletedEventArgs(m_SyncItemName, false, error));
+            return error == null;
+        }
+
+        /// <summary>
+        /// 写出导出文件, 每条记录一行
+        /// </summary>
+        protected void WriteLines(string fileName, IEnumerable<string> lines)
+        {
+            File.WriteAllLines(Path.Combine(m_tmpFolder, fileName), lines, new UTF8Encoding(false));
+        }
+
+        /// <summary>
+        /// The phone keeps times as milliseconds since 1970 (UTC).
+        /// </summary>
+        internal static DateTime FromPhoneTime(long milliseconds)
+        {
+            return DateTimeOffset.FromUnixTimeMilliseconds(milliseconds).LocalDateTime;
         }
 
         public virtual bool Import()

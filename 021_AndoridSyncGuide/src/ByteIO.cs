@@ -40,5 +40,16 @@ namespace AndoridSyncGuide
                 return BaseStream.Length - BaseStream.Position;
             }
         }
+
+        /// <summary>
+        /// Whether the next bytes are token; nothing is read.
+        /// </summary>
+        public bool Peek(byte[] token)
+        {
+            long position = BaseStream.Position;
+            byte[] next = ReadBytes(token.Length);
+            BaseStream.Position = position;
+            return System.Linq.Enumerable.SequenceEqual(next, token);
+        }
     }
 }

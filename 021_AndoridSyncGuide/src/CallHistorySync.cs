@@ -18,6 +18,45 @@ namespace AndoridSyncGuide
         {
 
         }
+
+        /// <summary>
+        /// Pulls the contacts database into CallHistory.db, reads its calls table and writes
+        /// CallHistory.dat, one call a line: date|number|in, out or missed|seconds.
+        /// </summary>
+        public override bool Export()
+        {
+            string local = System.IO.Path.Combine(m_tmpFolder, DBFileName);
+            try
+            {
+                m_android.FileManager.Pull(remotingDB, local);
+                Calls calls = new Calls();
+                SQLiteClass.ReadRows(local, "SELECT _id, type, date, duration, numbertype, number, numberlabel, name, new FROM calls ORDER BY date", row =>
+                {
+                    CallInfo call = new CallInfo();
+                    call.Id = Common.GetValue(row["_id"], 0);
+                    call.Type = Common.GetValue(row["type"], 0);
+                    call.Date = Common.GetValue(row["date"], 0L);
+                    call.Duration = Common.GetValue(row["duration"], 0);
+                    call.Numbertype = Common.GetValue(row["numbertype"], 0);
+                    call.Number = Common.GetValue(row["number"], string.Empty);
+                    call.Numberlabel = Common.GetValue(row["numberlabel"], string.Empty);
+                    call.Name = Common.GetValue(row["name"], string.Empty);
+                    call.IsNew = Common.GetValue(row["new"], 0);
+                    calls.Add(call);
+                });
+                ReportProgress(calls.Count, calls.Count);
+                WriteLines("CallHistory.dat", calls.ConvertAll(c => c.ToString()));
+                return Completed(null);
+            }
+            catch (Exception e)
+            {
+                return Completed(e);
+            }
+            finally
+            {
+                System.IO.File.Delete(local);
+            }
+        }
     }
  
     /// <summary>
@@ -30,6 +69,25 @@ namespace AndoridSyncGuide
         internal ActionType Action
         {
             set { action = value; }
+        }
+
+        public void ToStream(ByteWriter writer)
+        {
+            writer.Write((int)action);
+            writer.Write(Count);
+            foreach (CallInfo call in this) call.ToStream(writer);
+        }
+
+        public void FromStream(ByteReader reader)
+        {
+            Clear();
+            action = (ActionType)reader.ReadInt32();
+            for (int count = reader.ReadInt32(); count > 0; count--)
+            {
+                CallInfo call = new CallInfo();
+                call.FromStream(reader);
+                Add(call);
+            }
         }
     }
 
@@ -73,12 +131,9 @@ namespace AndoridSyncGuide
             set { numberlabel = value; }
         }
 
-        /// <summary>
-        /// This setter writes to the numberlabel field, the same field that Numberlabel writes.
-        /// </summary>
         internal string NumbertypeName
         {
-            set { numberlabel = value; }
+            set { numbertypeName = value; }
         }
 
         internal int Duration
@@ -99,6 +154,7 @@ namespace AndoridSyncGuide
         internal long Date
         {
             get { return date; }
+            set { date = value; dateText = AndroidSyncBase.FromPhoneTime(value).ToString("yyyy-MM-dd HH:mm"); }
         }
 
         internal int Type
@@ -124,6 +180,39 @@ namespace AndoridSyncGuide
         internal int Id
         {
             set { id = value; }
+        }
+
+        // 通话类型: 1 来电, 2 去电, 3 未接
+        public override string ToString()
+        {
+            string direction = type == 1 ? "in" : type == 2 ? "out" : "missed";
+            return dateText + "|" + number + "|" + direction + "|" + duration;
+        }
+
+        public void ToStream(ByteWriter writer)
+        {
+            writer.Write(id);
+            writer.Write(type);
+            writer.Write(date);
+            writer.Write(duration);
+            writer.Write(numbertype);
+            writer.Write(number ?? string.Empty);
+            writer.Write(numberlabel ?? string.Empty);
+            writer.Write(name ?? string.Empty);
+            writer.Write(isNew);
+        }
+
+        public void FromStream(ByteReader reader)
+        {
+            id = reader.ReadInt32();
+            type = reader.ReadInt32();
+            Date = reader.ReadInt64();
+            duration = reader.ReadInt32();
+            numbertype = reader.ReadInt32();
+            number = reader.ReadString();
+            numberlabel = reader.ReadString();
+            name = reader.ReadString();
+            isNew = reader.ReadInt32();
         }
     }
 }

@@ -1,4 +1,5 @@
 using System;
+using System.Threading;
 
 namespace AndoridSyncGuide
 {
@@ -142,6 +143,90 @@ namespace AndoridSyncGuide
 
             return default(T);
         }
+
+        private static int lastPackageID = 0;
+
+        /// <summary>
+        /// 查询数据表格: QUERY, 表名, 列名, 条件, 排序
+        /// </summary>
+        private ByteReader QueryEntities(string tableName, string[] columns, string condition, string sort)
+        {
+            using (ByteWriter writer = new ByteWriter())
+            {
+                writer.Write(QUERY);
+                writer.Write(tableName);
+                writer.Write(columns.Length);
+                foreach (string column in columns) writer.Write(column);
+                writer.Write(condition ?? string.Empty);
+                writer.Write(sort ?? string.Empty);
+                return this.Execute(writer);
+            }
+        }
+
+        /// <summary>
+        /// 发送请求 (业务类型 + 请求数据) 并等待手机服务的应答; 出错时记下 LastException 并返回 null
+        /// </summary>
+        private ByteReader Execute(ByteWriter writer)
+        {
+            mLastException = null;
+            try
+            {
+                using (ByteWriter request = new ByteWriter())
+                {
+                    request.Write(business);
+                    request.Write(((System.IO.MemoryStream)writer.BaseStream).ToArray());
+                    int id = Interlocked.Increment(ref lastPackageID);
+                    using (DataPackage package = new DataPackage(id, ((System.IO.MemoryStream)request.BaseStream).ToArray()))
+                    {
+                        DataPackage reply = ChannelManager.Create(device).Request(package);
+                        ByteReader reader = reply.CreateReader();
+                        if (reader.Peek(ChannelException.TOKEN))
+                        {
+                            mLastException = new ChannelException(reader);
+                        }
+                        else if (reply.PackageID != id)
+                        {
+                            mLastException = new ChannelException("Unexpected reply " + reply.PackageID + " to request " + id, null);
+                        }
+                        else
+                        {
+                            return reader;
+                        }
+                        reader.Close();
+                    }
+                }
+            }
+            catch (Exception e)
+            {
+                mLastException = new ChannelException("The helper service on the phone does not answer: " + e.Message, e);
+            }
+            return null;
+        }
         #endregion
+    }
+
+    /// <summary>
+    /// An error of the helper service on the phone: a reply that starts with TOKEN and holds the
+    /// message, or a request that got no reply.
+    /// </summary>
+    public class ChannelException : Exception
+    {
+        public static readonly byte[] TOKEN = { (byte)'n', (byte)'d', (byte)'!', (byte)'E' };
+
+        public ChannelException(ByteReader reader)
+            : base(ReadMessage(reader))
+        {
+        }
+
+        public ChannelException(string message, Exception inner)
+            : base(message, inner)
+        {
+        }
+
+        private static string ReadMessage(ByteReader reader)
+        {
+            reader.ReadBytes(TOKEN.Length);
+            return reader.ReadString();
+        }
     }
 }

@@ -26,17 +26,59 @@ namespace AndoridSyncGuide
             this.autoLock = new AutoResetEvent(true);
         }
 
+        /// <summary>
+        /// 获取设备的通道管理对象
+        /// </summary>
+        internal static ChannelManager Create(AndroidDevice device)
+        {
+            if (manager == null)
+            {
+                lock (syncObj)
+                {
+                    if (manager == null)
+                    {
+                        manager = new ChannelManager(device);
+                    }
+                }
+            }
+            return manager;
+        }
+
         public bool IsDisposed
         {
             get { return mIsDisposed; }
         }
 
+        public IChannel CreateChannel(BusinessType business)
+        {
+            Channel channel = new Channel(device, business);
+            lock (channels) channels.Add(channel);
+            return channel;
+        }
+
         /// <summary>
-        /// Only sets the flag; it does not release the event or the channels.
+        /// 一次一个请求: 发给手机服务, 收回应答
+        /// </summary>
+        internal DataPackage Request(DataPackage package)
+        {
+            autoLock.WaitOne();
+            try
+            {
+                return DeamonManager.Create(device).Client.Request(package);
+            }
+            finally
+            {
+                autoLock.Set();
+            }
+        }
+
+        /// <summary>
+        /// Sets the flag and lets the instance go, so the next phone gets its own.
         /// </summary>
         public void Dispose()
         {
             mIsDisposed = true;
+            manager = null;
         }
     }
 }

@@ -69,7 +69,7 @@ namespace AndoridSyncGuide
         /// 数据包是否为空
         /// </summary>
         public bool IsEmpty
-        { get { return dataLenth < 17; } }
+        { get { return dataLenth <= 4; } }
 
         /// <summary>
         /// 获取数据包标志
@@ -118,10 +118,10 @@ namespace AndoridSyncGuide
 
                 if (dataLenth > 0)
                 {
-                    // Seeks to offset 4, which is the flag field, not the length field at offset
-                    // 8.
-                    writer.BaseStream.Position = DataPackage.TOKEN.Length;
+                    // The length field follows the token and the flag.
+                    writer.BaseStream.Position = DataPackage.TOKEN.Length + 4;
                     writer.Write(dataLenth);
+                    writer.BaseStream.Position = writer.BaseStream.Length;
                 }
             }
         }
@@ -175,5 +175,27 @@ namespace AndoridSyncGuide
         }
 
         #endregion
+
+        /// <summary>
+        /// 数据包的全部字节
+        /// </summary>
+        internal byte[] ToArray()
+        {
+            return ((MemoryStream)mStream).ToArray();
+        }
+
+        /// <summary>
+        /// 读取包头之后的数据
+        /// </summary>
+        internal ByteReader CreateReader()
+        {
+            mStream.Position = HEADER_SIZE;
+            return new ByteReader(mStream);
+        }
+
+        public void Dispose()
+        {
+            if (mStream != null) mStream.Dispose();
+        }
     }
 }

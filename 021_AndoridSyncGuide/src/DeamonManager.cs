@@ -105,9 +105,28 @@ namespace AndoridSyncGuide
         public bool IsDisposed
         { get { return mIsDisposed; } }
 
+        /// <summary>
+        /// 与手机服务的连接
+        /// </summary>
+        internal ndClient Client
+        {
+            get { return server.Client; }
+        }
+
+        /// <summary>
+        /// 转发通讯端口, 启动手机服务并连接
+        /// </summary>
+        internal void Start()
+        {
+            ADB.Forward(device.Serial, port);
+            ClientPool.ForwardPort(port);
+            server = ndServer.Create(device);
+        }
+
         public void Dispose()
         {
             mIsDisposed = true;
+            manager = null;
             if (server != null)
             {
                 server.Dispose();
@@ -177,6 +196,28 @@ namespace AndoridSyncGuide
 
         #region "方法"
         /// <summary>
+        /// 启动手机服务并连接
+        /// </summary>
+        internal static ndServer Create(AndroidDevice device)
+        {
+            server = new ndServer(device);
+            server.StartDeamon();
+            return server;
+        }
+
+        internal ndClient Client
+        {
+            get { return client; }
+        }
+
+        private void StartDeamon()
+        {
+            string message = ADB.Shell(device.Serial, StartCommand);
+            if (ServerMessage != null) ServerMessage(message);
+            client = ndClient.Create();
+        }
+
+        /// <summary>
         /// Releasing stops the service on the phone, not just the local object.
         /// </summary>
         internal virtual void Release()
@@ -191,7 +232,16 @@ namespace AndoridSyncGuide
             {
                 client.Dispose();
                 client = null;
+                try
+                {
+                    ADB.Shell(device.Serial, StopCommand);
+                }
+                catch (Exception)
+                {
+                    // 手机已拔出
+                }
             }
+            server = null;
         }
         #endregion
 

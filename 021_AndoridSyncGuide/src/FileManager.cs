@@ -1,5 +1,8 @@
 using System;
 using System.Collections.Generic;
+using System.IO;
+using System.Net.Sockets;
+using System.Text;
 
 namespace AndoridSyncGuide
 {
@@ -81,6 +84,28 @@ namespace AndoridSyncGuide
 
         #endregion
 
+        /// <summary>
+        /// 从手机下载文件
+        /// </summary>
+        public void Pull(string remote, string local)
+        {
+            Transfer transfer = new Transfer(device.Serial);
+            try
+            {
+                transfer.Pull(remote, local);
+            }
+            finally
+            {
+                lastErrorCode = transfer.LastError;
+            }
+        }
+
+        // 手机的 ls 是否认得 --color 选项
+        private void EnsureColorSupport()
+        {
+            supportColor = !ADB.Shell(device.Serial, "ls --color=never /").Contains("Unknown option");
+        }
+
         #region IDisposable 成员
 
         /// <summary>
@@ -88,9 +113,9 @@ namespace AndoridSyncGuide
         /// </summary>
         public void Dispose()
         {
-            // Only the cache is cleared; the static instance stays, so Create still returns this
-            // object.
+            // The cache is cleared and the instance let go, so the next phone gets its own.
             cache.Clear();
+            manager = null;
         }
 
         #endregion
@@ -162,6 +187,53 @@ namespace AndoridSyncGuide
         /// </summary>
         internal ErrorCode LastError { get { return lastError; } }
         #endregion
+
+        /// <summary>
+        /// 打开到手机的同步连接 (sync:)
+        /// </summary>
+        internal static Socket CreateSyncSocket(string serial)
+        {
+            Socket socket = ADB.Transport(serial);
+            socket.Send(Encoding.ASCII.GetBytes("0005sync:"));
+            ADB.CheckOkay(socket);
+            return socket;
+        }
+
+        /// <summary>Sends one sync request: its id, the length of the path, the path.</summary>
+        internal static void SendRequest(Socket socket, byte[] id, string path)
+        {
+            byte[] name = Encoding.UTF8.GetBytes(path);
+            socket.Send(id);
+            socket.Send(BitConverter.GetBytes(name.Length));
+            socket.Send(name);
+        }
+
+        /// <summary>
+        /// 下载文件: RECV, 然后 DATA 块直到 DONE, 或 FAIL 和原因
+        /// </summary>
+        internal void Pull(string remote, string local)
+        {
+            lastError = ErrorCode.Success;
+            using (Socket socket = CreateSyncSocket(serialNumber))
+            using (FileStream file = File.Create(local))
+            {
+                SendRequest(socket, ID_RECV, remote);
+                while (true)
+                {
+                    string id = Encoding.ASCII.GetString(ADB.Read(socket, 4));
+                    int length = BitConverter.ToInt32(ADB.Read(socket, 4), 0);
+                    if (id == "DONE") break;
+                    mBuffer = ADB.Read(socket, length);
+                    if (id != "DATA")
+                    {
+                        lastError = ErrorCode.TransferFailed;
+                        errorMessage = Encoding.UTF8.GetString(mBuffer);
+                        throw new IOException(remote + ": " + errorMessage);
+                    }
+                    file.Write(mBuffer, 0, length);
+                }
+            }
+        }
     }
 
     /// <summary>
@@ -266,5 +338,15 @@ namespace AndoridSyncGuide
             this.Stat(socket, remoteFile);
         }
         #endregion
+
+        // STAT 应答: STAT, 然后 mode, size, mtime (不存在时都为0)
+        private void Stat(System.Net.Sockets.Socket socket, string remoteFile)
+        {
+            Transfer.SendRequest(socket, ID_STAT, remoteFile);
+            byte[] reply = ADB.Read(socket, 16);
+            mReadMode = BitConverter.ToInt32(reply, 4);
+            mSize = BitConverter.ToInt32(reply, 8);
+            mModified = BitConverter.ToInt32(reply, 12);
+        }
     }
 }

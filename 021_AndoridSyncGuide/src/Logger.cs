@@ -28,5 +28,12 @@ namespace AndoridSyncGuide
         {
             set { logfolder = value; }
         }
+
+        public void Log(object sender, string message)
+        {
+            if (!enable) return;
+            System.IO.File.AppendAllText(System.IO.Path.Combine(logfolder, "Android.log"),
+                System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + " " + sender.GetType().Name + ": " + message + System.Environment.NewLine);
+        }
     }
 }

@@ -1,5 +1,4 @@
 using System;
-using PriviZo.nd91helper.DataAccess;
 
 namespace AndoridSyncGuide
 {
@@ -145,6 +144,38 @@ namespace AndoridSyncGuide
         {
             get { return _newEmailAddress; }
             set { _newEmailAddress = value; }
+        }
+
+        /// <summary>
+        /// The vCard type of this address (vCardEmailType).
+        /// </summary>
+        public string VCardType
+        {
+            get
+            {
+                switch (_type)
+                {
+                    case EmailType.Home: return vCardEmailType.Home;
+                    case EmailType.Work: return vCardEmailType.Work;
+                    case EmailType.Mobile: return vCardEmailType.Mobile;
+                    case EmailType.Custom: return vCardEmailType.Custom;
+                    default: return vCardEmailType.Other;
+                }
+            }
+        }
+
+        public override void ToStream(ByteWriter writer)
+        {
+            writer.Write((int)_type);
+            writer.Write(_label);
+            writer.Write(_emailAddress);
+        }
+
+        public override void FromStream(ByteReader reader)
+        {
+            _type = (EmailType)reader.ReadInt32();
+            _label = reader.ReadString();
+            _emailAddress = reader.ReadString();
         }
     }
 }

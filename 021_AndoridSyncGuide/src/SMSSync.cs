@@ -2,6 +2,8 @@ using AndoridSyncGuide.Properties;
 using AndoridSyncGuide.SMS;
 using System.Xml.Serialization;
 using System.Windows.Forms;
+using System;
+using System.Collections.Generic;
 
 namespace AndoridSyncGuide
 {
@@ -45,6 +47,36 @@ namespace AndoridSyncGuide
         {
             m_TempFolder = tempFolder;
             smsCollection = new SmsInfoDictionary();
+        }
+
+        /// <summary>
+        /// Asks the helper service for the sms table and writes SMS.dat, oldest first. A service
+        /// that does not answer leaves the channel's LastException, which is the item's error.
+        /// </summary>
+        public override bool Export()
+        {
+            try
+            {
+                channel = m_android.ChannelManager.CreateChannel(BusinessType.Sms);
+                smsCollection = channel.QueryEntities<SmsInfoDictionary>("sms", SmsInfoDictionary.COLUMNS, null, "date");
+                isLoadCompleted = smsCollection != null;
+                if (!isLoadCompleted)
+                {
+                    isSuccess = false;
+                    return Completed(channel.LastException);
+                }
+                List<SmsContext> all = new List<SmsContext>();
+                foreach (OneNumberSmsInfo info in smsCollection.Values) all.AddRange(info.SmsContexts);
+                all.Sort((a, b) => a.Date.CompareTo(b.Date));
+                ReportProgress(all.Count, all.Count);
+                WriteLines("SMS.dat", all.ConvertAll(sms => sms.ToString()));
+                return Completed(null);
+            }
+            catch (Exception e)
+            {
+                isSuccess = false;
+                return Completed(e);
+            }
         }
     }
 }

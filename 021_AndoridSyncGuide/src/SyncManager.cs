@@ -42,22 +42,52 @@ namespace AndoridSyncGuide
             DoSync(true);
         }
 
-        // 逐项导入或导出, 报告总进度
+        /// <summary>
+        /// Exports each item of the list in turn; one that fails does not stop the others.
+        /// </summary>
+        public void Export()
+        {
+            DoSync(false);
+        }
+
+        // 逐项导入或导出, 报告总进度; 各项的进度与结果转给 SyncSubProgress / SyncSubCompleted
         private void DoSync(bool import)
         {
             for (int i = 0; i < m_SyncList.Count; i++)
             {
-                SyncProgressEventArgs progress = new SyncProgressEventArgs(i, m_SyncList.Count, string.Empty);
+                SyncInterface sync = m_SyncList[i];
+                AndroidSyncBase item = sync as AndroidSyncBase;
+                SyncProgressEventArgs progress = new SyncProgressEventArgs(i, m_SyncList.Count, item == null ? string.Empty : item.SyncItemName);
                 if (SyncMainProgress != null) SyncMainProgress(this, progress);
                 if (progress.Cancel)
                 {
                     if (SyncMainCompleted != null) SyncMainCompleted(this, new SyncCompletedEventArgs(true));
                     return;
                 }
-                if (import) m_SyncList[i].Import();
-                else m_SyncList[i].Export();
+                sync.SyncProgress += sync_SyncProgress;
+                sync.SyncCompleted += sync_SyncCompleted;
+                try
+                {
+                    if (import) sync.Import();
+                    else sync.Export();
+                }
+                finally
+                {
+                    sync.SyncProgress -= sync_SyncProgress;
+                    sync.SyncCompleted -= sync_SyncCompleted;
+                }
             }
             if (SyncMainCompleted != null) SyncMainCompleted(this, new SyncCompletedEventArgs(false));
+        }
+
+        private void sync_SyncProgress(object sender, SyncProgressEventArgs e)
+        {
+            if (SyncSubProgress != null) SyncSubProgress(sender, e);
+        }
+
+        private void sync_SyncCompleted(object sender, SyncCompletedEventArgs e)
+        {
+            if (SyncSubCompleted != null) SyncSubCompleted(sender, e);
         }
     }
 }

@@ -85,6 +85,45 @@ namespace AndoridSyncGuide
             set { receiveTimeOut = value; }
         }
 
+        /// <summary>
+        /// 连接到手机服务 (经 adb 转发的本机端口)
+        /// </summary>
+        internal static ndClient Create()
+        {
+            return new ndClient();
+        }
+
+        /// <summary>
+        /// 发送一个数据包并接收应答包
+        /// </summary>
+        internal DataPackage Request(DataPackage package)
+        {
+            if (!Connected) throw new SocketException((int)SocketError.NotConnected);
+            isReceiving = true;
+            try
+            {
+                byte[] data = package.ToArray();
+                mSock.ReceiveTimeout = receiveTimeOut;
+                mSock.Send(data);
+                if (SendProgress != null) SendProgress(data.Length, data.Length);
+
+                byte[] header = ADB.Read(mSock, DataPackage.HEADER_SIZE);
+                int length = System.BitConverter.ToInt32(header, 8) - 4;
+                if (length < 0 || length > BUFF_SIZE) throw new System.IO.InvalidDataException("Bad package length " + length);
+                System.IO.MemoryStream stream = new System.IO.MemoryStream();
+                stream.Write(header, 0, header.Length);
+                byte[] body = ADB.Read(mSock, length);
+                stream.Write(body, 0, body.Length);
+                if (RecieveProgress != null) RecieveProgress(body.Length, length);
+                if (RecieveData != null) RecieveData(body);
+                return new DataPackage(stream);
+            }
+            finally
+            {
+                isReceiving = false;
+            }
+        }
+
         public void Dispose()
         {
             if (isDisposed) return;

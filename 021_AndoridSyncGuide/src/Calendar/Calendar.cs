@@ -1,8 +1,8 @@
 using System;
 using System.Windows.Forms;
 using Microsoft.Win32;
-
-using ndPDI;
+using System.Collections.Generic;
+using System.Data.SQLite;
 namespace AndoridSyncGuide.Calendar
 {
     /// <summary>
@@ -39,6 +39,7 @@ namespace AndoridSyncGuide.Calendar
         }
         public String DisplayName
         {
+            get { return displayName; }
             set { displayName = value; }
         }
         public int Selected
@@ -60,12 +61,20 @@ namespace AndoridSyncGuide.Calendar
 
         public StreamDataList<CalendarEventEntity> Events
         {
+            get { return events; }
             set { events = value; }
         }
         /// <summary>
         /// Writes nothing, so a calendar sent over the stream carries no data.
         /// </summary>
         public void ToStream(ByteWriter writer)
+        {
+        }
+
+        /// <summary>
+        /// Reads nothing, as ToStream writes nothing.
+        /// </summary>
+        public void FromStream(ByteReader reader)
         {
         }
     }
@@ -81,7 +90,7 @@ namespace AndoridSyncGuide.Calendar
         /// <summary>
         /// Local cache of the phone's calendar database.
         /// </summary>
-        static string localFile = Application.StartupPath + @"\userData\cache\calendar.db";
+        static string localFile = System.IO.Path.Combine(Application.StartupPath, "userData", "cache", "calendar.db");
         /// <summary>
         /// Path of the database on the phone.
         /// </summary>
@@ -99,6 +108,73 @@ namespace AndoridSyncGuide.Calendar
         public bool DownFileSuccess
         {
             set { downFileSuccess = value; }
+        }
+
+        private CalendarDB()
+        {
+        }
+
+        /// <summary>
+        /// 日历数据库 (全局一个), 经当前的手机读取
+        /// </summary>
+        public static CalendarDB GetInstance(AndroidInterface adb)
+        {
+            lock (locker)
+            {
+                if (instance == null) instance = new CalendarDB();
+                instance.adb = adb;
+                return instance;
+            }
+        }
+
+        /// <summary>
+        /// 从手机下载日历数据库到本地缓存
+        /// </summary>
+        public void DownFile()
+        {
+            downFileSuccess = false;
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(localFile));
+            adb.FileManager.Pull(remoteFile, localFile);
+            downFileSuccess = true;
+        }
+
+        /// <summary>
+        /// 读取已下载的日历及其日程 (未删除的, 按开始时间)
+        /// </summary>
+        public List<CalendarEntity> LoadCalendars()
+        {
+            List<CalendarEntity> calendars = new List<CalendarEntity>();
+            SQLiteClass.ReadRows(localFile, "SELECT _id, name, displayName, color, timezone FROM Calendars ORDER BY _id", row =>
+            {
+                CalendarEntity calendar = new CalendarEntity();
+                calendar.ID = Common.GetValue(row["_id"], 0);
+                calendar.Name = Common.GetValue(row["name"], string.Empty);
+                calendar.DisplayName = Common.GetValue(row["displayName"], string.Empty);
+                calendar.Color = Common.GetValue(row["color"], 0);
+                calendar.Timezone = Common.GetValue(row["timezone"], string.Empty);
+                SQLiteClass.ReadRows(localFile, "SELECT _id, title, eventLocation, description, dtstart, dtend, allDay FROM Events WHERE calendar_id = @calendar AND deleted = 0 ORDER BY dtstart", e =>
+                {
+                    CalendarEventEntity item = new CalendarEventEntity();
+                    item.ID = Common.GetValue(e["_id"], 0);
+                    item.CalendarID = Common.GetValue(row["_id"], 0);
+                    item.Name = Common.GetValue(e["title"], string.Empty);
+                    item.Location = Common.GetValue(e["eventLocation"], string.Empty);
+                    item.Description = Common.GetValue(e["description"], string.Empty);
+                    bool allDay = Common.GetValue(e["allDay"], 0) == 1;
+                    item.IsAllDay = allDay;
+                    item.Start = ToDate(Common.GetValue(e["dtstart"], 0L), allDay);
+                    item.End = ToDate(Common.GetValue(e["dtend"], 0L), allDay);
+                    calendar.Events.Add(item);
+                }, new SQLiteParameter("@calendar", row["_id"]));
+                calendars.Add(calendar);
+            });
+            return calendars;
+        }
+
+        // 全天日程的时间是当天 0 点 (UTC)
+        private static DateTime ToDate(long milliseconds, bool allDay)
+        {
+            return allDay ? DateTimeOffset.FromUnixTimeMilliseconds(milliseconds).UtcDateTime : AndroidSyncBase.FromPhoneTime(milliseconds);
         }
     }
 
@@ -146,5 +222,25 @@ namespace AndoridSyncGuide.Calendar
             set { id = value; }
         }
 
+        public void ToStream(ByteWriter writer)
+        {
+            writer.Write(id);
+            writer.Write(eventId);
+            writer.Write(minutes);
+            writer.Write(method);
+        }
+
+        public void FromStream(ByteReader reader)
+        {
+            id = reader.ReadInt32();
+            eventId = reader.ReadInt32();
+            minutes = reader.ReadInt32();
+            method = reader.ReadInt32();
+        }
+
+        public object Clone()
+        {
+            return MemberwiseClone();
+        }
     }
 }

@@ -256,5 +256,44 @@ namespace AndoridSyncGuide.Calendar
         public string Phone_Category { set { phone_Category = value; } }
         public string Exdate { set { this.exdate = value; } }
         private string exdate;
+
+        /// <summary>
+        /// One line of Calendar.dat: the start (the day alone for an all-day event)|the subject.
+        /// </summary>
+        public override string ToString()
+        {
+            return start.ToString(all_day ? "yyyy-MM-dd" : "yyyy-MM-dd HH:mm") + "|" + summary;
+        }
+
+        public void ToStream(ByteWriter writer)
+        {
+            writer.Write(rowid);
+            writer.Write(calendarID);
+            writer.Write(summary ?? string.Empty);
+            writer.Write(location ?? string.Empty);
+            writer.Write(description ?? string.Empty);
+            writer.Write(start.ToBinary());
+            writer.Write(end.ToBinary());
+            writer.Write(all_day);
+            reminders.ToStream(writer);
+        }
+
+        public void FromStream(ByteReader reader)
+        {
+            rowid = reader.ReadInt32();
+            calendarID = reader.ReadInt32();
+            summary = reader.ReadString();
+            location = reader.ReadString();
+            description = reader.ReadString();
+            start = DateTime.FromBinary(reader.ReadInt64());
+            end = DateTime.FromBinary(reader.ReadInt64());
+            all_day = reader.ReadBoolean();
+            reminders.FromStream(reader);
+        }
+
+        public object Clone()
+        {
+            return MemberwiseClone();
+        }
     }
 }

@@ -55,5 +55,32 @@ namespace AndoridSyncGuide.Calendar
             omsEnventDic = new Dictionary<int, CalendarEventEntity>();
         }
         #endregion
+
+        /// <summary>
+        /// Pulls the phone's calendar database through CalendarDB and writes Calendar.dat, one
+        /// event a line, the events of each calendar in the order they start.
+        /// </summary>
+        public override bool Export()
+        {
+            try
+            {
+                m_DBInstance = CalendarDB.GetInstance(adb);
+                m_DBInstance.DownFile();
+                calendars = m_DBInstance.LoadCalendars();
+                List<string> lines = new List<string>();
+                foreach (CalendarEntity calendar in calendars)
+                {
+                    foreach (CalendarEventEntity item in calendar.Events) lines.Add(item.ToString());
+                }
+                loadCompleted = true;
+                ReportProgress(lines.Count, lines.Count);
+                WriteLines("Calendar.dat", lines);
+                return Completed(null);
+            }
+            catch (Exception e)
+            {
+                return Completed(e);
+            }
+        }
     }
 }

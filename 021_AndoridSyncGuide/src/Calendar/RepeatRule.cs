@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using Days_En = System.DayOfWeek;
 
 namespace AndoridSyncGuide.Calendar
 {
@@ -62,6 +63,11 @@ namespace AndoridSyncGuide.Calendar
         public int ByMonthday
         {
             set { byMonthday = value; }
+        }
+
+        public object Clone()
+        {
+            return MemberwiseClone();
         }
 
     }

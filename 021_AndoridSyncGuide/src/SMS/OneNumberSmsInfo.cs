@@ -63,10 +63,12 @@ namespace AndoridSyncGuide.SMS
         }
         public string Number
         {
+            get { return number; }
             set { number = value; }
         }
         public long ThreadId
         {
+           get { return _threadId; }
            set { _threadId = value; }
         }
 
@@ -76,7 +78,20 @@ namespace AndoridSyncGuide.SMS
         }
         #endregion
 
+        // 每列以文本传送: 会话, 号码, 联系人
+        public void FromStream(ByteReader reader)
+        {
+            _threadId = Common.GetValue(reader.ReadString(), -1L);
+            number = reader.ReadString();
+            personId = reader.ReadString();
+        }
 
+        public void ToStream(ByteWriter writer)
+        {
+            writer.Write(_threadId.ToString());
+            writer.Write(number ?? string.Empty);
+            writer.Write(personId ?? string.Empty);
+        }
     }
 
     /// <summary>
@@ -90,6 +105,24 @@ namespace AndoridSyncGuide.SMS
         {
             this.owner = owner;
             this.isMore = isMore;
+        }
+
+        public LoadSmsInfo()
+        {
+        }
+
+        // 请求: 会话, 是否继续载入
+        public void ToStream(ByteWriter writer)
+        {
+            writer.Write(owner == null ? -1L : owner.ThreadId);
+            writer.Write(isMore);
+        }
+
+        public void FromStream(ByteReader reader)
+        {
+            owner = new OneNumberSmsInfo();
+            owner.ThreadId = reader.ReadInt64();
+            isMore = reader.ReadBoolean();
         }
     }
 }

@@ -83,5 +83,33 @@ namespace AndoridSyncGuide.SMS
             set { read = value; }
         }
         #endregion
+
+        // 每列以文本传送: _id, date, read, type, body
+        public void FromStream(ByteReader reader)
+        {
+            id = Common.GetValue(reader.ReadString(), 0);
+            date = Common.GetValue(reader.ReadString(), 0L);
+            DateDisplay = AndroidSyncBase.FromPhoneTime(date);
+            read = reader.ReadString() == "1";
+            smsType = (SmsType)Common.GetValue(reader.ReadString(), 0);
+            body = reader.ReadString();
+        }
+
+        public void ToStream(ByteWriter writer)
+        {
+            writer.Write(id.ToString());
+            writer.Write(date.ToString());
+            writer.Write(read ? "1" : "0");
+            writer.Write(((int)smsType).ToString());
+            writer.Write(body ?? string.Empty);
+        }
+
+        /// <summary>
+        /// One line of SMS.dat: date|number|in or out|text.
+        /// </summary>
+        public override string ToString()
+        {
+            return DateDisplay.ToString("yyyy-MM-dd HH:mm") + "|" + number + "|" + (smsType == SmsType.Inbox ? "in" : "out") + "|" + (body ?? string.Empty).Replace("\r", "").Replace("\n", " ");
+        }
         }
 }
