@@ -137,11 +137,65 @@ namespace SymbianDevice
         }
 
         /// <summary>
-        /// The import onto the phone comes with the import screen, which is not in the build.
+        /// Reads a vCard as the export writes it (N, then the properties of Fields).
+        /// </summary>
+        private static myContact ReadVCard(string file)
+        {
+            myContact contact = new myContact();
+            foreach (string line in File.ReadAllLines(file))
+            {
+                int colon = line.IndexOf(':');
+                string name = colon < 0 ? string.Empty : line.Substring(0, colon);
+                string value = colon < 0 ? string.Empty : line.Substring(colon + 1);
+                if (name == "N")
+                {
+                    string[] names = value.Split(';');
+                    contact.LastName = names[0];
+                    contact.FirstName = names.Length > 1 ? names[1] : string.Empty;
+                }
+                for (int row = 0; row < Fields.GetLength(0); row++)
+                {
+                    if (name == (string)Fields[row, 1])
+                    {
+                        Property(row).SetValue(contact, value, null);
+                        break;
+                    }
+                }
+            }
+            return contact;
+        }
+
+        /// <summary>
+        /// Adds each vCard of the Contact folder to the phone's contacts through the agent
+        /// (RAddContact): the number of fields, then each field's ESymbianContactField code and
+        /// value.
         /// </summary>
         public bool Import()
         {
-            throw new NotImplementedException();
+            string[] files = Directory.GetFiles(dBackFolder, "*.vcf");
+            Array.Sort(files, StringComparer.Ordinal);
+            for (int i = 0; i < files.Length; i++)
+            {
+                myContact contact = ReadVCard(files[i]);
+                List<int> rows = new List<int>();
+                for (int row = 0; row < Fields.GetLength(0); row++)
+                {
+                    if (!string.IsNullOrEmpty((string)Property(row).GetValue(contact, null))) rows.Add(row);
+                }
+                Win32ByteWriter writer = new Win32ByteWriter();
+                writer.Write(rows.Count);
+                foreach (int row in rows)
+                {
+                    writer.Write((int)(ESymbianContactField)Fields[row, 0]);
+                    writer.Write((string)Property(row).GetValue(contact, null));
+                }
+                if (!symbian.SendCommand(NDCOMMAND.RAddContact, writer.ToArray(), new CommandResult(null, 0)))
+                {
+                    return false;
+                }
+                if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(i + 1, files.Length, string.Empty));
+            }
+            return true;
         }
     }
 }

@@ -168,9 +168,18 @@ namespace SymbianDevice
         #endregion
 
         #region 处理DLL回调
+        /// <summary>
+        /// A phone plugged in while none is connected is connected to, if it is an S60 one.
+        /// </summary>
         private void OnDeviceChanged(string pstrSN)
         {
-           
+            lock (m_deviceList)
+            {
+                if (!m_IsConnected)
+                {
+                    ConnectPhone();
+                }
+            }
         }
         #endregion
 
@@ -262,6 +271,19 @@ namespace SymbianDevice
         /// </summary>
         public bool ConnectPhone()
         {
+            lock (m_deviceList)
+            {
+                ConnectFirstPhone();
+            }
+            if (Connect != null)
+            {
+                Connect(m_IsConnected);
+            }
+            return m_IsConnected;
+        }
+
+        private void ConnectFirstPhone()
+        {
             if (m_hFSHandle != IntPtr.Zero)
             {
                 SymbianWrapper.CONACloseFS(m_hFSHandle);
@@ -284,11 +306,6 @@ namespace SymbianDevice
                 Marshal.FreeHGlobal(pMedia);
                 Marshal.FreeHGlobal(pDeviceID);
             }
-            if (Connect != null)
-            {
-                Connect(m_IsConnected);
-            }
-            return m_IsConnected;
         }
         #endregion
 
@@ -415,15 +432,20 @@ namespace SymbianDevice
         #region 设备断开
         private void OnDeviceDisconnected(string pstrSN)
         {
-            m_deviceList.RemoveAll(d => d.SerialNumber == pstrSN);
-            if (m_IsConnected && pstrSN == m_SN)
+            bool lost;
+            lock (m_deviceList)
             {
-                m_IsConnected = false;
-                m_SN = string.Empty;
-                if (Disconnect != null)
+                m_deviceList.RemoveAll(d => d.SerialNumber == pstrSN);
+                lost = m_IsConnected && pstrSN == m_SN;
+                if (lost)
                 {
-                    Disconnect(this, EventArgs.Empty);
+                    m_IsConnected = false;
+                    m_SN = string.Empty;
                 }
+            }
+            if (lost && Disconnect != null)
+            {
+                Disconnect(this, EventArgs.Empty);
             }
         }
         #endregion

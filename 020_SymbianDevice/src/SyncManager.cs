@@ -71,6 +71,14 @@ namespace SymbianDevice
         }
 
         /// <summary>
+        /// Imports each item of SyncList in order (see DoSync).
+        /// </summary>
+        public void Import()
+        {
+            DoSync(SyncOption.Import);
+        }
+
+        /// <summary>
         /// SyncMainProgress before each item (a handler that sets Cancel stops the run), the item's
         /// own progress as SyncSubProgress, SyncSubCompleted after it (LastErr set when it failed,
         /// and the others go on), and SyncMainCompleted at the end.

@@ -6,6 +6,7 @@
  * answers the Request.nd that the PC copies into \\c:\Data\NDSuite with a Response.nd read from
  * the phone's Data/ (stubs/README.md). Strings cross as UTF-16 (characters of the BMP). */
 #include <dirent.h>
+#include <pthread.h>
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -391,6 +392,124 @@ static int calendar(const char *data, Buf *out)
     return 0;
 }
 
+/* ---- what the PC sends to the phone: the add commands ---- */
+
+/* The request's parameters, read in order; a read past their end gives 0 or "" and marks it bad. */
+typedef struct { const unsigned char *p; size_t left; int bad; } In;
+
+static uint32_t take32(In *in)
+{
+    if (in->left < 4) { in->bad = 1; in->left = 0; return 0; }
+    in->p += 4;
+    in->left -= 4;
+    return get32(in->p - 4);
+}
+
+/* A string (length in bytes, then UTF-16LE) as UTF-8 into out. */
+static void take_string(In *in, char *out, size_t size)
+{
+    uint32_t n = take32(in);
+    wchr *w;
+    if (n > in->left) { in->bad = 1; n = 0; }
+    w = calloc(n / 2 + 1, sizeof(wchr));
+    for (uint32_t i = 0; i < n / 2; i++) w[i] = (wchr)(in->p[2 * i] | in->p[2 * i + 1] << 8);
+    narrow(w, out, size);
+    free(w);
+    in->p += n;
+    in->left -= n;
+}
+
+/* Appends a line to a file of Data/ (made if missing); the number of lines it holds now. */
+static uint32_t append_line(const char *data, const char *name, const char *line)
+{
+    char path[4096];
+    int c, last = '\n';
+    uint32_t lines = 0;
+    FILE *f;
+    mkdir(data, 0777);
+    snprintf(path, sizeof path, "%s/%s", data, name);
+    if (!(f = fopen(path, "a+"))) return 0;
+    fseek(f, 0, SEEK_SET);
+    while ((c = fgetc(f)) != EOF) { if (c == '\n') lines++; last = c; }
+    fprintf(f, "%s%s\n", last == '\n' ? "" : "\n", line);
+    fclose(f);
+    return lines + (last == '\n' ? 1 : 2);
+}
+
+/* RAddCallLog (time, number, CALLLOGTYPE, seconds): a line of CallHistory.dat; result the new id. */
+static int add_call(const char *data, In *in, Buf *out)
+{
+    static const char *types[] = { "", "out", "failed", "in", "missed" };
+    char time[256], number[256], line[1024];
+    uint32_t type;
+    take_string(in, time, sizeof time);
+    take_string(in, number, sizeof number);
+    type = take32(in);
+    snprintf(line, sizeof line, "%s|%s|%s|%u", time, number, type < 5 ? types[type] : "", take32(in));
+    if (in->bad || type < 1 || type > 4) return 1;
+    put32(out, append_line(data, "CallHistory.dat", line));
+    return 0;
+}
+
+/* RCreateMessageInFolder (folder id, time, number, text): a line of SMS.dat, in for the Inbox, out
+ * for Sent; result the new id. */
+static int add_sms(const char *data, In *in, Buf *out)
+{
+    char time[256], number[256], text[4096], line[8192];
+    uint32_t folder = take32(in);
+    take_string(in, time, sizeof time);
+    take_string(in, number, sizeof number);
+    take_string(in, text, sizeof text);
+    if (in->bad || folder < 1 || folder > 2) return 1;
+    snprintf(line, sizeof line, "%s|%s|%s|%s", time, number, sms_folders[folder - 1].direction, text);
+    put32(out, append_line(data, "SMS.dat", line));
+    return 0;
+}
+
+/* RAddCalendar (number of fields, then EWMCalendarField codes and values): a line of Calendar.dat;
+ * result the new id. */
+static int add_calendar(const char *data, In *in, Buf *out)
+{
+    char start[256] = "", subject[4096] = "", value[4096], line[8192];
+    for (uint32_t n = take32(in); n > 0 && !in->bad; n--) {
+        uint32_t field = take32(in);
+        take_string(in, value, sizeof value);
+        if (field == 3) snprintf(start, sizeof start, "%s", value);
+        else if (field == 2) snprintf(subject, sizeof subject, "%s", value);
+    }
+    if (in->bad || !start[0]) return 1;
+    snprintf(line, sizeof line, "%s|%s", start, subject);
+    put32(out, append_line(data, "Calendar.dat", line));
+    return 0;
+}
+
+/* RAddContact (number of fields, then ESymbianContactField codes and values): a vCard Contact/<id>.vcf
+ * with the first free id, written as the export writes one; result the id. */
+static int add_contact(const char *data, In *in, Buf *out)
+{
+    char values[18][1024] = { { 0 } }, value[1024], path[4096];
+    uint32_t id = 1;
+    FILE *f;
+    for (uint32_t n = take32(in); n > 0 && !in->bad; n--) {
+        uint32_t field = take32(in);
+        take_string(in, value, sizeof value);
+        if (field < 18) snprintf(values[field], sizeof values[field], "%s", value);
+    }
+    if (in->bad) return 1;
+    snprintf(path, sizeof path, "%s/Contact", data);
+    make_dirs(path);
+    do snprintf(path, sizeof path, "%s/Contact/%u.vcf", data, id++); while (!access(path, F_OK));
+    if (!(f = fopen(path, "w"))) return 1;
+    fprintf(f, "BEGIN:VCARD\nVERSION:2.1\nN:%s;%s\n", values[1], values[2]);
+    for (size_t r = 0; r < sizeof vcard / sizeof vcard[0]; r++) {
+        if (values[vcard[r].field][0]) fprintf(f, "%s%s%s:%s\n", vcard[r].property, vcard[r].type[0] ? ";" : "", vcard[r].type, values[vcard[r].field]);
+    }
+    fprintf(f, "END:VCARD\n");
+    fclose(f);
+    put32(out, id - 1);
+    return 0;
+}
+
 /* Whether the agent answers this command: all it knows, unless device.ini's AgentCommands lists
  * fewer (an older agent). */
 static int answers(const char *phone, uint32_t command)
@@ -411,16 +530,22 @@ static int answers(const char *phone, uint32_t command)
 static void agent(const char *phone, const char *request)
 {
     char data[4096], response[4096];
-    unsigned char in[4096];
+    unsigned char *in = NULL;
     Buf result = { 0 }, out = { 0 };
     uint32_t command, length;
     int code = -1;
     size_t n = 0;
+    struct stat st;
+    In parameters;
     FILE *f = fopen(request, "rb");
-    if (f) { n = fread(in, 1, sizeof in, f); fclose(f); }
-    if (n < 14 || get32(in) != 0) return;
+    if (f && !fstat(fileno(f), &st) && (in = malloc((size_t)st.st_size + 1))) n = fread(in, 1, (size_t)st.st_size, f);
+    if (f) fclose(f);
+    if (n < 14 || get32(in) != 0) { free(in); return; }
     command = get32(in + 4);
     length = get32(in + 10);
+    parameters.p = in + 14;
+    parameters.left = length < n - 14 ? length : n - 14;
+    parameters.bad = 0;
     snprintf(data, sizeof data, "%s/Data", phone);
     if (answers(phone, command)) {
         switch (command) {
@@ -429,6 +554,10 @@ static void agent(const char *phone, const char *request)
         case 5: code = length >= 4 && n >= 18 ? sms_by_folder(data, get32(in + 14), &result) : 1; break;
         case 16: code = contacts(data, &result); break;
         case 40: code = calendar(data, &result); break;
+        case 3: code = add_call(data, &parameters, &result); break;
+        case 15: code = add_contact(data, &parameters, &result); break;
+        case 42: code = add_calendar(data, &parameters, &result); break;
+        case 151: code = add_sms(data, &parameters, &result); break;
         }
     }
     put32(&out, 3);
@@ -441,6 +570,7 @@ static void agent(const char *phone, const char *request)
     if ((f = fopen(response, "wb"))) { fwrite(out.data, 1, out.size, f); fclose(f); }
     free(result.data);
     free(out.data);
+    free(in);
 }
 
 /* ---- device management ---- */
@@ -458,10 +588,95 @@ DWORD CONAOpenDM(void **handle)
     return CONA_OK;
 }
 
-/* The phones come and go between the calls that list them; no notification is sent. */
-DWORD CONARegisterDMNotifyIF(void *handle, DWORD state, void *notify)
+/* IDMAPIDeviceNotify: what the device manager calls when the phones change. */
+typedef struct {
+    void (*list_updated)(void);
+    void (*added)(const wchr *serial, DWORD status);
+    void (*removed)(const wchr *serial, DWORD status);
+    void (*updated)(const wchr *serial, DWORD status);
+} DeviceNotify;
+
+static DeviceNotify notify;
+
+/* The names of the phone folders, NULL-terminated. */
+static char **phone_names(void)
 {
-    return handle == &dm_handle ? CONA_OK : ECONA_INVALID_HANDLE;
+    struct dirent **list;
+    int n = phones(&list);
+    char **names = calloc((size_t)(n < 0 ? 0 : n) + 1, sizeof *names);
+    for (int i = 0; i < n; i++) { names[i] = strdup(list[i]->d_name); free(list[i]); }
+    if (n >= 0) free(list);
+    return names;
+}
+
+static int listed(char **names, const char *name)
+{
+    for (; *names; names++) if (!strcmp(*names, name)) return 1;
+    return 0;
+}
+
+static void free_names(char **names)
+{
+    for (char **s = names; *s; s++) free(*s);
+    free(names);
+}
+
+/* Whether one list holds a phone folder that the other lacks. */
+static int differ(char **from, char **to)
+{
+    for (; *from; from++) if (!listed(to, *from)) return 1;
+    return 0;
+}
+
+/* Calls back for each phone folder of one list that the other lacks. */
+static void notify_changes(char **from, char **to, void (*call)(const wchr *, DWORD))
+{
+    for (; *from; from++) {
+        if (listed(to, *from)) continue;
+        wchr *serial = wide(*from + 4);
+        call(serial, 0x2 | 0x4);
+        free(serial);
+    }
+}
+
+/* Tells of the phones of one list that are not in the other, the list before and the one now. */
+static void *notify_lists(void *lists)
+{
+    char ***list = lists;
+    notify_changes(list[0], list[1], notify.removed);
+    notify_changes(list[1], list[0], notify.added);
+    notify.list_updated();
+    return NULL;
+}
+
+/* Looks at the devices folder four times a second and tells of the phones plugged in or out, each
+ * time on a thread of its own that then ends (the runtime that takes the calls lets it go then). */
+static void *watch_devices(void *unused)
+{
+    char **lists[2] = { phone_names(), NULL };
+    pthread_t thread;
+    for (;;) {
+        usleep(250000);
+        lists[1] = phone_names();
+        if ((differ(lists[0], lists[1]) || differ(lists[1], lists[0])) && !pthread_create(&thread, NULL, notify_lists, lists)) pthread_join(thread, NULL);
+        free_names(lists[0]);
+        lists[0] = lists[1];
+    }
+    return unused;
+}
+
+/* Registers the notifications (API_REGISTER 0x10), once; the phones come and go by their folders. */
+DWORD CONARegisterDMNotifyIF(void *handle, DWORD state, DeviceNotify *callbacks)
+{
+    pthread_t thread;
+    if (handle != &dm_handle) return ECONA_INVALID_HANDLE;
+    if (state != 0x10 || !callbacks) return ECONA_INVALID_PARAMETER;
+    if (notify.added) return CONA_OK;
+    notify = *callbacks;
+    devices_folder();
+    pthread_create(&thread, NULL, watch_devices, NULL);
+    pthread_detach(thread);
+    return CONA_OK;
 }
 
 DWORD CONAGetDeviceCount(void *handle, DWORD *count)

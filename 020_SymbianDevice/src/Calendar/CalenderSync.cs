@@ -73,11 +73,29 @@ namespace SymbianDevice.Calendar
         }
 
         /// <summary>
-        /// The import onto the phone comes with the import screen, which is not in the build.
+        /// Adds each entry of Calendar.dat (start|subject) to the phone's calendar through the agent
+        /// (RAddCalendar: the number of fields, then each EWMCalendarField code and value).
         /// </summary>
         public bool Import()
         {
-            throw new NotImplementedException();
+            string[] lines = File.ReadAllLines(Path.Combine(dBackFolder, "Calendar.dat"));
+            for (int i = 0; i < lines.Length; i++)
+            {
+                string[] fields = lines[i].Split(new char[] { '|' }, 2);
+                if (fields.Length < 2) continue;
+                Win32ByteWriter writer = new Win32ByteWriter();
+                writer.Write(2);
+                writer.Write((int)EWMCalendarField.CalendarStart);
+                writer.Write(fields[0]);
+                writer.Write((int)EWMCalendarField.CalendarSubject);
+                writer.Write(fields[1]);
+                if (!symbian.SendCommand(NDCOMMAND.RAddCalendar, writer.ToArray(), new CommandResult(null, 0)))
+                {
+                    return false;
+                }
+                if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(i + 1, lines.Length, string.Empty));
+            }
+            return true;
         }
     }
 }

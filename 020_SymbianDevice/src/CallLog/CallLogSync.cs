@@ -63,11 +63,29 @@ namespace SymbianDevice.CallLog
         }
 
         /// <summary>
-        /// The import onto the phone comes with the import screen, which is not in the build.
+        /// Adds each call of CallHistory.dat (time|number|out/failed/in/missed|seconds) to the
+        /// phone's call log through the agent (RAddCallLog: time, number, CallType, seconds).
         /// </summary>
         public bool Import()
         {
-            throw new NotImplementedException();
+            string[] lines = File.ReadAllLines(Path.Combine(dBackFolder, "CallHistory.dat"));
+            for (int i = 0; i < lines.Length; i++)
+            {
+                string[] fields = lines[i].Split('|');
+                int type = Array.IndexOf(CallTypeNames, fields.Length < 4 ? string.Empty : fields[2]);
+                if (type <= 0) continue;
+                Win32ByteWriter writer = new Win32ByteWriter();
+                writer.Write(fields[0]);
+                writer.Write(fields[1]);
+                writer.Write(type);
+                writer.Write(int.Parse(fields[3]));
+                if (!symbian.SendCommand(NDCOMMAND.RAddCallLog, writer.ToArray(), new CommandResult(null, 0)))
+                {
+                    return false;
+                }
+                if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(i + 1, lines.Length, string.Empty));
+            }
+            return true;
         }
     }
 }

@@ -36,25 +36,15 @@ namespace SymbianDevice.SMS
         /// </summary>
         public bool Export()
         {
-            Win32ByteReader reader = symbian.Query(NDCOMMAND.RGetAllSMSFolder);
-            if (reader == null)
+            ESMSFolderEnumer folders = ReadFolders();
+            if (folders == null)
             {
                 return false;
-            }
-            ESMSFolderEnumer folders = new ESMSFolderEnumer();
-            for (int n = reader.ReadInt32(); n > 0; n--)
-            {
-                ESMSFolder folder = new ESMSFolder();
-                folder.ID = reader.ReadInt32();
-                folder.Name = reader.ReadString();
-                folder.Type = reader.ReadInt32();
-                folder.Count = reader.ReadInt32();
-                folders.Add(folder);
             }
             ESMSEnumer messages = new ESMSEnumer();
             foreach (ESMSFolder folder in folders)
             {
-                reader = symbian.Query(NDCOMMAND.RGetAllSMSByFolder, folder.ID);
+                Win32ByteReader reader = symbian.Query(NDCOMMAND.RGetAllSMSByFolder, folder.ID);
                 if (reader == null)
                 {
                     return false;
@@ -90,11 +80,62 @@ namespace SymbianDevice.SMS
         }
 
         /// <summary>
-        /// The import onto the phone comes with the import screen, which is not in the build.
+        /// The agent's message folders, or null when it did not answer.
+        /// </summary>
+        private ESMSFolderEnumer ReadFolders()
+        {
+            Win32ByteReader reader = symbian.Query(NDCOMMAND.RGetAllSMSFolder);
+            if (reader == null)
+            {
+                return null;
+            }
+            ESMSFolderEnumer folders = new ESMSFolderEnumer();
+            for (int n = reader.ReadInt32(); n > 0; n--)
+            {
+                ESMSFolder folder = new ESMSFolder();
+                folder.ID = reader.ReadInt32();
+                folder.Name = reader.ReadString();
+                folder.Type = reader.ReadInt32();
+                folder.Count = reader.ReadInt32();
+                folders.Add(folder);
+            }
+            return folders;
+        }
+
+        /// <summary>
+        /// Puts each line of SMS.dat (time|number|in/out|text) into the phone's Inbox (in) or Sent
+        /// folder (out) through the agent (RCreateMessageInFolder: folder id, time, number, text).
         /// </summary>
         public bool Import()
         {
-            throw new NotImplementedException();
+            ESMSFolderEnumer folders = ReadFolders();
+            if (folders == null)
+            {
+                return false;
+            }
+            int inbox = 0, sent = 0;
+            foreach (ESMSFolder folder in folders)
+            {
+                if (folder.Type == (int)SMSDefaultFolderType.SmsFolderMask_Inbox) inbox = folder.ID;
+                else if (folder.Type == (int)SMSDefaultFolderType.SmsFolderMask_SentMail) sent = folder.ID;
+            }
+            string[] lines = File.ReadAllLines(Path.Combine(dBackFolder, "SMS.dat"));
+            for (int i = 0; i < lines.Length; i++)
+            {
+                string[] fields = lines[i].Split(new char[] { '|' }, 4);
+                if (fields.Length < 4) continue;
+                Win32ByteWriter writer = new Win32ByteWriter();
+                writer.Write(fields[2] == "in" ? inbox : sent);
+                writer.Write(fields[0]);
+                writer.Write(fields[1]);
+                writer.Write(fields[3]);
+                if (!symbian.SendCommand(NDCOMMAND.RCreateMessageInFolder, writer.ToArray(), new CommandResult(null, 0)))
+                {
+                    return false;
+                }
+                if (SyncProgress != null) SyncProgress(this, new SyncProgressEventArgs(i + 1, lines.Length, string.Empty));
+            }
+            return true;
         }
 
         
