@@ -441,9 +441,7 @@ namespace SymbianDevice
         }
 
         private Thread mExportThread;
-        private List<string> mExportItems = new List<string>();
-        private List<string> mFailedItems = new List<string>();
-        private int mCurrentItem;
+        private SyncProgressView mProgress;
 
         /// <summary>
         /// Hands each checked item, in order, to the SyncManager and runs the export on a worker
@@ -451,6 +449,9 @@ namespace SymbianDevice
         /// </summary>
         private void StartExport()
         {
+            mProgress = new SyncProgressView(this, mSyncManager, IsCancelled, mLanguageManager.GetString("S60SyncGuide.Label.Exporting", "正在导出{0}"),
+                lblMain, delegate(int value, int maximum) { pgbMain.Maximum = maximum; pgbMain.Value = value; },
+                lblSub, delegate(int value, int maximum) { pgbSub.Maximum = maximum; pgbSub.Value = value; });
             foreach (ListViewItem item in lvwExport.CheckedItems)
             {
                 switch ((SelectType)item.Tag)
@@ -468,12 +469,8 @@ namespace SymbianDevice
                         mSyncManager.SyncList.Add(new CalenderSync(ndSymbian, mExportFolder));
                         break;
                 }
-                mExportItems.Add(item.Text);
+                mProgress.Items.Add(item.Text);
             }
-            pgbMain.Maximum = mExportItems.Count;
-            mSyncManager.SyncMainProgress += mSyncManager_SyncMainProgress;
-            mSyncManager.SyncSubProgress += mSyncManager_SyncSubProgress;
-            mSyncManager.SyncSubCompleted += mSyncManager_SyncSubCompleted;
             mSyncManager.SyncMainCompleted += mSyncManager_SyncMainCompleted;
             ndSymbian.CheckIsCancel += IsCancelled;
             mExportThread = new Thread(delegate()
@@ -491,59 +488,17 @@ namespace SymbianDevice
         }
 
         /// <summary>
-        /// Runs on the UI thread what the export thread reports, unless the form is gone.
-        /// </summary>
-        private void OnUI(MethodInvoker action)
-        {
-            BeginInvoke((MethodInvoker)delegate
-            {
-                if (!IsDisposed) action();
-            });
-        }
-
-        private void mSyncManager_SyncMainProgress(object sender, SyncProgressEventArgs e)
-        {
-            e.Cancel = mIsCancel;
-            mCurrentItem = e.Step;
-            OnUI(delegate
-            {
-                pgbMain.Value = e.Step;
-                lblMain.Text = string.Format(mLanguageManager.GetString("S60SyncGuide.Label.Exporting", "正在导出{0}"), mExportItems[e.Step]);
-                pgbSub.Value = 0;
-                lblSub.Text = string.Empty;
-            });
-        }
-
-        private void mSyncManager_SyncSubProgress(object sender, SyncProgressEventArgs e)
-        {
-            OnUI(delegate
-            {
-                pgbSub.Maximum = e.Total;
-                pgbSub.Value = e.Step;
-                lblSub.Text = e.Step + " / " + e.Total;
-            });
-        }
-
-        private void mSyncManager_SyncSubCompleted(object sender, SyncCompletedEventArgs e)
-        {
-            if (e.LastErr != null)
-            {
-                mFailedItems.Add(mExportItems[mCurrentItem]);
-            }
-        }
-
-        /// <summary>
         /// The finish page: says whether every item was exported and which failed; Next goes on.
         /// </summary>
         private void mSyncManager_SyncMainCompleted(object sender, SyncCompletedEventArgs e)
         {
-            OnUI(delegate
+            mProgress.OnUI(delegate
             {
                 mCurrentOperStep = OperStep.ExportFinish;
                 UpdateUIByOperMode(OperMode.Finish);
                 pgbMain.Value = pgbMain.Maximum;
-                lblMain.Text = mFailedItems.Count == 0 ? mLanguageManager.GetString("S60SyncGuide.Label.ExportSuccess", "导出完成")
-                    : string.Format(mLanguageManager.GetString("S60SyncGuide.Label.ExportFailed", "以下内容未能导出: {0}"), string.Join(", ", mFailedItems.ToArray()));
+                lblMain.Text = mProgress.FailedItems.Count == 0 ? mLanguageManager.GetString("S60SyncGuide.Label.ExportSuccess", "导出完成")
+                    : string.Format(mLanguageManager.GetString("S60SyncGuide.Label.ExportFailed", "以下内容未能导出: {0}"), string.Join(", ", mProgress.FailedItems.ToArray()));
                 lblSub.Text = mLanguageManager.GetString("S60SyncGuide.Label.NextImport", "单击“下一步”将数据导入 iPhone");
             });
         }

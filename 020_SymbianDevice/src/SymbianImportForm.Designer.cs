@@ -63,7 +63,7 @@ namespace SymbianDevice
             this.pnlImportFinish.BackColor = System.Drawing.Color.Transparent;
             this.pnlImportFinish.Controls.Add(this.lblImportFinish);
             this.pnlImportFinish.Controls.Add(this.pbImportFinish);
-            this.pnlImportFinish.Location = new System.Drawing.Point(173, 7);
+            this.pnlImportFinish.Location = new System.Drawing.Point(0, 0);
             this.pnlImportFinish.Name = "pnlImportFinish";
             this.pnlImportFinish.Size = new System.Drawing.Size(677, 280);
             this.pnlImportFinish.TabIndex = 20;
@@ -146,7 +146,7 @@ namespace SymbianDevice
             this.pnlImportProgress.Controls.Add(this.lblSub);
             this.pnlImportProgress.Controls.Add(this.pgbSub);
             this.pnlImportProgress.Controls.Add(this.lblMain);
-            this.pnlImportProgress.Location = new System.Drawing.Point(38, 12);
+            this.pnlImportProgress.Location = new System.Drawing.Point(0, 0);
             this.pnlImportProgress.Name = "pnlImportProgress";
             this.pnlImportProgress.Size = new System.Drawing.Size(677, 280);
             this.pnlImportProgress.TabIndex = 19;
@@ -260,7 +260,7 @@ namespace SymbianDevice
             this.btnNext.Font = new System.Drawing.Font("Verdana", 9F);
             this.btnNext.HoverImage = null;
             this.btnNext.IsFocus = false;
-            this.btnNext.Location = new System.Drawing.Point(634, 357);
+            this.btnNext.Location = new System.Drawing.Point(598, 357);
             this.btnNext.Name = "btnNext";
             this.btnNext.NormalImage = null;
             this.btnNext.Size = new System.Drawing.Size(90, 30);
@@ -335,7 +335,6 @@ namespace SymbianDevice
 
         private Panel pnlWaitingConnect;
         private PictureBox pbWaitingConnect;
-        private PictureBox pbImportProgress;
         private PictureBox pbImportFinish;
         private Label lblImportFinish;
         private Panel pnlImportFinish;

@@ -5,119 +5,53 @@ using System.ComponentModel;
 
 namespace SymbianDevice.Forms
 {
-    public partial class ndGuiForm : Form
+    /// <summary>
+    /// The import screen's borderless skinned window. Its background, split, title and watermark
+    /// images, moving by drag and painting are those of the framework's ndGuiForm (027), which it
+    /// is; it adds the window's text, drawn in its title band.
+    /// </summary>
+    public partial class ndGuiForm : global::PriviZo.Windows.Forms.ndGuiForm
     {
-        /// <summary>
-        /// InitializeComponent has to run first so the designer-built controls exist before
-        /// anything else touches them.
-        /// </summary>
-        public ndGuiForm()
-        {
-            InitializeComponent();
-        }
-
         static ndGuiForm()
         {
             PriviZo.Startup();
         }
 
         /// <summary>
-        /// 窗口背景图片
+        /// Height of the title band at the top of the window, where the text is drawn.
         /// </summary>
-        public Image ndGuiBackground
-        {
-            get { return m_GuiBackground; }
-            set { m_GuiBackground = value; }
-        }
+        private const int TitleHeight = 32;
 
         /// <summary>
-        /// 窗口页头图标
+        /// 窗口标题文字的对齐方式
         /// </summary>
-        public Image ndGuiTitlemark
+        [Category("PriviZo 属性"), Description("窗口标题文字的对齐方式")]
+        public ContentAlignment FormTextAlign
         {
-            get { return m_GuiTitlemark; }
-            set { m_GuiTitlemark = value; }
+            get { return m_FormTextAlign; }
+            set { m_FormTextAlign = value; this.Invalidate(); }
         }
 
-        /// <summary>
-        /// 窗口背景水印
-        /// </summary>
-        public Image ndGuiWatermark
+        protected override void OnTextChanged(EventArgs e)
         {
-            get { return m_GuiWatermark; }
-            set { m_GuiWatermark = value; }
-        }
-
-        /// <summary>
-        /// 背景图片的切割位置（Width1,Height1,Width2,Height2）
-        /// </summary>
-        [Category("PriviZo 属性"), Description("背景图片的切割位置（Width1,Height1,Width2,Height2）")]
-        public string ndSplit
-        {
-            // The string is parsed on set and rebuilt on get. A value that does not give four
-            // integers, such as "3,3", stores zeros, so reading it back returns "0,0,0,0".
-            get { return m_Split.GetString; }
-            set { m_Split = new ndGuiSplitStructure(value); }
-        }
-
-        /// <summary>
-        /// 页头图标位置。仅在设置了ndGuiTitlemark属性的Image后有效
-        /// </summary>
-        public Point ndGuiTitlemarkLocation
-        {
-            get { return m_GuiTitlemarkLocation; }
-            set { m_GuiTitlemarkLocation = value; }
-        }
-
-        /// <summary>
-        /// 水印位置。仅在设置了ndGuiWatermark属性的Image后有效
-        /// </summary>
-        public Point ndGuiWatermarkLocation
-        {
-            get { return m_GuiWatermarkLocation; }
-            set { m_GuiWatermarkLocation = value; }
-        }
-
-        /// <summary>
-        /// Invalidating the whole form on every resize makes the skinned background repaint at the
-        /// new size instead of keeping stale areas.
-        /// </summary>
-        private void MainForm_Resize(object sender, EventArgs e)
-        {
+            base.OnTextChanged(e);
             this.Invalidate();
         }
 
-        /// <summary>
-        /// Empty hook for subclasses to override.
-        /// </summary>
-        protected virtual void InitControls()
+        protected override void OnPaint(PaintEventArgs e)
         {
-
+            base.OnPaint(e);
+            // ContentAlignment's bits: 0x007 top, 0x070 middle, 0x700 bottom; 0x111 left,
+            // 0x222 center, 0x444 right.
+            int align = (int)m_FormTextAlign;
+            TextFormatFlags flags = TextFormatFlags.SingleLine | TextFormatFlags.EndEllipsis;
+            if ((align & 0x222) != 0) flags |= TextFormatFlags.HorizontalCenter;
+            else if ((align & 0x444) != 0) flags |= TextFormatFlags.Right;
+            if ((align & 0x070) != 0) flags |= TextFormatFlags.VerticalCenter;
+            else if ((align & 0x700) != 0) flags |= TextFormatFlags.Bottom;
+            TextRenderer.DrawText(e.Graphics, this.Text, this.Font, new Rectangle(8, 0, this.ClientSize.Width - 16, TitleHeight), this.ForeColor, flags);
         }
 
-        protected virtual void SetInterface()
-        {
-
-        }
-
-        Point m_MousePoint = new Point(0, 0);
-
-        bool m_MouseDown = false;
-
-        Image m_GuiBackground = null;
-
-        Image m_GuiTitlemark = null;
-
-        Image m_GuiWatermark = null;
-
-        /// <summary>
-        /// All zeros is also what the string constructor of ndGuiSplitStructure falls back to on
-        /// bad input.
-        /// </summary>
-        ndGuiSplitStructure m_Split = new ndGuiSplitStructure(0, 0, 0, 0);
-
-        Point m_GuiTitlemarkLocation = new Point(0, 0);
-
-        Point m_GuiWatermarkLocation = new Point(0, 0);
+        ContentAlignment m_FormTextAlign = ContentAlignment.MiddleLeft;
     }
 }

@@ -149,6 +149,16 @@ namespace SymbianDevice.Properties
             get { return (global::System.Drawing.Bitmap)ResourceManager.GetObject("SelectNone", resourceCulture); }
         }
 
+        internal static global::System.Drawing.Bitmap Statue_Connect
+        {
+            get { return (global::System.Drawing.Bitmap)ResourceManager.GetObject("Statue_Connect", resourceCulture); }
+        }
+
+        internal static global::System.Drawing.Bitmap Symbian_Backup_finish
+        {
+            get { return (global::System.Drawing.Bitmap)ResourceManager.GetObject("Symbian_Backup_finish", resourceCulture); }
+        }
+
         internal static global::System.Drawing.Bitmap wm_background_white
         {
             get { return (global::System.Drawing.Bitmap)ResourceManager.GetObject("wm_background_white", resourceCulture); }

@@ -490,7 +490,7 @@ namespace PriviZo.Windows.Controls
                 }
             }
             Size text = TextRenderer.MeasureText(m_Text, this.Font);
-            TextRenderer.DrawText(e.Graphics, m_Text, this.Font, Align(new Rectangle(Point.Empty, text), bounds, m_TextAlign), m_TextColor);
+            TextRenderer.DrawText(e.Graphics, m_Text, this.Font, Align(new Rectangle(Point.Empty, text), bounds, m_TextAlign), this.Enabled ? m_TextColor : SystemColors.GrayText);
             if (m_ToolTipShowOnButton && m_ToolTip.Length > 0)
             {
                 TextRenderer.DrawText(e.Graphics, m_ToolTip, m_ToolTipFont, Rectangle.FromLTRB(bounds.Left, bounds.Top + bounds.Height / 2 + text.Height / 2, bounds.Right, bounds.Bottom),
