@@ -17,6 +17,10 @@ namespace OpenScreen
         private static readonly Dictionary<string, Func<iPhoneInterface, ResourceInterface, Form>> Screens = new Dictionary<string, Func<iPhoneInterface, ResourceInterface, Form>>
         {
             { "RssNews", (iphone, resource) => new CalsaDex.Functions.RssNews.RssNews(iphone, resource) },
+            // A plug-in of Dlls/ (its .dll.config maps ConnAPI beside it), given the sample export folder.
+            { "SymbianImportForm", (iphone, resource) => (Form)Activator.CreateInstance(
+                System.Reflection.Assembly.LoadFrom(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dlls", "SymbianDevice.dll")).GetType("SymbianDevice.SymbianImportForm"),
+                Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "SampleExport"), resource.Language.CurrentLanguage.LangFile) },
         };
 
         [STAThread]
