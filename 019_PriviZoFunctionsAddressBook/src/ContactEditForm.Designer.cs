@@ -27,6 +27,17 @@ namespace PriviZo.Functions.AddressBook
         private Label lblRing;
         private ComboBox ddlRing;
         private FadeButton ndBtnFavorite;
+        private PictureBox ndPbox_Photo;
+        private FadeButton btn_addImage;
+        private FadeButton nd_btn_Edit;
+        private TextBox txtFirstName;
+        private TextBox txtLastName;
+        private TextBox txtCompany;
+        private TextBox txtRemark;
+        private ContactItem itemMainTel;
+        private ContactItem itemMobile;
+        private ContactItem itemHomeTel;
+        private ContactItem itemWorkTel;
         
         #region 组件设计器生成的代码
 	    /// <summary>
@@ -67,6 +78,17 @@ namespace PriviZo.Functions.AddressBook
 			this.lblRing = new System.Windows.Forms.Label();
 			this.ddlRing = new System.Windows.Forms.ComboBox();
 			this.ndBtnFavorite = new GDIControlLib.Controls.FadeButton();
+			this.ndPbox_Photo = new System.Windows.Forms.PictureBox();
+			this.btn_addImage = new GDIControlLib.Controls.FadeButton();
+			this.nd_btn_Edit = new GDIControlLib.Controls.FadeButton();
+			this.txtFirstName = new System.Windows.Forms.TextBox();
+			this.txtLastName = new System.Windows.Forms.TextBox();
+			this.txtCompany = new System.Windows.Forms.TextBox();
+			this.txtRemark = new System.Windows.Forms.TextBox();
+			this.itemMainTel = new PriviZo.Functions.AddressBook.ContactItem();
+			this.itemMobile = new PriviZo.Functions.AddressBook.ContactItem();
+			this.itemHomeTel = new PriviZo.Functions.AddressBook.ContactItem();
+			this.itemWorkTel = new PriviZo.Functions.AddressBook.ContactItem();
 			this.tableLayoutPanel1.SuspendLayout();
 			this.SuspendLayout();
 			// 
@@ -78,22 +100,28 @@ namespace PriviZo.Functions.AddressBook
 			this.tableLayoutPanel1.ColumnCount = 2;
 			this.tableLayoutPanel1.ColumnStyles.Add(new System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50F));
 			this.tableLayoutPanel1.ColumnStyles.Add(new System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50F));
-			this.tableLayoutPanel1.Controls.Add(this.lblCompany, 1, 0);
-			this.tableLayoutPanel1.Controls.Add(this.lblLastName, 0, 1);
-			this.tableLayoutPanel1.Controls.Add(this.lblFirstName, 0, 0);
+			this.tableLayoutPanel1.Controls.Add(this.lblCompany, 0, 3);
+			this.tableLayoutPanel1.Controls.Add(this.lblLastName, 0, 2);
+			this.tableLayoutPanel1.Controls.Add(this.lblFirstName, 0, 1);
 			this.tableLayoutPanel1.Controls.Add(this.panel1, 0, 0);
 			this.tableLayoutPanel1.Controls.Add(this.panel2, 1, 0);
-			this.tableLayoutPanel1.Controls.Add(this.panel3, 0, 1);
-			this.tableLayoutPanel1.Controls.Add(this.panel4, 1, 1);
+			this.tableLayoutPanel1.Controls.Add(this.panel3, 0, 4);
+			this.tableLayoutPanel1.Controls.Add(this.panel4, 1, 4);
+			this.tableLayoutPanel1.Controls.Add(this.txtFirstName, 1, 1);
+			this.tableLayoutPanel1.Controls.Add(this.txtLastName, 1, 2);
+			this.tableLayoutPanel1.Controls.Add(this.txtCompany, 1, 3);
+			this.tableLayoutPanel1.Controls.Add(this.lblRem, 0, 5);
+			this.tableLayoutPanel1.Controls.Add(this.txtRemark, 1, 5);
 			this.tableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Top;
 			this.tableLayoutPanel1.Location = new System.Drawing.Point(0, 0);
 			this.tableLayoutPanel1.Name = "tableLayoutPanel1";
-			this.tableLayoutPanel1.RowCount = 5;
-			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50F));
-			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50F));
-			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20F));
-			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50F));
-			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 80F));
+			this.tableLayoutPanel1.RowCount = 6;
+			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 56F));
+			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 24F));
+			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 24F));
+			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 24F));
+			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 96F));
+			this.tableLayoutPanel1.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 24F));
 			this.tableLayoutPanel1.Size = new System.Drawing.Size(360, 269);
 			// 
 			// lblCompany
@@ -132,73 +160,85 @@ namespace PriviZo.Functions.AddressBook
 			// panel1
 			// 
 			this.panel1.BackColor = System.Drawing.Color.Transparent;
-			this.panel1.Dock = System.Windows.Forms.DockStyle.Top;
+			this.panel1.Dock = System.Windows.Forms.DockStyle.Fill;
 			this.panel1.Location = new System.Drawing.Point(3, 3);
 			this.panel1.Name = "panel1";
+			this.panel1.Controls.Add(this.ndPbox_Photo);
 			this.panel1.Size = new System.Drawing.Size(354, 86);
 			// 
 			// panel2
 			// 
 			this.panel2.BackColor = System.Drawing.Color.Transparent;
-			this.panel2.Dock = System.Windows.Forms.DockStyle.Top;
+			this.panel2.Dock = System.Windows.Forms.DockStyle.Fill;
 			this.panel2.Location = new System.Drawing.Point(184, 3);
 			this.panel2.Name = "panel2";
+			this.panel2.Controls.Add(this.btn_addImage);
+			this.panel2.Controls.Add(this.nd_btn_Edit);
+			this.panel2.Controls.Add(this.ndBtnFavorite);
 			this.panel2.Size = new System.Drawing.Size(172, 86);
 			// 
 			// panel3
 			// 
 			this.panel3.BackColor = System.Drawing.Color.Transparent;
-			this.panel3.Dock = System.Windows.Forms.DockStyle.Top;
+			this.panel3.Dock = System.Windows.Forms.DockStyle.Fill;
 			this.panel3.Location = new System.Drawing.Point(3, 95);
 			this.panel3.Name = "panel3";
+			this.panel3.Controls.Add(this.lblWorkTel);
+			this.panel3.Controls.Add(this.lblFamilyTel);
+			this.panel3.Controls.Add(this.lblMobile);
+			this.panel3.Controls.Add(this.lblMainTel);
 			this.panel3.Size = new System.Drawing.Size(172, 139);
 			// 
 			// panel4
 			// 
 			this.panel4.BackColor = System.Drawing.Color.Transparent;
-			this.panel4.Dock = System.Windows.Forms.DockStyle.Top;
+			this.panel4.Dock = System.Windows.Forms.DockStyle.Fill;
 			this.panel4.Location = new System.Drawing.Point(184, 95);
 			this.panel4.Name = "panel4";
+			this.panel4.Controls.Add(this.itemWorkTel);
+			this.panel4.Controls.Add(this.itemHomeTel);
+			this.panel4.Controls.Add(this.itemMobile);
+			this.panel4.Controls.Add(this.itemMainTel);
 			this.panel4.Size = new System.Drawing.Size(172, 139);
 			// 
 			// lblMobile
 			// 
-			this.lblMobile.AutoSize = true;
+			this.lblMobile.AutoSize = false;
 			this.lblMobile.Dock = System.Windows.Forms.DockStyle.Top;
 			this.lblMobile.Font = new System.Drawing.Font("Tahoma", 9F, System.Drawing.FontStyle.Regular);
 			this.lblMobile.Location = new System.Drawing.Point(0, 58);
 			this.lblMobile.Name = "lblMobile";
-			this.lblMobile.Size = new System.Drawing.Size(65, 15);
+			this.lblMobile.Size = new System.Drawing.Size(65, 24);
 			this.lblMobile.Text = "移动电话";
 			// 
 			// lblFamilyTel
 			// 
-			this.lblFamilyTel.AutoSize = true;
+			this.lblFamilyTel.AutoSize = false;
 			this.lblFamilyTel.Dock = System.Windows.Forms.DockStyle.Top;
 			this.lblFamilyTel.Font = new System.Drawing.Font("Tahoma", 9F, System.Drawing.FontStyle.Regular);
 			this.lblFamilyTel.Location = new System.Drawing.Point(0, 43);
 			this.lblFamilyTel.Name = "lblFamilyTel";
-			this.lblFamilyTel.Size = new System.Drawing.Size(57, 15);
+			this.lblFamilyTel.Size = new System.Drawing.Size(57, 24);
 			this.lblFamilyTel.Text = "家庭电话";
 			// 
 			// lblWorkTel
 			// 
-			this.lblWorkTel.AutoSize = true;
+			this.lblWorkTel.AutoSize = false;
 			this.lblWorkTel.Dock = System.Windows.Forms.DockStyle.Top;
 			this.lblWorkTel.Font = new System.Drawing.Font("Tahoma", 9F, System.Drawing.FontStyle.Regular);
 			this.lblWorkTel.Location = new System.Drawing.Point(0, 28);
 			this.lblWorkTel.Name = "lblWorkTel";
-			this.lblWorkTel.Size = new System.Drawing.Size(57, 15);
+			this.lblWorkTel.Size = new System.Drawing.Size(57, 24);
 			this.lblWorkTel.Text = "办公电话";
 			// 
 			// lblMainTel
 			// 
-			this.lblMainTel.AutoSize = true;
+			this.lblMainTel.AutoSize = false;
 			this.lblMainTel.Dock = System.Windows.Forms.DockStyle.Top;
 			this.lblMainTel.Font = new System.Drawing.Font("Tahoma", 9F, System.Drawing.FontStyle.Regular);
 			this.lblMainTel.Location = new System.Drawing.Point(0, 0);
 			this.lblMainTel.Name = "lblMainTel";
-			this.lblMainTel.Size = new System.Drawing.Size(57, 15);
+			this.lblMainTel.Size = new System.Drawing.Size(57, 24);
 			this.lblMainTel.Text = "主要电话";
 			// 
 			// lblRem
@@ -239,11 +279,63 @@ namespace PriviZo.Functions.AddressBook
 			this.ndBtnFavorite.ndImageMouseLeave = ((System.Drawing.Image)(resources.GetObject("ndBtnFavorite.ndImageMouseLeave")));
 			this.ndBtnFavorite.ndImageMouseLeave_920x540 = null;
 			this.ndBtnFavorite.ndText = "";
-			this.ndBtnFavorite.ndToolTipText = null;
+			this.ndBtnFavorite.ndToolTip = null;
+			this.ndBtnFavorite.Font = new System.Drawing.Font("Tahoma", 16F);
+			this.ndBtnFavorite.Location = new System.Drawing.Point(130, 4);
+			this.ndBtnFavorite.Name = "ndBtnFavorite";
 			this.ndBtnFavorite.Size = new System.Drawing.Size(45, 45);
 			this.ndBtnFavorite.MouseDown += new System.Windows.Forms.MouseEventHandler(this.ndBtnFavorite_MouseDown);
 			this.ndBtnFavorite.MouseMove += new System.Windows.Forms.MouseEventHandler(this.ndBtnFavorite_MouseMove);
 			this.ndBtnFavorite.MouseUp += new System.Windows.Forms.MouseEventHandler(this.ndBtnFavorite_MouseUp);
+			// 
+			// ndPbox_Photo
+			// 
+			this.ndPbox_Photo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
+			this.ndPbox_Photo.Dock = System.Windows.Forms.DockStyle.Left;
+			this.ndPbox_Photo.Name = "ndPbox_Photo";
+			this.ndPbox_Photo.Size = new System.Drawing.Size(54, 54);
+			this.ndPbox_Photo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
+			this.ndPbox_Photo.DoubleClick += new System.EventHandler(this.ndPbox_Photo_DoubleClick);
+			// 
+			// btn_addImage
+			// 
+			this.btn_addImage.Location = new System.Drawing.Point(4, 4);
+			this.btn_addImage.Name = "btn_addImage";
+			this.btn_addImage.Size = new System.Drawing.Size(120, 22);
+			this.btn_addImage.Click += new System.EventHandler(this.btn_addImage_Click);
+			// 
+			// nd_btn_Edit
+			// 
+			this.nd_btn_Edit.Location = new System.Drawing.Point(4, 28);
+			this.nd_btn_Edit.Name = "nd_btn_Edit";
+			this.nd_btn_Edit.Size = new System.Drawing.Size(120, 22);
+			this.nd_btn_Edit.Click += new System.EventHandler(this.nd_btn_Edit_Click);
+			// 
+			// txtFirstName, txtLastName, txtCompany, txtRemark
+			// 
+			this.txtFirstName.Dock = System.Windows.Forms.DockStyle.Fill;
+			this.txtFirstName.Name = "txtFirstName";
+			this.txtLastName.Dock = System.Windows.Forms.DockStyle.Fill;
+			this.txtLastName.Name = "txtLastName";
+			this.txtCompany.Dock = System.Windows.Forms.DockStyle.Fill;
+			this.txtCompany.Name = "txtCompany";
+			this.txtRemark.Dock = System.Windows.Forms.DockStyle.Fill;
+			this.txtRemark.Name = "txtRemark";
+			// 
+			// itemMainTel, itemMobile, itemHomeTel, itemWorkTel
+			// 
+			this.itemMainTel.Dock = System.Windows.Forms.DockStyle.Top;
+			this.itemMainTel.Name = "itemMainTel";
+			this.itemMainTel.Size = new System.Drawing.Size(180, 24);
+			this.itemMobile.Dock = System.Windows.Forms.DockStyle.Top;
+			this.itemMobile.Name = "itemMobile";
+			this.itemMobile.Size = new System.Drawing.Size(180, 24);
+			this.itemHomeTel.Dock = System.Windows.Forms.DockStyle.Top;
+			this.itemHomeTel.Name = "itemHomeTel";
+			this.itemHomeTel.Size = new System.Drawing.Size(180, 24);
+			this.itemWorkTel.Dock = System.Windows.Forms.DockStyle.Top;
+			this.itemWorkTel.Name = "itemWorkTel";
+			this.itemWorkTel.Size = new System.Drawing.Size(180, 24);
 			// 
 			// ContactEditForm
 			// 
@@ -251,13 +343,16 @@ namespace PriviZo.Functions.AddressBook
 			this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi;
 			this.AutoScroll = true;
 			this.BackgroundImage = ((System.Drawing.Image)(resources.GetObject("$this.BackgroundImage")));
-			this.ClientSize = new System.Drawing.Size(240, 294);
+			this.ClientSize = new System.Drawing.Size(360, 300);
+			this.Controls.Add(this.tableLayoutPanel1);
+			this.Controls.Add(this.lblRing);
+			this.Controls.Add(this.ddlRing);
 			this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
 			this.KeyPreview = true;
 			this.Name = "ContactEditForm";
 			this.Text = "编辑联系人";
 			this.Deactivate += new System.EventHandler(this.ndExMsgView_VisibleChanged);
-			this.Load += new System.EventHandler(this.ndExMsgView_Load);
+			this.Load += new System.EventHandler(this.ContactEditForm_Load);
 			this.KeyDown += new System.Windows.Forms.KeyEventHandler(this.ContactEditForm_KeyDown);
 			this.VisibleChanged += new System.EventHandler(this.ndExMsgView_VisibleChanged);
 			this.tableLayoutPanel1.ResumeLayout(false);

@@ -1,5 +1,4 @@
 using System;
-using IMobileDB;
 
 namespace PriviZo.Functions.AddressBook
 {
@@ -43,6 +42,7 @@ namespace PriviZo.Functions.AddressBook
         public string Label
         {
             get { return label; }
+            set { label = value; }
         }
 
         /// <summary>
@@ -50,7 +50,7 @@ namespace PriviZo.Functions.AddressBook
         /// </summary>
         public string Name
         {
-            // Write-only; the stored name cannot be read back through this class.
+            get { return name; }
             set { name = value; }
         }
 
@@ -70,12 +70,12 @@ namespace PriviZo.Functions.AddressBook
         }
 
         /// <summary>
-        /// Read-only, and nothing in this class sets it, so it stays null unless assigned inside
-        /// the class.
+        /// The label as shown.
         /// </summary>
         public string LabelText
         {
             get { return labelText; }
+            set { labelText = value; }
         }
     }
 }

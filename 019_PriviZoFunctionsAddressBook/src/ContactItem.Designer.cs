@@ -9,6 +9,10 @@ namespace PriviZo.Functions.AddressBook
         /// </summary>
         private System.ComponentModel.IContainer components = null;
         private System.Windows.Forms.TableLayoutPanel tlp_Container;
+        private GDIControlLib.Controls.FadeButton ndBtnDelete;
+        private GDIControlLib.Controls.FadeButton ndBtnLabel;
+        private GDIControlLib.Controls.FadeButton ndBtnEx;
+        private System.Windows.Forms.TextBox txtValue;
 
         #region 组件设计器生成的代码
 
@@ -19,6 +23,10 @@ namespace PriviZo.Functions.AddressBook
         private void InitializeComponent()
         {
             this.tlp_Container = new System.Windows.Forms.TableLayoutPanel();
+            this.ndBtnDelete = new GDIControlLib.Controls.FadeButton();
+            this.ndBtnLabel = new GDIControlLib.Controls.FadeButton();
+            this.ndBtnEx = new GDIControlLib.Controls.FadeButton();
+            this.txtValue = new System.Windows.Forms.TextBox();
             this.SuspendLayout();
             // 
             // tlp_Container
@@ -35,6 +43,34 @@ namespace PriviZo.Functions.AddressBook
             this.tlp_Container.RowStyles.Add(new System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100F));
             this.tlp_Container.Size = new System.Drawing.Size(180, 20);
             this.tlp_Container.TabIndex = 0;
+            this.tlp_Container.Controls.Add(this.ndBtnLabel, 0, 0);
+            this.tlp_Container.Controls.Add(this.txtValue, 1, 0);
+            this.tlp_Container.Controls.Add(this.ndBtnEx, 2, 0);
+            // 
+            // ndBtnDelete
+            // 
+            this.ndBtnDelete.Dock = System.Windows.Forms.DockStyle.Left;
+            this.ndBtnDelete.Name = "ndBtnDelete";
+            this.ndBtnDelete.Size = new System.Drawing.Size(18, 20);
+            // 
+            // ndBtnLabel
+            // 
+            this.ndBtnLabel.Dock = System.Windows.Forms.DockStyle.Fill;
+            this.ndBtnLabel.Margin = new System.Windows.Forms.Padding(0);
+            this.ndBtnLabel.Name = "ndBtnLabel";
+            this.ndBtnLabel.ndTextAlign = System.Drawing.ContentAlignment.MiddleLeft;
+            // 
+            // txtValue
+            // 
+            this.txtValue.Dock = System.Windows.Forms.DockStyle.Fill;
+            this.txtValue.Margin = new System.Windows.Forms.Padding(0);
+            this.txtValue.Name = "txtValue";
+            // 
+            // ndBtnEx
+            // 
+            this.ndBtnEx.Dock = System.Windows.Forms.DockStyle.Fill;
+            this.ndBtnEx.Margin = new System.Windows.Forms.Padding(0);
+            this.ndBtnEx.Name = "ndBtnEx";
             // 
             // ContactItem
             // 
@@ -43,6 +79,7 @@ namespace PriviZo.Functions.AddressBook
             this.AutoScroll = true;
             this.BackColor = System.Drawing.Color.Transparent;
             this.Controls.Add(this.tlp_Container);
+            this.Controls.Add(this.ndBtnDelete);
             this.Name = "ContactItem";
             this.ResumeLayout(false);
 

@@ -250,14 +250,13 @@ namespace PriviZo.Functions.AddressBook
         }
 
         /// <summary>
-        /// Hides Control.Text with its own auto-property, so a value set here does not reach the
-        /// base Text.
+        /// Hides Control.Text: the value shown and edited in the row's box.
         /// </summary>
         [Category("ContactItem")]
         public new string Text
         {
-            get;
-            set;
+            get { return txtValue.Text; }
+            set { txtValue.Text = value; }
         }
 
         public event EventHandler BtnDeleteClick;
@@ -268,5 +267,33 @@ namespace PriviZo.Functions.AddressBook
         /// notifications.
         /// </summary>
         public new event EventHandler TextChanged;
+
+        /// <summary>
+        /// Raises the row's events, with the row as sender, from its buttons and its box.
+        /// </summary>
+        private void InitControls()
+        {
+            ndBtnDelete.Click += delegate(object sender, EventArgs e) { if (BtnDeleteClick != null) BtnDeleteClick(this, e); };
+            ndBtnLabel.Click += delegate(object sender, EventArgs e) { if (BtnLabelClick != null) BtnLabelClick(this, e); };
+            ndBtnEx.Click += delegate(object sender, EventArgs e) { if (BtnExClick != null) BtnExClick(this, e); };
+            txtValue.TextChanged += delegate(object sender, EventArgs e) { if (TextChanged != null) TextChanged(this, e); };
+        }
+
+        /// <summary>
+        /// A row with a label key is a number the user added: it shows its label, which can be
+        /// changed, and its delete button. A row without one stands in a fixed place under a
+        /// caption of its form and shows neither.
+        /// </summary>
+        protected override void OnLayout(LayoutEventArgs e)
+        {
+            bool free = !string.IsNullOrEmpty(labelKey);
+            ndBtnLabel.Visible = ndBtnDelete.Visible = free;
+            float width = free ? 30F : 0F;
+            if (tlp_Container.ColumnStyles[0].Width != width)
+            {
+                tlp_Container.ColumnStyles[0].Width = width;
+            }
+            base.OnLayout(e);
+        }
     }
 }

@@ -1,7 +1,3 @@
-using IMobileDB.IM;
-using ndFunctions;
-using IMobileDB;
-
 namespace PriviZo.Functions.AddressBook
 {
     /// <summary>

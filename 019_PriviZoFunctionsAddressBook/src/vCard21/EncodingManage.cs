@@ -1,5 +1,4 @@
 using PriviZo.Functions.AddressBook.vCard21;
-using ndUtility;
 
 namespace PriviZo.Functions.AddressBook.vCard21
 {

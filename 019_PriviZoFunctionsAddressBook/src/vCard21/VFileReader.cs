@@ -1,7 +1,5 @@
 using PriviZo.Functions.AddressBook.vCard21;
 
-using ndFunctions;
-using ndPublicVariable;
 
 
 namespace PriviZo.Functions.AddressBook.vCard21
