@@ -1,12 +1,7 @@
-using ndForms;
-using ndTools;
 using System.Drawing;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using System.Net.NetworkInformation;
-using iPhoneDB;
-using ndUtility;
-using ndFunctions;
 namespace PriviZo.Functions.CallShow
 {
     /// <summary>

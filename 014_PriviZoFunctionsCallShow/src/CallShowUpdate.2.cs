@@ -6,13 +6,7 @@ using System.Drawing;
 using System.Drawing.Imaging;
 
 
-using iPhone.DB;
-using iPhone.Net;
-using iPhone.Net.Xml;
-using iPhone.Function;
 
-using iPhone.DB.SQLite;
-using iPhone.DB.Utility;
 
 using System.Net.NetworkInformation;
 using System.Security.Cryptography;
