@@ -158,6 +158,8 @@ namespace Backend.Tests
         /// <summary>Types the file's name into the file dialog when it opens, and opens it.</summary>
         private static void ChooseInFileDialog(string file)
         {
+            // Mono's dialog starts in its last folder, else the desktop, and stops on a message box where that is missing.
+            Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory));
             Wizards.CloseWhenOpen("DialogForm", dialog =>
             {
                 All(dialog).OfType<ComboBox>().First(c => c.DropDownStyle == ComboBoxStyle.DropDown).Text = file;
