@@ -7,6 +7,7 @@ using System.Data;
 using System.Diagnostics;
 using System.IO;
 using System.Text;
+using System.Threading;
 using System.Windows.Forms;
 
 
@@ -56,6 +57,17 @@ namespace CalsaDex.Functions.RssNews
                 if (StaticCheckClass.ndMobile == null)
                 {
                     StaticCheckClass.ndMobile = ndMobile;
+                    // With the phone the saved schedule starts, and each connect of the iPhone runs
+                    // the connect update on this (the UI) thread; both are joined once.
+                    SynchronizationContext ui = SynchronizationContext.Current;
+                    ndMobile.ConnectEvent += delegate(object sender, PriviZo.Mobile.iPhone.NotificationMessage args)
+                    {
+                        if (args.Message == PriviZo.Mobile.iPhone.ConnectNotificationMessage.Connected || args.Message == PriviZo.Mobile.iPhone.ConnectNotificationMessage.DeviceChanged)
+                        {
+                            ui.Post(delegate { StaticCheckClass.BeginCheck(true); }, null);
+                        }
+                    };
+                    StaticCheckClass.BeginCheck(false);
                 }
                 loadSource(true);
             }

@@ -33,9 +33,14 @@ namespace Backend.Tests
             Devices.UnplugAll();
             iphone = new iPhoneInterface();
             phone = Devices.Plug("iPhone_RSS", "Version=4.2.1");
+            InstallReader();
+            Devices.WaitFor(() => iphone.IsConnected);
+        }
+
+        private void InstallReader()
+        {
             Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(phone, ReaderApp)));
             File.WriteAllText(Path.Combine(phone, ReaderApp), "<plist/>");
-            Devices.WaitFor(() => iphone.IsConnected);
         }
 
         private RssNews Open()
@@ -187,6 +192,29 @@ namespace Backend.Tests
             Assert.All(new[] { "cbLoadImage", "cbFirstUpdate", "cbDeleteUnBooked", "cbDeleteNews" }, box => Assert.True(Wizards.Field<CheckBox>(again, box).Checked));
             Wizards.Field<RadioButton>(again, "rbUpdateByUser").Checked = true;
             Wizards.Click(Wizards.Field<Control>(again, "btnOK"));    // back to updates by hand: no timer is left
+        }
+
+        [Fact]
+        public void APlugInOfTheiPhoneUpdatesWhenTheSettingsAskForIt()
+        {
+            new RssSettingUtility { HaveRemindSet = true, FirstUpdate = true }.saveIni();
+            using (Feed server = new Feed("<rss version=\"2.0\"><channel><title>T</title><item><title>Plugged</title><description>x</description></item></channel></rss>"))
+            {
+                Sites sites = new BookedChannelManage().loadSite();
+                ChannelCollection mine = new ChannelCollection { Site = "Mine" };
+                mine.Add(new Channel { Title = "Local", Link = server.Url, IsChecked = true });
+                sites.Add(mine);
+                new BookedChannelManage().saveSite(sites);
+                RssNews form = Open();
+                form.Close();
+
+                Devices.Unplug("iPhone_RSS");
+                Devices.WaitFor(() => iphone.CurrentConnectedDevice == null);
+                Devices.Plug("iPhone_RSS", "Version=4.2.1");
+                InstallReader();    // before the connect update, which waits for the UI thread
+                string folder = Path.Combine(phone, "private/var/root/Media/EBooks/CalsaDex/Mine/Local");
+                Devices.WaitFor(() => Directory.Exists(folder) && Directory.GetFiles(folder, "Plugged(*).html").Length == 1);
+            }
         }
 
         [Fact]
