@@ -3,8 +3,7 @@ using System;
 namespace PriviZo.Mobile.iPhone{
     public partial class iPhoneCommonPath{
         /// <summary>
-        /// Only a null check guards this; Books_Folder dereferences it without one, so a null
-        /// device throws there.
+        /// May be null; each use checks it first.
         /// </summary>
         private iDevice iphone;
         private bool isiPad;
@@ -345,10 +344,10 @@ namespace PriviZo.Mobile.iPhone{
 
         /// <summary>
         /// Only the exact type "iPhone3,1" gets the EBooks folder; every other type, including
-        /// later iPhone3 variants, gets Books.
+        /// later iPhone3 variants and no device, gets Books.
         /// </summary>
         public String Books_Folder {
-            get { return this.iphone.DeviceType.Equals("iPhone3,1") ? "/private/var/root/Media/EBooks" : "/private/var/root/Media/Books"; }
+            get { return this.iphone != null && this.iphone.DeviceType.Equals("iPhone3,1") ? "/private/var/root/Media/EBooks" : "/private/var/root/Media/Books"; }
         }
 
         public String Books_History {

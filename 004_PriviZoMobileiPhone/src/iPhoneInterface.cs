@@ -153,9 +153,9 @@ namespace PriviZo.Mobile.iPhone{
 					resolution.Height = 480;
 				} else {
 
-					// Only iPhone3,1 on a firmware string containing "4." gets 960x640; on other
-					// firmware it falls into the next branch and gets 320x480.
-					if ((devicetype.Equals("iPhone3,1") && softrever.Contains("4."))) {
+					// Only iPhone3,1 on firmware 4 or later gets 960x640; on older firmware it falls
+					// into the next branch and gets 320x480.
+					if ((devicetype.Equals("iPhone3,1") && IPhoneService.API.IDevice.VersionMapping(softrever) >= 400)) {
 						resolution.Width = 960;
 						resolution.Height = 640;
 

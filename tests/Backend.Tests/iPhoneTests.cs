@@ -20,11 +20,12 @@ namespace Backend.Tests
         [Fact]
         public void ConnectedPhoneIsSeenWithItsValues()
         {
-            Devices.Plug("iPhone_A100", "Name=Test phone", "Version=4.2.1", "DeviceType=iPhone3,1");
+            Devices.Plug("iPhone_A100", "Name=Test phone", "Version=4.2.1", "DeviceType=iPhone3,1", "FirmwareVersion=5.0.1");
             Devices.WaitFor(() => iphone.IsConnected);
 
             Assert.Equal("A100", iphone.Serial);
             Assert.Equal(421, iphone.VersionNumber);
+            Assert.Equal(new System.Drawing.Size(960, 640), iphone.Resolution);
             Assert.Equal(ConnectMode.Normal, iphone.ConnectMode);
             Assert.Equal("/private/var/mobile/Library/AddressBook", iphone.CommonPath.AddressBook_Folder);
         }

@@ -14,6 +14,7 @@ namespace PriviZo.Mobile.iPhone.USB
 		//CF Property List
 
 		[DllImport ("CoreFoundation.dll", CallingConvention = CallingConvention.Cdecl)]
+		[return: MarshalAs (UnmanagedType.I1)]
 		internal static extern bool CFPropertyListIsValid (IntPtr theData, CFPropertyListFormat format);
 
 		/// <summary>

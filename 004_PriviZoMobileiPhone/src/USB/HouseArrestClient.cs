@@ -43,8 +43,7 @@ namespace PriviZo.Mobile.iPhone.USB
          private static readonly object locker = new object();
          
          /// <summary>
-         /// Double-checked creation, but the new client is returned without being stored, so
-         /// instance stays null and every call builds a fresh client.
+         /// Double-checked creation of the one shared client.
          /// </summary>
          public static HouseArrestClient GetInstance(iPhoneUSB device)
          {
@@ -56,7 +55,7 @@ namespace PriviZo.Mobile.iPhone.USB
                  {
                      if (instance == null)
                      {
-                         return new HouseArrestClient(device);
+                         instance = new HouseArrestClient(device);
                      }
                  }
              }

@@ -197,26 +197,26 @@ namespace PriviZo.Mobile.iPhone.USB
 
         #region
         //Winsock API
-        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
         internal static extern int closesocket(nint sock);
 
-        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
         internal static extern int recv(nint socketHandle, byte[] buffer, int count, SocketFlags socketFlags);
 
         /// <summary>
         /// Takes an unmanaged buffer pointer, unlike recv, so the caller has to pin or allocate the
         /// data.
         /// </summary>
-        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
         internal static extern int send(nint socketHandle, nint buffer, int count, SocketFlags socketFlags);
 
         /// <summary>
         /// Takes int and returns uint, so negative values come back as large unsigned numbers.
         /// </summary>
-        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
         internal static extern uint htonl(int hostlong);
 
-        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+        [DllImport("ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
         internal static extern uint ntohl(uint netlong);
 
         #endregion

@@ -16,9 +16,9 @@ namespace PriviZo.Mobile.iPhone.USB{
             // The device is used immediately below, so a null device throws in the constructor.
             iDevice = device;
 
-            // Any version string containing a "4" anywhere, such as "3.1.4", selects V2; all
-            // others get V1.
-            if (iDevice.Version.Contains("4")) {
+            // A major version of 4 or later, such as "4.2.1" or "5.0", selects V2; earlier ones
+            // get V1.
+            if (int.Parse(iDevice.Version.Split('.')[0]) >= 4) {
                 format = IconStateFormat.V2;
             } else {
                 format = IconStateFormat.V1;

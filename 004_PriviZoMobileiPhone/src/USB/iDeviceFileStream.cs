@@ -73,6 +73,12 @@ namespace PriviZo.Mobile.iPhone.USB
 
         public override long Position
         {
+            get
+            {
+                uint position = 0;
+                MobileDevice.AFCFileRefTell(this.m_afcHandle, this.mHandle, ref position);
+                return position;
+            }
             set
             {
                 this.Seek(value, System.IO.SeekOrigin.Begin);
