@@ -127,11 +127,10 @@ namespace S40ExportSyncGuide
 			try
 			{
 				IFormatter formatter = new BinaryFormatter();    //序列化
-				// The stream is only closed on success; if Serialize throws, the handle stays open
-				// until it is finalized.
-				Stream stream = new FileStream(file, FileMode.Create, FileAccess.Write, FileShare.None);
-				formatter.Serialize(stream, tObj);
-				stream.Close();
+				using (Stream stream = new FileStream(file, FileMode.Create, FileAccess.Write, FileShare.None))
+				{
+					formatter.Serialize(stream, tObj);
+				}
 				return true;
 			}
 			catch

@@ -70,9 +70,10 @@ namespace S40ExportSyncGuide
             try
             {
                 IFormatter formatter = new BinaryFormatter();
-                Stream stream = new FileStream(file, FileMode.Create, FileAccess.Write, FileShare.None);
-                formatter.Serialize(stream, tObj);
-                stream.Close();
+                using (Stream stream = new FileStream(file, FileMode.Create, FileAccess.Write, FileShare.None))
+                {
+                    formatter.Serialize(stream, tObj);
+                }
 
                 return true;
             }

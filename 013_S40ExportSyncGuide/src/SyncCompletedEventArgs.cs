@@ -13,6 +13,7 @@ namespace S40ExportSyncGuide
         private string text;
         public string Text
         {
+            get { return text; }
             set { text = value; }
         }
         /// <summary>
@@ -21,6 +22,7 @@ namespace S40ExportSyncGuide
         private bool isCancel;
         public bool IsCancel
         {
+            get { return isCancel; }
             set { isCancel = value; }
         }
         /// <summary>
@@ -29,6 +31,7 @@ namespace S40ExportSyncGuide
         private Exception lastErr;
         public Exception LastErr
         {
+            get { return lastErr; }
             set { lastErr = value; }
         }
         /// <summary>

@@ -13,6 +13,7 @@ namespace S40ExportSyncGuide
         private int step;
         public int Step
         {
+            get { return step; }
             set { step = value; }
         }
         /// <summary>
@@ -21,11 +22,13 @@ namespace S40ExportSyncGuide
         private int total;
         public int Total
         {
+            get { return total; }
             set { total = value; }
         }
         private bool cancel;
         public bool Cancel
         {
+            get { return cancel; }
             set { cancel = value; }
         }
         /// <summary>
@@ -34,6 +37,7 @@ namespace S40ExportSyncGuide
         private string text;
         public string Text
         {
+            get { return text; }
             set { text = value; }
         }
         /// <summary>
@@ -42,6 +46,7 @@ namespace S40ExportSyncGuide
         private bool interrupt;
         public bool Interrupt
         {
+            get { return interrupt; }
             set { interrupt = value; }
         }
 

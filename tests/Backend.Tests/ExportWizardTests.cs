@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 using Xunit;
 
@@ -21,6 +22,7 @@ namespace Backend.Tests
         public void S40WizardWaitsForThePhoneAndCancels()
         {
             string exportFolder = folder;
+            int watchers = Application.OpenForms.OfType<DriverDetchor.MSG_X>().Count();
             DialogResult result = Wizards.ConnectThenCancel<S40ExportSyncGuide.S40ExportForm>(
                 () => S40ExportSyncGuide.S40ExportForm.ShowDialog(ref exportFolder, Wizards.LangFile, S40ExportSyncGuide.PlatForm.Mac,
                     S40ExportSyncGuide.ExportOption.Contact | S40ExportSyncGuide.ExportOption.Message | S40ExportSyncGuide.ExportOption.CallHistory),
@@ -29,6 +31,7 @@ namespace Backend.Tests
             Assert.Equal(DialogResult.Cancel, result);
             Assert.True(Directory.Exists(exportFolder));
             Assert.Equal(folder, Path.GetDirectoryName(exportFolder));
+            Assert.Equal(watchers, Application.OpenForms.OfType<DriverDetchor.MSG_X>().Count());    // its driver watcher closed with it
         }
 
         [Fact]
