@@ -81,9 +81,10 @@ namespace WindowsMobile
             {
                 if (Image != null)
                 {
-                    Bitmap shot = new Bitmap(Image);
-
-                    shot.Save(path, ImageFormat.Bmp);
+                    using (Bitmap shot = new Bitmap(Image))
+                    {
+                        shot.Save(path, ImageFormat.Bmp);
+                    }
 
                     return path;
                 }
@@ -152,7 +153,8 @@ namespace WindowsMobile
             CopyStream(compressstream, z);
 
             // Image.FromStream needs its stream kept open for the image's lifetime. The clone lets
-            // the result outlive the streams closed below.
+            // the result outlive the streams closed below. The image is read from the start.
+            os.Position = 0;
             Image image = Image.FromStream(os).Clone() as Image;
 
             os.Close();

@@ -76,7 +76,8 @@ namespace WindowsMobile
 
         /// <summary>
         /// Inserts rows into a local copy of the database. It then deletes the device file and
-        /// copies the local copy back in its place.
+        /// copies the local copy back in its place. When that fails, every item is listed as
+        /// failed.
         /// </summary>
         public static StringCollection AddHistory(List<ReaderHistoryItem> addList)
         {
@@ -99,6 +100,7 @@ namespace WindowsMobile
                 {
                     try
                     {
+                        File.Copy(strUSBReaderPath, strUSBReaderPath + ".bak", true);
                         string strConn = string.Format("Data Source={0};", strUSBReaderPath);
 
                         SQLiteConnection conn = SQLiteClass.GetSQLiteConnection(strConn);
@@ -111,7 +113,7 @@ namespace WindowsMobile
                             string strSql = string.Format("insert into ReadHistory(FileName, ChapterIndex, Offset, MarkCount,BookMark,IsDelFromReadHistory,LastReadTime) values ('{0}', {1}, {2}, {3},'{4}',0,'{5}')", EscapeSql(item.FileFullPath),
                             item.Chapter,
                             item.Offset,
-                            item.bookMarkList.Count,
+                            item.bookMarkList.Count + (string.IsNullOrEmpty(item.Comment) ? 0 : 1),
                              EscapeSql(strBookMarks),
                             item.DateTime.ToString("yyyy-MM-dd HH:mm:ss"));
                             string strError = string.Empty;
@@ -126,10 +128,19 @@ namespace WindowsMobile
                             FileDevice.Delete(path);
                         }
 
-                        fileHelper.CopyToDevice(strUSBReaderPath, path);
+                        if (!fileHelper.CopyToDevice(strUSBReaderPath, path))
+                        {
+                            // The device's file is gone: put back the copy taken before the inserts.
+                            fileHelper.CopyToDevice(strUSBReaderPath + ".bak", path);
+                            throw new IOException(path);
+                        }
                     }
                     catch
                     {
+                        foreach (ReaderHistoryItem item in addList)
+                        {
+                            failedList.Add(item.FileFullPath);
+                        }
                     }
                 }
             }
