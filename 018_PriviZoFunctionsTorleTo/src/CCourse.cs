@@ -31,7 +31,7 @@ namespace PriviZo.Functions.TorleTo
         /// Lessons keyed by string; a key can appear only once, so adding a duplicate key throws
         /// and setting one through the indexer replaces the lesson.
         /// </summary>
-        private Dictionary<string, CUnitInfo> m_LstUnit;
+        private Dictionary<string, CUnitInfo> m_LstUnit = new Dictionary<string, CUnitInfo>();
         private string m_ipath = string.Empty;
         private string m_CourseType = string.Empty;
         /// <summary>
@@ -222,7 +222,13 @@ namespace PriviZo.Functions.TorleTo
         /// Get-only: callers can change the lessons inside the dictionary but cannot replace the
         /// dictionary itself.
         /// </summary>
-        public Dictionary<string, CUnitInfo> LstUnit { get; }
+        public Dictionary<string, CUnitInfo> LstUnit
+        {
+            get
+            {
+                return this.m_LstUnit;
+            }
+        }
 
         public string iPath
         {

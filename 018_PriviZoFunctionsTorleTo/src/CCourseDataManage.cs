@@ -23,11 +23,17 @@ namespace PriviZo.Functions.TorleTo
         /// <summary>
         /// Courses keyed by string, so a key can appear only once.
         /// </summary>
-        private Dictionary<string, CCourse> m_LstCourse;
+        private Dictionary<string, CCourse> m_LstCourse = new Dictionary<string, CCourse>();
         private static CCourseDataManage instance;
         private static readonly object locker;
 
-        public Dictionary<string, CCourse> LstCourse { get; }
+        public Dictionary<string, CCourse> LstCourse
+        {
+            get
+            {
+                return this.m_LstCourse;
+            }
+        }
 
         /// <summary>
         /// Passes false as the fourth argument so that callers do not have to supply it.
