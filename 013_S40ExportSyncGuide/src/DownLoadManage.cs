@@ -26,8 +26,12 @@ namespace S40ExportSyncGuide
                 }
                 Reload();
             }
-            catch
-            { }
+            catch (Exception ex)
+            {
+                // Passed on, naming the database, rather than leaving a singleton without an
+                // open connection.
+                throw new System.IO.IOException("The download database " + downLoadCfgdb + " can't be opened.", ex);
+            }
         }
         public void Dispose()
         {

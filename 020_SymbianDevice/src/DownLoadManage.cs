@@ -22,8 +22,8 @@ namespace SymbianDevice
         private static readonly object locker = new object();
         private DownLoadManage()
         {
-            // Any failure during folder, database creation or reload is swallowed, leaving the
-            // singleton without an open connection.
+            // A failure during folder, database creation or reload is passed on, naming the
+            // database, rather than leaving a singleton without an open connection.
             try
             {
                 Common.CheckFolder(downLoadCfgdbdir);
@@ -38,7 +38,7 @@ namespace SymbianDevice
             }
             catch (Exception ex)
             {
-                return;
+                throw new IOException("The download database " + downLoadCfgdb + " can't be opened.", ex);
             }
         }
 

@@ -132,7 +132,8 @@ namespace SymbianDevice
 
         /// <summary>
         /// The application list comes back through ppAppInfoStructures with its count behind
-        /// pdwNumberOfAppInfoStructures; CONAFreeApplicationInfoStructures takes both values again.
+        /// pdwNumberOfAppInfoStructures; CONAFreeApplicationInfoStructures takes the count and the
+        /// array pointer itself.
         /// </summary>
         [DllImport("ConnAPI.dll", CallingConvention = CallingConvention.StdCall)]
         public static extern UInt32 CONAListApplications(
@@ -142,7 +143,7 @@ namespace SymbianDevice
             ref IntPtr ppAppInfoStructures);
 
         [DllImport("ConnAPI.dll", CallingConvention = CallingConvention.StdCall)]
-        public static extern UInt32 CONAFreeApplicationInfoStructures(UInt32 dwNumberOfAppInfoStructures, ref IntPtr ppAppInfoStructures);
+        public static extern UInt32 CONAFreeApplicationInfoStructures(UInt32 dwNumberOfAppInfoStructures, IntPtr pAppInfoStructures);
 
         [DllImport("ConnAPI.dll", CharSet = CharSet.Unicode, CallingConvention = CallingConvention.StdCall)]
         public static extern UInt32 CONAUninstallApplication(

@@ -170,11 +170,7 @@ namespace SymbianDevice
         EPbkFieldIdURL = 11, //11，	Url		
         EPbkFieldIdJobTitle = 12, //12，	职务		
         EPbkFieldIdCompanyName = 13, //13，	公司名称		
-        /// <summary>
-        /// This is 10, not 14. 14 is unused, so CompanyAddress and PostalAddress are the same
-        /// value.
-        /// </summary>
-        EPbkFieldIdCompanyAddress = 10, //10，	公司地址		
+        EPbkFieldIdCompanyAddress = 14, //14，	公司地址		
         EPbkFieldIdDTMFString = 15, //15，	电话号码，	可以被SIM支持	
         EPbkFieldIdDate = 16, //16，	日期		
         EPbkFieldIdNote = 17, //17，	常规备注的数据		
@@ -580,11 +576,9 @@ namespace SymbianDevice
         public IntPtr pstrTarget;
         public uint dwDataLength;
         /// <summary>
-        /// Marshalled as an ANSI string, unlike the wide strings elsewhere, so binary icon data can
-        /// be cut short at its first zero byte.
+        /// The icon's dwDataLength bytes, binary.
         /// </summary>
-        [MarshalAs(UnmanagedType.LPStr)]
-        public string pData;
+        public IntPtr pData;
     }
 
 

@@ -99,9 +99,10 @@ namespace SymbianDevice.Utils
             try
             {
                 DataContractSerializer serializer = new DataContractSerializer(typeof(T));
-                Stream stream = new FileStream(file, FileMode.Create, FileAccess.Write, FileShare.None);
-                serializer.WriteObject(stream, tObj);
-                stream.Close();
+                using (Stream stream = new FileStream(file, FileMode.Create, FileAccess.Write, FileShare.None))
+                {
+                    serializer.WriteObject(stream, tObj);
+                }
                 return true;
             }
             catch

@@ -15,8 +15,8 @@ namespace SymbianDevice.Utils
 
         public Win32DataReader(ref IntPtr unManagerPtr, int length)
         {
-            // When length is zero or negative nothing is copied and stream stays null. IsEnd is
-            // then true at once.
+            // When length is zero or negative nothing is copied, stream stays null and the data
+            // length is 0. IsEnd is then true at once.
             if (length > 0)
             {
                 //常规变量分配
@@ -35,7 +35,7 @@ namespace SymbianDevice.Utils
 
         public int DataLength
         {
-            get { return stream.GetLength(0); }
+            get { return streamLength; }
         }
 
         public int ReadedPosition
