@@ -79,7 +79,7 @@ namespace AndoridSyncGuide
             public Int32 cbSize;
             public System.Guid interfaceClassGuid;
             public Int32 flags;
-            public Int32 reserved;
+            public IntPtr reserved;
         }
 
         /// <summary>

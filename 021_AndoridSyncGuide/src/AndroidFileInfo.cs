@@ -82,12 +82,12 @@ namespace AndoridSyncGuide
             -rw-------    1 root     root       11864 Mon Jan 01 08:00:00 1990 nativetest2.tar
             -rw-r--r--    1 root     root      544099 2012-10-12 13:36 busybox
             */
-            r = new System.Text.RegularExpressions.Regex(@"^([\w,-]+) +(\d+) +(\w+) +(\w+) +(\d+) +(\w+\W+\d+\W+[\d,:]+) (.+)");
+            r = new System.Text.RegularExpressions.Regex(@"^([\w,-]+) +(\d+) +(\w+) +(\w+) +(\d+) +(\w+\W+\d+\W+[\d,:]+(?: \d+:\d+)?) (.+)");
         }
 
         /// <summary>
         /// Parses one line of a long file listing. Group 6 matches a date written either as a month
-        /// name or in numeric form.
+        /// name or in numeric form with its time.
         /// </summary>
         public AndroidFileInfo GetInfo(string item)
         {

@@ -18,12 +18,12 @@ namespace AndoridSyncGuide
             this.result = result;
         }
         private string localPath;
-        public string LocalPath { get; }
+        public string LocalPath { get { return localPath; } }
 
         private string remotePath;
-        public string RemotePath { get; }
+        public string RemotePath { get { return remotePath; } }
 
         private TransferResult result;
-        public TransferResult Result { set { result = value; } }
+        public TransferResult Result { get { return result; } set { result = value; } }
     }
 }

@@ -31,11 +31,11 @@ namespace AndoridSyncGuide
         /// </summary>
         internal static ChannelManager Create(AndroidDevice device)
         {
-            if (manager == null)
+            if (manager == null || manager.device.Serial != device.Serial)
             {
                 lock (syncObj)
                 {
-                    if (manager == null)
+                    if (manager == null || manager.device.Serial != device.Serial)
                     {
                         manager = new ChannelManager(device);
                     }
@@ -73,12 +73,15 @@ namespace AndoridSyncGuide
         }
 
         /// <summary>
-        /// Sets the flag and lets the instance go, so the next phone gets its own.
+        /// Sets the flag, releases the wait handle and the channels and lets the instance go, so
+        /// the next phone gets its own.
         /// </summary>
         public void Dispose()
         {
             mIsDisposed = true;
             manager = null;
+            autoLock.Close();
+            lock (channels) channels.Clear();
         }
     }
 }

@@ -64,16 +64,17 @@ namespace AndoridSyncGuide
         }
 
         /// <summary>
-        /// Returns false on any error; the stream is not closed if Serialize throws.
+        /// Returns false on any error.
         /// </summary>
         public static bool Serialize<T>(string file, T tObj)
         {
             try
             {
                 System.Runtime.Serialization.IFormatter formatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
-                System.IO.Stream stream = new System.IO.FileStream(file, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None);
-                formatter.Serialize(stream, tObj);
-                stream.Close();
+                using (System.IO.Stream stream = new System.IO.FileStream(file, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None))
+                {
+                    formatter.Serialize(stream, tObj);
+                }
 
                 return true;
             }

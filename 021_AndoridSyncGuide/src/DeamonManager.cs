@@ -26,15 +26,16 @@ namespace AndoridSyncGuide
         }
 
         /// <summary>
-        /// Double-checked lock so that only one instance is ever built.
+        /// Double-checked lock so that one instance is built for the device that asks, and kept
+        /// while the same device asks again.
         /// </summary>
         public static DeamonManager Create(AndroidDevice device)
         {
-            if (manager == null)
+            if (manager == null || manager.device.Serial != device.Serial)
             {
                 lock (syncObj)
                 {
-                    if (manager == null)
+                    if (manager == null || manager.device.Serial != device.Serial)
                     {
                         manager = new DeamonManager(device);
                     }

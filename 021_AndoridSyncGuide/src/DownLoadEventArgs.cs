@@ -36,13 +36,13 @@ namespace AndoridSyncGuide
             m_Speed = speed;
         }
 
-        public DownLoadState State { set { state = value; } }
-        public string RequestUrl { get; }
-        public string FullFilePath { get; }
-        public string FileName { get; }
-        public long Length { get; }
-        public long ReceiveLength { set { m_ReceiveLength = value; } }
-        public long Speed { set { m_Speed = value; } }
-        public bool Cancel { set { m_Cancel = value; } }
+        public DownLoadState State { get { return state; } set { state = value; } }
+        public string RequestUrl { get { return m_RequestUrl; } }
+        public string FullFilePath { get { return m_FullFilePath; } }
+        public string FileName { get { return m_FileName; } }
+        public long Length { get { return m_Length; } }
+        public long ReceiveLength { get { return m_ReceiveLength; } set { m_ReceiveLength = value; } }
+        public long Speed { get { return m_Speed; } set { m_Speed = value; } }
+        public bool Cancel { get { return m_Cancel; } set { m_Cancel = value; } }
     }
 }

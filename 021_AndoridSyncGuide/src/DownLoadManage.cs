@@ -36,8 +36,11 @@ namespace AndoridSyncGuide
                 }
                 Reload();   //读档
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                // Passed on, naming the database, rather than leaving a singleton without an
+                // open connection.
+                throw new IOException("The download database " + downLoadCfgdb + " can't be opened.", ex);
             }
 
         }

@@ -22,9 +22,9 @@ namespace AndoridSyncGuide
             this.remote = remote;
         }
 
-        public string LocalPath { set { local = value; } }
-        public string RemotePath { set { remote = value; } }
-        public bool Skip { set { skip = value; } }
-        public bool Cancel { set { cancel = value; } }
+        public string LocalPath { get { return local; } set { local = value; } }
+        public string RemotePath { get { return remote; } set { remote = value; } }
+        public bool Skip { get { return skip; } set { skip = value; } }
+        public bool Cancel { get { return cancel; } set { cancel = value; } }
     }
 }

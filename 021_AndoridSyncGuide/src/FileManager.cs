@@ -14,7 +14,7 @@ namespace AndoridSyncGuide
         #region "静态方法"
 
         /// <summary>
-        /// One shared instance per process, whichever device first calls Create.
+        /// One shared instance per process, for the device that last called Create.
         /// </summary>
         private static FileManager manager = null;
 
@@ -29,17 +29,17 @@ namespace AndoridSyncGuide
         {
             // Double-checked locking: the unlocked test skips the lock once the instance exists,
             // and the second test stops two threads from both building one.
-            if (manager == null)
+            if (manager == null || manager.device.Serial != device.Serial)
             {
                 lock (syncObj)
                 {
-                    if (manager == null)
+                    if (manager == null || manager.device.Serial != device.Serial)
                     {
                         manager = new FileManager(device);
                     }
                 }
             }
-            // Later calls return the first instance even when they pass another device.
+            // Another device gets an instance of its own.
             return manager;
         }
         #endregion
@@ -324,9 +324,15 @@ namespace AndoridSyncGuide
             // Opens its own sync connection and always closes it, even though only one stat is
             // sent on it.
             System.Net.Sockets.Socket socket = Transfer.CreateSyncSocket(serialNumber);
-            this.Stat(socket, remoteFile);
-            socket.Shutdown(System.Net.Sockets.SocketShutdown.Both);
-            socket.Close();
+            try
+            {
+                this.Stat(socket, remoteFile);
+                socket.Shutdown(System.Net.Sockets.SocketShutdown.Both);
+            }
+            finally
+            {
+                socket.Close();
+            }
         }
 
         /// <summary>

@@ -25,14 +25,14 @@ namespace AndoridSyncGuide
             mTotalPercent = totalPercent;
         }
 
-        public string LocalPath { get; }
-        public string RemotePath { get; }
-        public int Percents { get; }
-        public int TotalPercent { get; }
-        public string Description { set { mDescription = value; } }
+        public string LocalPath { get { return mLocal; } }
+        public string RemotePath { get { return mRemote; } }
+        public int Percents { get { return mPercents; } }
+        public int TotalPercent { get { return mTotalPercent; } }
+        public string Description { get { return mDescription; } set { mDescription = value; } }
         /// <summary>
         /// Skip passes over this file only; Cancel from the base class stops the whole transfer.
         /// </summary>
-        public bool Skip { set { mSkip = value; } }
+        public bool Skip { get { return mSkip; } set { mSkip = value; } }
     }
 }

@@ -16,6 +16,13 @@ namespace AndoridSyncGuide
         public History(AndroidInterface adb)
         {
             this.adb = adb;
+            historyTable.Columns.Add("index", typeof(int));
+            historyTable.Columns.Add("visits", typeof(int));
+            historyTable.Columns.Add("date", typeof(long));
+            foreach (string column in new string[] { "id", "title", "dateString", "urlOnly", "create", "bookmark" })
+            {
+                historyTable.Columns.Add(column);
+            }
         }
         private DataTable historyTable = new DataTable();
         public DataTable HistoryTable
@@ -71,67 +78,75 @@ namespace AndoridSyncGuide
             //读取信息
             const string strSQL = "SELECT * FROM H.bookmarks WHERE bookmark = 0 ORDER BY date DESC";
 
-            using (IDataReader dr =SQLiteClass.ExecuteReader(strSQL,null))
+            try
             {
-                // The same table is refilled on every read, so rows from an earlier read never
-                // pile up.
-                historyTable.Clear();
-
-                if (dr != null)
+                using (IDataReader dr =SQLiteClass.ExecuteReader(strSQL,null))
                 {
-                    int htIndex = 1;
-                    // One "now" value in ticks is taken for the whole loop, so every row is offset
-                    // by the same amount.
-                    long dateTime = DateTime.UtcNow.ToLocalTime().Ticks;
-                    while (dr.Read())
+                    // The same table is refilled on every read, so rows from an earlier read never
+                    // pile up.
+                    historyTable.Clear();
+
+                    if (dr != null)
                     {
-                        IDataRecord item = dr;
-
-                        DataRow dtRow = historyTable.NewRow();
-                        // Display index starts at 1 and follows the date-descending order of the
-                        // query.
-                        dtRow["index"] = htIndex++;
-
-                        dtRow["visits"] = Convert.ToInt32(item["visits"]); //访问次数
-                        dtRow["id"] = item["id"].ToString();        //id标识
-
-
-                        string strurl = item["url"].ToString();      //标题
-                        // Titles longer than 20 characters are cut to 20 plus "...", so a
-                        // 25-character URL shows as 23 characters.
-                        if (strurl.Length > 20)
+                        int htIndex = 1;
+                        // One "now" value in ticks is taken for the whole loop, so every row's date is
+                        // measured from the same moment.
+                        long dateTime = DateTime.UtcNow.ToLocalTime().Ticks;
+                        while (dr.Read())
                         {
-                            strurl = strurl.Substring(0, 20) + "...";
+                            IDataRecord item = dr;
+
+                            DataRow dtRow = historyTable.NewRow();
+                            // Display index starts at 1 and follows the date-descending order of the
+                            // query.
+                            dtRow["index"] = htIndex++;
+
+                            dtRow["visits"] = Convert.ToInt32(item["visits"]); //访问次数
+                            dtRow["id"] = item["id"].ToString();        //id标识
+
+
+                            string strurl = item["url"].ToString();      //标题
+                            // Titles longer than 20 characters are cut to 20 plus "...", so a
+                            // 25-character URL shows as 23 characters.
+                            if (strurl.Length > 20)
+                            {
+                                strurl = strurl.Substring(0, 20) + "...";
+                            }
+                            dtRow["title"] = strurl;//URL
+
+
+                            // Read as unsigned, then cast to long, so a value above long.MaxValue
+                            // turns negative. The phone keeps it in milliseconds since 1970.
+                            ulong dtvalue = Convert.ToUInt64(item["date"]); //访问日期
+                            long visited = AndroidSyncBase.FromPhoneTime((long)dtvalue).Ticks;
+
+                            dtRow["dateString"] = dateTimeToString(visited);
+                            // Divided by 10,000,000, the number of ticks in one second: the visit's
+                            // time in seconds from now.
+                            dtRow["date"] = (visited - dateTime) / 10000000;
+
+
+                            // The full URL is kept here, since the title column may be cut short.
+                            dtRow["urlOnly"] = item["url"].ToString();      //标题
+                            dtRow["create"] = item["created"].ToString();       //创建时间
+                            dtRow["bookmark"] = item["bookmark"].ToString();   //是否书签
+                            historyTable.Rows.Add(dtRow);
+
                         }
-                        dtRow["title"] = strurl;//URL
-
-
-                        // Read as unsigned, then cast to long, so a value above long.MaxValue
-                        // turns negative.
-                        ulong dtvalue = Convert.ToUInt64(item["date"]); //访问日期
-
-                        dtRow["dateString"] = dateTimeToString(((long)dtvalue - dateTime));
-                        // Divided by 10,000,000, the number of ticks in one second.
-                        dtRow["date"] = ((long)dtvalue - dateTime) / 10000000;
-
-
-                        // The full URL is kept here, since the title column may be cut short.
-                        dtRow["urlOnly"] = item["url"].ToString();      //标题
-                        dtRow["create"] = item["created"].ToString();       //创建时间
-                        dtRow["bookmark"] = item["bookmark"].ToString();   //是否书签
-                        historyTable.Rows.Add(dtRow);
-
-                    }
                    
-                }
+                    }
             
                 
+                }
             }
-            //废除连结
-            string strDet = @"DETACH H";
+            finally
+            {
+                //废除连结
+                string strDet = @"DETACH H";
 
-            // Detached after reading so a later read can attach H again.
-            SQLiteClass.ExecuteNonQuery(strDet,null);
+                // Detached after reading, also after a failed one, so a later read can attach H again.
+                SQLiteClass.ExecuteNonQuery(strDet,null);
+            }
 
         }
         /// <summary>

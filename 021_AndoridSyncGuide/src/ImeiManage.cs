@@ -129,14 +129,14 @@ namespace AndoridSyncGuide
             _ImgData = imgData;
         }
 
-        public string ImeiNo { get; }
-        public string PhoneMaker { get; }
-        public string PhoneType { get; }
-        public string MakerCountry { get; }
-        public int ScreenWidth { get; }
-        public int ScreenHeight { get; }
-        public int ScreenStartX { get; }
-        public int ScreenStartY { get; }
-        public byte[] ImgData { get; }
+        public string ImeiNo { get { return _ImeiNo; } }
+        public string PhoneMaker { get { return _PhoneMaker; } }
+        public string PhoneType { get { return _PhoneType; } }
+        public string MakerCountry { get { return _MakerCountry; } }
+        public int ScreenWidth { get { return _ScreenWidth; } }
+        public int ScreenHeight { get { return _ScreenHeight; } }
+        public int ScreenStartX { get { return _ScreenStartX; } }
+        public int ScreenStartY { get { return _ScreenStartY; } }
+        public byte[] ImgData { get { return _ImgData; } }
     }
 }

@@ -16,10 +16,9 @@ namespace AndoridSyncGuide
         /// <param name="writer">序列化流</param>
         public void ToStream(ByteWriter writer)
         {
-            // The count comes first; items are written last-to-first, so FromStream rebuilds the
-            // list in reverse.
+            // The count comes first, then the items in order, as FromStream reads them.
             writer.Write(this.Count);
-            for (int i = this.Count - 1; i >= 0; i--)
+            for (int i = 0; i < this.Count; i++)
             {
                 this[i].ToStream(writer);
             }

@@ -6,6 +6,7 @@ using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using AndoridSyncGuide;
+using AndoridSyncGuide.Calendar;
 using PriviZo.Mobile.iPhone;
 using PriviZo.Windows.Forms;
 using Xunit;
@@ -111,6 +112,39 @@ namespace Backend.Tests
             Assert.Equal(new[] { "|+15550100|in|See you at noon", "|+15550100|out|OK, at the station", "|+15550111|in|Call me back" }, sms.Select(l => l.Substring(16)));
             Assert.Equal(new[] { "|+15550100|out|120", "|+15550111|in|45", "|+15550177|missed|0" }, File.ReadAllLines(Path.Combine(target, "CallHistory.dat")).Select(l => l.Substring(16)));
             Assert.Equal(new[] { "|Dentist", "2010-06-08|Holiday" }, File.ReadAllLines(Path.Combine(target, "Calendar.dat")).Select(l => l.EndsWith("Dentist") ? l.Substring(16) : l));
+        }
+
+        [Fact]
+        public void FilesComeFromThePhoneAskedForAndListsListingLinesAndPackagesReadBackRight()
+        {
+            Devices.Plug("Android_A1", "Name=first");
+            Devices.Plug("Android_B2", "Name=second");
+            Process.Start(new ProcessStartInfo(Path.Combine(Bin, "adb.exe"), "start-server") { UseShellExecute = false }).WaitForExit();
+            string local = Path.Combine(folder, "device.ini");
+            FileManager.Create(new AndroidDevice("A1", "device")).Pull("/device.ini", local);
+            Assert.Equal("Name=first", File.ReadAllText(local).Trim());
+            FileManager second = FileManager.Create(new AndroidDevice("B2", "device"));
+            second.Pull("/device.ini", local);
+            second.Dispose();
+            Assert.Equal("Name=second", File.ReadAllText(local).Trim());
+            IFileInfoAnalyzer listing = (IFileInfoAnalyzer)Activator.CreateInstance(typeof(FileManager).Assembly.GetType("AndoridSyncGuide.FileInfoAnalyzer3"), true);
+            Assert.Equal("busybox", listing.GetInfo("-rw-r--r--    1 root     root       544099 2012-10-12 13:36 busybox").Name);
+
+            StreamDataList<Reminders> reminders = new StreamDataList<Reminders> { new Reminders(1, 5), new Reminders(2, 10) };
+            byte[] written = Bytes(reminders);
+            StreamDataList<Reminders> read = new StreamDataList<Reminders>();
+            read.FromStream(new ByteReader(written));
+            Assert.Equal(written, Bytes(read));
+            DataPackage package = new DataPackage(7, reminders);
+            byte[] sent = (byte[])typeof(DataPackage).GetMethod("ToArray", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(package, null);
+            Assert.Equal(new[] { (int)package.Flag, written.Length + 4 }, new[] { BitConverter.ToInt32(sent, 4), BitConverter.ToInt32(sent, 8) });
+        }
+
+        private static byte[] Bytes(IStreamData data)
+        {
+            MemoryStream stream = new MemoryStream();
+            data.ToStream(new ByteWriter(stream));
+            return stream.ToArray();
         }
 
         [Fact]

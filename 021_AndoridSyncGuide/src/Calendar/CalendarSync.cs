@@ -30,7 +30,7 @@ namespace AndoridSyncGuide.Calendar
         /// <summary>
         /// 所有日历对象的列表
         /// </summary>
-        public List<CalendarEntity> AllCalendarEntity { get; }
+        public List<CalendarEntity> AllCalendarEntity { get { return calendars; } }
 
        #endregion
 

@@ -38,9 +38,10 @@ namespace AndoridSyncGuide.Calendar
             try
             {
                 System.Runtime.Serialization.IFormatter formatter = new BinaryFormatter();
-                System.IO.Stream stream = new System.IO.FileStream(file, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None);
-                formatter.Serialize(stream, tObj);
-                stream.Close();
+                using (System.IO.Stream stream = new System.IO.FileStream(file, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None))
+                {
+                    formatter.Serialize(stream, tObj);
+                }
                 return file;
             }
             catch
