@@ -409,9 +409,9 @@ namespace PriviZo.Functions.DataTransport
 						iPhoneImportForm.ShowDialog(tempFolder, langFile, ndMobile, ndResource, out IsBytime);
 					}
 				}
-				catch
+				catch (Exception ex)
 				{
-
+					DataTransportHelper.ShowFailure(ndResource, ex);
 				}
 			}
 			else if (this.phoneType == 1 && ndMobile.Serial == destinationSerial)
@@ -438,9 +438,9 @@ namespace PriviZo.Functions.DataTransport
 							this.ndMobile, this.ndResource, out IsBytime);
 					}
 				}
-				catch
+				catch (Exception ex)
 				{
-
+					DataTransportHelper.ShowFailure(ndResource, ex);
 				}
 			}
 			else if (this.phoneType == 3)
@@ -461,9 +461,9 @@ namespace PriviZo.Functions.DataTransport
 							this.ndMobile, this.ndResource, out IsBytime);
 					}
 				}
-				catch
+				catch (Exception ex)
 				{
-
+					DataTransportHelper.ShowFailure(ndResource, ex);
 				}
 			}
 			else if (this.phoneType == 4)
@@ -496,9 +496,9 @@ namespace PriviZo.Functions.DataTransport
 						}
 					}
 				}
-				catch
+				catch (Exception ex)
 				{
-
+					DataTransportHelper.ShowFailure(ndResource, ex);
 				}
 			}
 
@@ -552,11 +552,11 @@ namespace PriviZo.Functions.DataTransport
 
         private void picBoxPhone_Click(object sender, EventArgs e)
         {
-            // With no old phone, or only the target iPhone connected, a click falls back to manual
-            // choice. Otherwise it behaves like the confirm button.
+            // With no old phone, or only the target iPhone connected and not in recovery, a click
+            // falls back to manual choice. Otherwise it behaves like the confirm button.
             phoneType = DataTransportHelper.GetOldDeviceType(lastType).Type;
             if (phoneType == 0 
-				|| (phoneType == 1 && ndMobile.Serial == destinationSerial))
+				|| (phoneType == 1 && ndMobile.Serial == destinationSerial && ndMobile.ConnectMode != ConnectMode.Recovery))
             {
                 btnManualChoose_Click(btnManualChoose, new EventArgs());
             }

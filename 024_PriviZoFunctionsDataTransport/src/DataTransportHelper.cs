@@ -44,5 +44,13 @@ namespace PriviZo.Functions.DataTransport
 			}
 			return result;
 		}
+
+		/// <summary>
+		/// Tells the user that a move failed, and why.
+		/// </summary>
+		internal static void ShowFailure(PriviZo.Windows.Forms.ResourceInterface resource, Exception ex)
+		{
+			MessageBox.Show(ex.Message, resource.Language.GetString("Common.Message.Info"), MessageBoxButtons.OK, MessageBoxIcon.Error);
+		}
 	}
 }

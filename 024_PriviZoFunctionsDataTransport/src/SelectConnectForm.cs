@@ -244,14 +244,16 @@ namespace PriviZo.Functions.DataTransport
                     }
                 }
             }
-            catch
-            { }
+            catch (Exception ex)
+            {
+                DataTransportHelper.ShowFailure(ndResource, ex);
+            }
         }
 
         private void btn_ExportFromWM_Click(object sender, EventArgs e)
         {
             // Close and the language lookup sit outside the try here, so an exception from them is
-            // not swallowed as in the other handlers.
+            // not shown as a failed move as in the other handlers.
             this.Close();
             string language = ndResource.Language.CurrentLanguage.LangFile;
 
@@ -289,8 +291,10 @@ namespace PriviZo.Functions.DataTransport
                     }
                 }
             }
-            catch
-            { }
+            catch (Exception ex)
+            {
+                DataTransportHelper.ShowFailure(ndResource, ex);
+            }
         }
 
         private void btn_ExportFromAndroid_Click(object sender, EventArgs e)
@@ -331,8 +335,10 @@ namespace PriviZo.Functions.DataTransport
                     }
                 }
             }
-            catch
-            { }
+            catch (Exception ex)
+            {
+                DataTransportHelper.ShowFailure(ndResource, ex);
+            }
         }
 
         private void btn_ExportFromNokia_Click(object sender, EventArgs e)
@@ -360,10 +366,20 @@ namespace PriviZo.Functions.DataTransport
                                                                                         ndMobile,
                                                                                         ndResource,
                                                                                         out backup);
+
+                    if (openResult == DialogResult.OK)
+                    {
+                        if (backup)
+                        {
+                            BackupDataToWeb(strExportfolder);
+                        }
+                    }
                 }
             }
-            catch
-            { }
+            catch (Exception ex)
+            {
+                DataTransportHelper.ShowFailure(ndResource, ex);
+            }
         }
 
         private void btn_ExportFromS40_Click(object sender, EventArgs e)
@@ -398,10 +414,20 @@ namespace PriviZo.Functions.DataTransport
                                                                                         ndMobile,
                                                                                         ndResource,
                                                                                         out backup);
+
+                    if (openResult == DialogResult.OK)
+                    {
+                        if (backup)
+                        {
+                            BackupDataToWeb(strExportfolder);
+                        }
+                    }
                 }
             }
-            catch
-            { }
+            catch (Exception ex)
+            {
+                DataTransportHelper.ShowFailure(ndResource, ex);
+            }
         }
     }
 }

@@ -84,21 +84,24 @@ namespace Backend.Tests
         }
 
         [Fact]
-        public void ManualChoiceOfS40LeavesOutAnUntickedItem()
+        public void ManualChoiceOfS40LeavesOutAnUntickedItemAndBacksUpTheOthers()
         {
             Form auto = OpenAutoConnectForm();
             Wizards.Click(Wizards.Field<Control>(auto, "btnManualChoose"));
             Form select = Application.OpenForms.OfType<PriviZo.Functions.DataTransport.SelectConnectForm>().Single();
             PlugS40WithData();
+            string backup = EmptyWebBackup();
 
             AnswerS40Wizard(new[] { 1 });    // the messages
-            Func<string> moved = Wizards.CloseWhenOpen("iPhoneImportForm");
+            Func<string> moved = Wizards.CloseWhenOpen("iPhoneImportForm", BackUp);
             Wizards.Click(Wizards.Field<Control>(select, "btn_ExportFromS40"));
 
             Assert.Contains("Contact", moved());
             Assert.True(File.Exists(TargetData(S40Items[0])));
             Assert.True(File.Exists(TargetData("CallHistory.dat")));
             Assert.False(File.Exists(TargetData("SMS.dat")));
+            string uploaded = Directory.GetDirectories(backup).Single();
+            Assert.Equal("CallHistory.dat of the S40 phone", File.ReadAllText(Path.Combine(uploaded, "ItemCallHistory", "CallHistory.dat")));
         }
 
         [Fact]

@@ -106,6 +106,21 @@ namespace Backend.Tests
             }
         }
 
+        /// <summary>The web backup's folder, emptied.</summary>
+        private static string EmptyWebBackup()
+        {
+            string backup = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WebBackup");
+            if (Directory.Exists(backup)) Directory.Delete(backup, true);
+            return backup;
+        }
+
+        /// <summary>Answers the import wizard: back up to the web too, and OK.</summary>
+        private static void BackUp(Form import)
+        {
+            import.Controls.OfType<CheckBox>().Single().Checked = true;
+            import.DialogResult = DialogResult.OK;
+        }
+
         [Fact]
         public void ManualChoiceMovesAWindowsMobilePhonesDataAndBacksItUp()
         {
@@ -116,14 +131,9 @@ namespace Backend.Tests
             Directory.CreateDirectory(Path.Combine(wm, "Data"));
             File.WriteAllText(Path.Combine(wm, "Data", "Note.dat"), "buy milk");
             File.WriteAllText(Path.Combine(wm, "Data", "Calendar.dat"), "2010-01-02|dentist");
-            string backup = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WebBackup");
-            if (Directory.Exists(backup)) Directory.Delete(backup, true);
+            string backup = EmptyWebBackup();
 
-            Func<string> moved = Wizards.CloseWhenOpen("iPhoneImportForm", f =>
-            {
-                f.Controls.OfType<CheckBox>().Single().Checked = true;
-                f.DialogResult = DialogResult.OK;
-            });
+            Func<string> moved = Wizards.CloseWhenOpen("iPhoneImportForm", BackUp);
             Wizards.Click(Wizards.Field<Control>(select, "btn_ExportFromWM"));
 
             Assert.Contains("Note.dat", moved());
@@ -131,6 +141,24 @@ namespace Backend.Tests
             string uploaded = Directory.GetDirectories(backup).Single();
             Assert.Equal("buy milk", File.ReadAllText(Path.Combine(uploaded, "ItemNote", "Note.dat")));
             Assert.Equal("2010-01-02|dentist", File.ReadAllText(Path.Combine(uploaded, "ItemCalendar", "Calendar.dat")));
+        }
+
+        [Fact]
+        public void ManualChoiceMovesAnS60PhonesDataAndBacksItUp()
+        {
+            Form auto = OpenAutoConnectForm();
+            Wizards.Click(Wizards.Field<Control>(auto, "btnManualChoose"));
+            Form select = Application.OpenForms.OfType<PriviZo.Functions.DataTransport.SelectConnectForm>().Single();
+            string s60 = Devices.PlugS60("S60_N95");
+            string backup = EmptyWebBackup();
+
+            Wizards.Drive<SymbianDevice.SymbianExportForm>(f => Wizards.ClickOn(f, "pnlChooseFuncItem", "btnNext"), f => Wizards.ClickOn(f, "pnlExportProgress", "btnNext"));
+            Func<string> moved = Wizards.CloseWhenOpen("iPhoneImportForm", BackUp);
+            Wizards.Click(Wizards.Field<Control>(select, "btn_ExportFromNokia"));
+
+            Assert.Contains("Calendar.dat", moved());
+            string uploaded = Directory.GetDirectories(backup).Single();
+            Assert.Equal(File.ReadAllText(Path.Combine(s60, "Data", "SMS.dat")), File.ReadAllText(Path.Combine(uploaded, "ItemSMS", "SMS.dat")));
         }
 
         [Fact]
@@ -143,6 +171,8 @@ namespace Backend.Tests
             Assert.Equal(resource.Language.GetString("DataTransport.Message.NoPhone"), message());
             Assert.False(form.IsDisposed);
             form.Close();
+            Delegate connect = Wizards.Field<Delegate>(iphone, "ConnectEvent");    // the closed form no longer listens
+            Assert.DoesNotContain(form, connect == null ? new object[0] : connect.GetInvocationList().Select(d => d.Target));
         }
     }
 }
