@@ -71,9 +71,11 @@ namespace CalsaDex.Functions.RssNews
                 }
                 loadSource(true);
             }
-            catch
+            catch (Exception ex)
             {
-
+                // Without its sites the module can't work: it says why and closes.
+                MessageBox.Show(ex.Message, ndResource.Language.GetString("Common.Message.Info"), MessageBoxButtons.OK, MessageBoxIcon.Error);
+                Close();
             }
         }
 
@@ -419,7 +421,7 @@ namespace CalsaDex.Functions.RssNews
             {
                 // Answering No skips the save but still goes on to the download, and the changes
                 // stay marked unsaved.
-                DialogResult diagResult1 = MessageBox.Show(ndResource.Language.GetString("RssNews.Message.IsSaveAndUpdate"), ndResource.Language.GetString("Common.Message.Info"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button3);
+                DialogResult diagResult1 = MessageBox.Show(ndResource.Language.GetString("RssNews.Message.IsSaveAndUpdate"), ndResource.Language.GetString("Common.Message.Info"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1);
                 if (diagResult1 == DialogResult.Yes)
                 {
                     bcManage.saveSite(sites);
@@ -529,11 +531,13 @@ namespace CalsaDex.Functions.RssNews
             if (currentChannels != null && lvChannel.SelectedItems.Count > 0)
             {
                 string url = ((RssUtility.Channel)lvChannel.SelectedItems[0].Tag).Link;
-                Process p = new System.Diagnostics.Process();
-                // The URL is wrapped in quotes and any quote inside it becomes %22, so it always
-                // reaches the browser as one argument. A null link becomes an empty string.
-                p.StartInfo = new ProcessStartInfo(Environment.OSVersion.Platform == PlatformID.Unix ? "xdg-open" : "iexplore.exe", "\"" + (url ?? string.Empty).Replace("\"", "%22") + "\"");
-                p.Start();
+                using (Process p = new System.Diagnostics.Process())
+                {
+                    // The URL is wrapped in quotes and any quote inside it becomes %22, so it always
+                    // reaches the browser as one argument. A null link becomes an empty string.
+                    p.StartInfo = new ProcessStartInfo(Environment.OSVersion.Platform == PlatformID.Unix ? "xdg-open" : "iexplore.exe", "\"" + (url ?? string.Empty).Replace("\"", "%22") + "\"");
+                    p.Start();
+                }
             }
         }
 

@@ -89,24 +89,31 @@ namespace Backend.Tests
             SelectMyRss(form);
             FillChannelDialog("Local", "http://127.0.0.1:1/a.xml");
             Handler(form, "btnAddChannel_Click");
+            form.RefreshDataTime();    // as a finished download does, with the new channel not saved yet
             Answer(DialogResult.No);
             Handler(form, "btnSave_Click");
             Channel added = SavedMyRss().Single();
             Assert.Equal(new[] { "Local", "http://127.0.0.1:1/a.xml" }, new[] { added.Title, added.Link });
             Assert.True(added.IsChecked);
 
+            FillChannelDialog("Other", "http://127.0.0.1:1/c.xml");
+            Handler(form, "btnAddChannel_Click");
+            ListView lvChannel = Wizards.Field<ListView>(form, "lvChannel");
+            lvChannel.Items[0].Selected = true;
             FillChannelDialog("Town", "http://127.0.0.1:1/b.xml");
             Handler(form, "btnEditChannel_Click");
-            Assert.Equal("Town", Wizards.Field<ListView>(form, "lvChannel").Items[0].Text);
+            Assert.Equal("Town", lvChannel.Items[0].Text);
+            Assert.True(lvChannel.Items[0].Selected);    // the edited channel stays selected
             Answer(DialogResult.No);
             Handler(form, "btnSave_Click");
-            Assert.Equal(new[] { "Town", "http://127.0.0.1:1/b.xml" }, SavedMyRss().Select(c => new[] { c.Title, c.Link }).Single());
+            Assert.Equal(new[] { "Town", "http://127.0.0.1:1/b.xml" }, SavedMyRss().Select(c => new[] { c.Title, c.Link }).First());
 
             Answer(DialogResult.Yes);
             Handler(form, "btnRemoveChannel_Click");
+            Assert.True(Wizards.Field<bool>(form, "isNeedSave"));    // a removal is a change to save
             Answer(DialogResult.No);
             Handler(form, "btnSave_Click");
-            Assert.Empty(SavedMyRss());
+            Assert.Equal("Other", SavedMyRss().Single().Title);
             form.Close();
         }
 
