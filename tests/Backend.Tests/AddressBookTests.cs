@@ -74,6 +74,11 @@ namespace Backend.Tests
                 form.BeginEditCallback = (sender, e) => { calls.Add("begin " + ((Control)sender).Text); e.Cancel = cancel; };
                 form.DataSourceChangedCallback = (sender, e) => calls.Add("changed " + ((Control)sender).Text);
                 TextBox firstName = Wizards.Field<TextBox>(form, "txtFirstName");
+                // Each field's label stands in the first column, in its box's row.
+                TableLayoutPanel table = Wizards.Field<TableLayoutPanel>(form, "tableLayoutPanel1");
+                Func<string, TableLayoutPanelCellPosition> cell = name => table.GetPositionFromControl(Wizards.Field<Control>(form, name));
+                Assert.Equal(new[] { cell("txtFirstName").Row, cell("txtLastName").Row, cell("txtCompany").Row },
+                    new[] { cell("lblFirstName"), cell("lblLastName"), cell("lblCompany") }.Select(c => c.Column == 0 ? c.Row : -1));
 
                 firstName.Text = "Bob";
                 Assert.True(form.IsEditing);
