@@ -86,9 +86,7 @@ namespace Backend.Tests
         [Fact]
         public void ManualChoiceOfS40LeavesOutAnUntickedItemAndBacksUpTheOthers()
         {
-            Form auto = OpenAutoConnectForm();
-            Wizards.Click(Wizards.Field<Control>(auto, "btnManualChoose"));
-            Form select = Application.OpenForms.OfType<PriviZo.Functions.DataTransport.SelectConnectForm>().Single();
+            Form select = OpenManualChoice();
             PlugS40WithData();
             string backup = EmptyWebBackup();
 

@@ -42,6 +42,13 @@ namespace Backend.Tests
             return form;
         }
 
+        /// <summary>Opens the move and chooses the old phone by hand; hands back the choice window.</summary>
+        private Form OpenManualChoice()
+        {
+            Wizards.Click(Wizards.Field<Control>(OpenAutoConnectForm(), "btnManualChoose"));
+            return Application.OpenForms.OfType<PriviZo.Functions.DataTransport.SelectConnectForm>().Single();
+        }
+
         [Fact]
         public void OldDeviceTypeFindsEachKindAndPrefersTheLastOne()
         {
@@ -124,9 +131,7 @@ namespace Backend.Tests
         [Fact]
         public void ManualChoiceMovesAWindowsMobilePhonesDataAndBacksItUp()
         {
-            Form auto = OpenAutoConnectForm();
-            Wizards.Click(Wizards.Field<Control>(auto, "btnManualChoose"));
-            Form select = Application.OpenForms.OfType<PriviZo.Functions.DataTransport.SelectConnectForm>().Single();
+            Form select = OpenManualChoice();
             string wm = Devices.Plug("WM_W1");
             Directory.CreateDirectory(Path.Combine(wm, "Data"));
             File.WriteAllText(Path.Combine(wm, "Data", "Note.dat"), "buy milk");
@@ -146,9 +151,7 @@ namespace Backend.Tests
         [Fact]
         public void ManualChoiceMovesAnS60PhonesDataAndBacksItUp()
         {
-            Form auto = OpenAutoConnectForm();
-            Wizards.Click(Wizards.Field<Control>(auto, "btnManualChoose"));
-            Form select = Application.OpenForms.OfType<PriviZo.Functions.DataTransport.SelectConnectForm>().Single();
+            Form select = OpenManualChoice();
             string s60 = Devices.PlugS60("S60_N95");
             string backup = EmptyWebBackup();
 
