@@ -17,8 +17,7 @@ namespace PriviZo.Mobile.iPhone
         /// </summary>
         public static bool Contains(string Key)
         {
-            bool b = mcolLanguage.ContainsKey(Key);
-            return b;
+            return mcolLanguage.ContainsKey(Key);
         }
 
         #endregion

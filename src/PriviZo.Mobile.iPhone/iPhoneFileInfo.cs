@@ -32,8 +32,7 @@ namespace PriviZo.Mobile.iPhone
                     // nothing after it.
                     if (index + 1 < path.Length)
                     {
-                        string name = path.Substring(index + 1);
-                        m_name = name;
+                        m_name = path.Substring(index + 1);
                     }
                 }
             }
