@@ -6,13 +6,13 @@ namespace S40ExportSyncGuide
     /// </summary>
     public enum ExportOption : long
     {
-        AddressBook = (long)1,
-        MSG = (long)2,
-        CallHistory = (long)4,
-        Calendar = (long)8,
-        Note = (long)16,
-        AppShare = (long)32,
-        Audio = (long)64,
+        AddressBook = 1,
+        MSG = 2,
+        CallHistory = 4,
+        Calendar = 8,
+        Note = 16,
+        AppShare = 32,
+        Audio = 64,
         Contacts = AddressBook,
         Contact = AddressBook,
         Messages = MSG,
