@@ -59,8 +59,7 @@ namespace WindowsMobile
       {
          get
          {
-            float time = (float)(stop - start) / (float)frequency;
-            return time;
+            return (float)(stop - start) / frequency;
          }
       }
 

@@ -188,7 +188,7 @@ namespace WindowsMobile
                 ByteWriter writer = new ByteWriter();
                 // The first int selects mouse handling on the shared ScreenWork function. The
                 // remaining fields must stay in this order.
-                writer.Write((int)ScreenMouseEvent);
+                writer.Write(ScreenMouseEvent);
                 writer.Write((int)mouseevent);
                 writer.Write(ix);
                 writer.Write(iy);
@@ -223,7 +223,7 @@ namespace WindowsMobile
 
                 ByteWriter writer = new ByteWriter();
                 // Selects key handling on the same ScreenWork function that mouse events use.
-                writer.Write((int)ScreenKeyEvent);
+                writer.Write(ScreenKeyEvent);
                 writer.Write(iVK);
                 writer.Write(bScan);
                 writer.Write((int)keyevent);
