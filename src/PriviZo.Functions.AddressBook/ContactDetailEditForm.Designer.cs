@@ -186,7 +186,7 @@ namespace PriviZo.Functions.AddressBook
             this.FormBorderStyle = FormBorderStyle.None;
             this.KeyPreview = true;
             this.Name = "ContactDetailEditForm";
-            this.Load += new System.EventHandler(this.ContactEditForm_Load);
+            this.Load += new System.EventHandler(this.ContactDetailEditForm_Load);
             this.KeyDown += new KeyEventHandler(this.ContactDetailEditForm_KeyDown);
             this.Deactivate += new System.EventHandler(this.ContactDetailEditForm_VisibleChanged);
             this.VisibleChanged += new System.EventHandler(this.ContactDetailEditForm_VisibleChanged);

@@ -297,7 +297,7 @@ namespace PriviZo.Functions.AddressBook
             });
         }
 
-        private void ContactEditForm_Load(object sender, EventArgs e)
+        private void ContactDetailEditForm_Load(object sender, EventArgs e)
         {
             // Interface setup waits for Load so that the controls already exist.
             SetInterface();

@@ -351,10 +351,10 @@ namespace PriviZo.Functions.AddressBook
 			this.KeyPreview = true;
 			this.Name = "ContactEditForm";
 			this.Text = "编辑联系人";
-			this.Deactivate += new System.EventHandler(this.ndExMsgView_VisibleChanged);
+			this.Deactivate += new System.EventHandler(this.ContactEditForm_VisibleChanged);
 			this.Load += new System.EventHandler(this.ContactEditForm_Load);
 			this.KeyDown += new System.Windows.Forms.KeyEventHandler(this.ContactEditForm_KeyDown);
-			this.VisibleChanged += new System.EventHandler(this.ndExMsgView_VisibleChanged);
+			this.VisibleChanged += new System.EventHandler(this.ContactEditForm_VisibleChanged);
 			this.tableLayoutPanel1.ResumeLayout(false);
 			this.ResumeLayout(false);
 

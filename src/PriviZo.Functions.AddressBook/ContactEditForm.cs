@@ -173,7 +173,7 @@ namespace PriviZo.Functions.AddressBook
         /// <summary>
         /// The form hidden or left: the edit of a field ends and is kept.
         /// </summary>
-        private void ndExMsgView_VisibleChanged(object sender, EventArgs e)
+        private void ContactEditForm_VisibleChanged(object sender, EventArgs e)
         {
             presenter.EndEdit(true);
         }
