@@ -72,7 +72,7 @@ namespace SymbianDevice
         public static extern UInt32 CONAGetDeviceCount(IntPtr hDMHandle, IntPtr pdwCount);
 
         [DllImport("ConnAPI.dll", CallingConvention = CallingConvention.StdCall)]
-        public static extern UInt32 CONAFreeDeviceInfoStructure(UInt32 count, IntPtr aSt);
+        public static extern UInt32 CONAFreeDeviceInfoStructure(UInt32 dwInfoType, IntPtr pInfo);
 
         /// <summary>
         /// ref IntPtr lets the library write a pointer into aParam, so the caller's variable is
@@ -80,7 +80,7 @@ namespace SymbianDevice
         /// </summary>
         [DllImport("ConnAPI.dll", CharSet = CharSet.Unicode, CallingConvention = CallingConvention.StdCall)]
         public static extern UInt32 CONAGetDeviceInfo(IntPtr hDMHandle,
-        string pcount, UInt32 count, ref IntPtr aParam);
+        string pstrSerialNumber, UInt32 dwInfoType, ref IntPtr aParam);
 
         /// <summary>
         /// i1, i2 and i3 go over as raw pointers, so each must address writable unmanaged memory
