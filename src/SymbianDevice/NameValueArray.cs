@@ -30,6 +30,6 @@ namespace SymbianDevice
         /// <summary>
         /// The index is passed straight to the list, so an out-of-range value throws.
         /// </summary>
-        public NameValueItem this[int index] { get { return internalArray[index] as NameValueItem; } }
+        public NameValueItem this[int index] { get { return internalArray[index]; } }
     }
 }
