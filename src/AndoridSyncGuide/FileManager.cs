@@ -251,14 +251,11 @@ namespace AndoridSyncGuide
             analyzers = new List<IFileInfoAnalyzer>();
             //分析器按照分析难度，从小到大进行排列
 
-            IFileInfoAnalyzer analyzer = new FileInfoAnalyzer1();
-            analyzers.Add(analyzer);
+            analyzers.Add(new FileInfoAnalyzer1());
 
-            analyzer = new FileInfoAnalyzer2();
-            analyzers.Add(analyzer);
+            analyzers.Add(new FileInfoAnalyzer2());
 
-            analyzer = new FileInfoAnalyzer3();
-            analyzers.Add(analyzer);
+            analyzers.Add(new FileInfoAnalyzer3());
         }
 
         #region "字段"
