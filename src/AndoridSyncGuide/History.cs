@@ -123,7 +123,7 @@ namespace AndoridSyncGuide
                             dtRow["dateString"] = dateTimeToString(visited);
                             // Divided by 10,000,000, the number of ticks in one second: the visit's
                             // time in seconds from now.
-                            dtRow["date"] = (visited - dateTime) / 10000000;
+                            dtRow["date"] = (visited - dateTime) / TimeSpan.TicksPerSecond;
 
 
                             // The full URL is kept here, since the title column may be cut short.
